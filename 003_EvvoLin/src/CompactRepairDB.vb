@@ -1,0 +1,28 @@
+Imports System.Data.OleDb
+Imports System.IO
+Imports DAO
+Public Class CompactRepairDB
+
+    Public Shared Sub compactdb(ByVal filename As String)
+        Dim daoEngine As DAO.DBEngine
+        Dim filenamex As String
+        filenamex = Path.GetFileNameWithoutExtension(filename)
+        Dim copyfile As String
+        Try
+            ' The shared connection is closed first so the file can be copied and deleted.
+            OleDbProvider.disposeConnection()
+            copyfile = Globals.WFStorePath & "\" & filenamex & Format(DateTime.Now, "MMdd") & ".mdb"
+            If File.Exists(copyfile) Then File.Delete(copyfile)
+            File.Copy(filename, copyfile)
+            daoEngine = New DAO.DBEngine
+            ' CompactDatabase needs a destination that does not exist. Until it succeeds, the
+            ' dated copy holds the only data.
+            File.Delete(filename)
+            daoEngine.CompactDatabase(copyfile, filename, , , ";pwd=DB_PASSWORD_PLACEHOLDER")
+            File.Delete(copyfile)
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+End Class

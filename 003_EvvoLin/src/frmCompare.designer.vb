@@ -1,0 +1,55 @@
+Partial Class frmCompare
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lstDIndAttributes As GlacialComponents.Controls.GlacialList
+    Friend WithEvents lstDIndSource As GlacialComponents.Controls.GlacialList
+    Friend WithEvents lstDMultimedia As GlacialComponents.Controls.GlacialList
+    Friend WithEvents DPicPhoto As System.Windows.Forms.PictureBox
+    Friend WithEvents lblDIndName As System.Windows.Forms.Label
+    Friend WithEvents txtDIndSex As System.Windows.Forms.TextBox
+    Public WithEvents txtDIndName As System.Windows.Forms.TextBox
+    Friend WithEvents tbrIndNotes As SteepValley.Windows.Forms.ThemedControls.XPTaskBoxSpecial
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents optDShared2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optDShared1 As System.Windows.Forms.RadioButton
+    Friend WithEvents optDShared3 As System.Windows.Forms.RadioButton
+    Friend WithEvents optDPublic As System.Windows.Forms.RadioButton
+    Friend WithEvents optDPrivate As System.Windows.Forms.RadioButton
+    Friend WithEvents lblDNotesCat As System.Windows.Forms.Label
+    Friend WithEvents optDImportLogs As System.Windows.Forms.RadioButton
+    Friend WithEvents txtDNotes As System.Windows.Forms.RichTextBox
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents optSShared2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optSShared1 As System.Windows.Forms.RadioButton
+    Friend WithEvents optSShared3 As System.Windows.Forms.RadioButton
+    Friend WithEvents optSPublic As System.Windows.Forms.RadioButton
+    Friend WithEvents optSPrivate As System.Windows.Forms.RadioButton
+    Friend WithEvents lblSNotesCat As System.Windows.Forms.Label
+    Friend WithEvents optSImportLogs As System.Windows.Forms.RadioButton
+    Friend WithEvents chkSNotes As System.Windows.Forms.CheckBox
+    Friend WithEvents txtSNotes As System.Windows.Forms.RichTextBox
+    Friend WithEvents lblSReference As System.Windows.Forms.Label
+    Friend WithEvents txtSReference As System.Windows.Forms.TextBox
+    Friend WithEvents chkSReference As System.Windows.Forms.CheckBox
+    Friend WithEvents lblSAddress As System.Windows.Forms.Label
+    Public WithEvents txtSAddress As System.Windows.Forms.TextBox
+    Friend WithEvents chkSAddress As System.Windows.Forms.CheckBox
+    Public WithEvents txtDAddress As System.Windows.Forms.TextBox
+    Friend WithEvents lblDReference As System.Windows.Forms.Label
+    Friend WithEvents txtDReference As System.Windows.Forms.TextBox
+    Friend WithEvents lblDAddress As System.Windows.Forms.Label
+    Friend WithEvents lblDSex As System.Windows.Forms.Label
+    Friend WithEvents lblOr As System.Windows.Forms.Label
+    Friend WithEvents RadToolStrip1 As Telerik.WinControls.UI.RadToolStrip
+    Friend WithEvents RadToolStripElement1 As Telerik.WinControls.UI.RadToolStripElement
+    Friend WithEvents RadToolStripItem1 As Telerik.WinControls.UI.RadToolStripItem
+    Friend WithEvents btnMerge As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents RadToolStripSeparatorItem2 As Telerik.WinControls.UI.RadToolStripSeparatorItem
+    Friend WithEvents btnClose As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents mnuLoadPerson As Telerik.WinControls.UI.RadApplicationMenuButtonElement
+    Friend WithEvents mnuOnSource As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents mnuOnDestination As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents RadToolStripSeparatorItem1 As Telerik.WinControls.UI.RadToolStripSeparatorItem
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents lblSearchFor As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,54 @@
+Partial Class frmIndividualRec
+	Inherits System.Windows.Forms.Form
+
+    Friend WithEvents optAllWomen As System.Windows.Forms.RadioButton
+    Friend WithEvents optUnConnected As System.Windows.Forms.RadioButton
+    Friend WithEvents tbrIndNotes As SteepValley.Windows.Forms.ThemedControls.XPTaskBoxSpecial
+    Friend WithEvents txtRefN As System.Windows.Forms.TextBox
+	Friend WithEvents btnAddress As System.Windows.Forms.Button
+	Friend WithEvents pnlAddress As System.Windows.Forms.Panel
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents lnkRemovePhoto As System.Windows.Forms.LinkLabel
+	Friend WithEvents lnkDeleteEvent As System.Windows.Forms.LinkLabel
+	Friend WithEvents lnkEditEvent As System.Windows.Forms.LinkLabel
+	Friend WithEvents lblPhoto As System.Windows.Forms.Label
+	Friend WithEvents lblReference As System.Windows.Forms.Label
+	Friend WithEvents lblAddress As System.Windows.Forms.Label
+	Friend WithEvents grpOptions As System.Windows.Forms.GroupBox
+	Friend WithEvents lblSearchFor As System.Windows.Forms.Label
+    Friend WithEvents lnkInd_DeleteNote As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkInd_EditNote As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkInd_AddNote As System.Windows.Forms.LinkLabel
+    Friend WithEvents lstNote As GlacialComponents.Controls.GlacialList
+	Friend WithEvents lnkShow As System.Windows.Forms.LinkLabel
+	Friend WithEvents lnkInd_ShowNames As System.Windows.Forms.LinkLabel
+	Friend WithEvents lnkInd_ShowEvent As System.Windows.Forms.LinkLabel
+	Friend WithEvents lnkInd_ShowAttributes As System.Windows.Forms.LinkLabel
+	Friend WithEvents lnkInd_ShowMultimedia As System.Windows.Forms.LinkLabel
+	Friend WithEvents lnkInd_ShowNote As System.Windows.Forms.LinkLabel
+	Friend WithEvents lnkInd_ShowSource As System.Windows.Forms.LinkLabel
+    Friend WithEvents XpCaptionPane3 As SteepValley.Windows.Forms.XPCaptionPane
+    Friend WithEvents plinktofamily As Telerik.WinControls.UI.RadPanel
+    Friend WithEvents cbaddtofamily As Telerik.WinControls.UI.RadCheckBox
+    Friend WithEvents laddtofamily As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadToolStrip1 As Telerik.WinControls.UI.RadToolStrip
+    Friend WithEvents RadToolStripElement1 As Telerik.WinControls.UI.RadToolStripElement
+    Friend WithEvents RadToolStripItem1 As Telerik.WinControls.UI.RadToolStripItem
+    Friend WithEvents btnAddNew As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents RadToolStripSeparatorItem1 As Telerik.WinControls.UI.RadToolStripSeparatorItem
+    Friend WithEvents btnDelete As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents RadToolStripSeparatorItem2 As Telerik.WinControls.UI.RadToolStripSeparatorItem
+    Friend WithEvents btnFamily As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents RadToolStripSeparatorItem3 As Telerik.WinControls.UI.RadToolStripSeparatorItem
+    Friend WithEvents btnPrint As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents RadToolStripSeparatorItem4 As Telerik.WinControls.UI.RadToolStripSeparatorItem
+    Friend WithEvents btnClose As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents RadcboAddress As Telerik.WinControls.UI.RadComboBox
+    Friend WithEvents tbrIndResi As SteepValley.Windows.Forms.ThemedControls.XPTaskBoxSpecial
+    Friend WithEvents lnkInd_ShowResi As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkInd_DeleteResi As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkInd_EditResi As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkInd_AddResi As System.Windows.Forms.LinkLabel
+    Friend WithEvents lstIndResi As GlacialComponents.Controls.GlacialList
+    Friend WithEvents pnlAddressEntry As System.Windows.Forms.Panel
+End Class

@@ -1,0 +1,57 @@
+Partial Class frmIndividualRec
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lnkInd_DeleteAttributes As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkInd_EditAttributes As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkInd_AddAttributes As System.Windows.Forms.LinkLabel
+    Friend WithEvents lstIndAttributes As GlacialComponents.Controls.GlacialList
+    Friend WithEvents tbrIndEvents As SteepValley.Windows.Forms.ThemedControls.XPTaskBoxSpecial
+    Friend WithEvents lnkInd_DeleteEvents As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkInd_EditEvents As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkInd_AddEvents As System.Windows.Forms.LinkLabel
+    Friend WithEvents lstIndEvents As GlacialComponents.Controls.GlacialList
+    Friend WithEvents tbrIndNames As SteepValley.Windows.Forms.ThemedControls.XPTaskBoxSpecial
+    Friend WithEvents lnkSet_Default As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkInd_DeleteNames As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkInd_EditNames As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkInd_AddNames As System.Windows.Forms.LinkLabel
+    Friend WithEvents lstIndNames As GlacialComponents.Controls.GlacialList
+    Friend WithEvents tbrGeneralInfo As System.Windows.Forms.Panel
+    Friend WithEvents cboInd_Sex As System.Windows.Forms.ComboBox
+    Friend WithEvents txtIndNamePrefix As System.Windows.Forms.TextBox
+    Friend WithEvents txtIndSurnamePrefix As System.Windows.Forms.TextBox
+    Friend WithEvents txtIndFNamePrefix As System.Windows.Forms.TextBox
+    Friend WithEvents txtIndNickName As System.Windows.Forms.TextBox
+    Public WithEvents txtIndFName As System.Windows.Forms.TextBox
+    Friend WithEvents txtIndSurname As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents lnkChangePhoto As System.Windows.Forms.LinkLabel
+    Friend WithEvents lblInd_NickName As System.Windows.Forms.Label
+    Friend WithEvents lblInd_Surname As System.Windows.Forms.Label
+    Friend WithEvents lblInd_GivenName As System.Windows.Forms.Label
+    Friend WithEvents cboInd_Name As System.Windows.Forms.TextBox
+    Friend WithEvents lblInd_Name As System.Windows.Forms.Label
+    Friend WithEvents picPhoto As System.Windows.Forms.PictureBox
+    Friend WithEvents lblInd_sex As System.Windows.Forms.Label
+    Friend WithEvents lblInd_NameSuffix As System.Windows.Forms.Label
+    Friend WithEvents lblInd_SurnamePrefix As System.Windows.Forms.Label
+    Friend WithEvents lblInd_GivenNamePrefix As System.Windows.Forms.Label
+    Friend WithEvents pnlSearchView As System.Windows.Forms.Panel
+    Friend WithEvents lnkSearchContent As System.Windows.Forms.LinkLabel
+    Friend WithEvents ErrProvider As System.Windows.Forms.ErrorProvider
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents pnlViewPortBottom As System.Windows.Forms.Panel
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Splitter1 As System.Windows.Forms.Splitter
+    Friend WithEvents lstMultimedia As GlacialComponents.Controls.GlacialList
+    Friend WithEvents lstEvent As GlacialComponents.Controls.GlacialList
+    Friend WithEvents btnSave As System.Windows.Forms.Button
+    Friend WithEvents lstSearch As GlacialComponents.Controls.GlacialList
+    Friend WithEvents lnkManageMasterSource As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkLoadMultimediaFile As System.Windows.Forms.LinkLabel
+    Friend WithEvents chkAlive As System.Windows.Forms.CheckBox
+    Friend WithEvents cboSearchFor As System.Windows.Forms.ComboBox
+    Friend WithEvents txtSearchString As System.Windows.Forms.TextBox
+    Friend WithEvents optAllPerson As System.Windows.Forms.RadioButton
+    Friend WithEvents optAllMen As System.Windows.Forms.RadioButton
+End Class

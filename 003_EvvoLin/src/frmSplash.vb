@@ -1,0 +1,4 @@
+Public Class frmSplash
+
+
+End Class
