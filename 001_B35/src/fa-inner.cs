@@ -14,9 +14,9 @@ namespace B35
         public unsafe int ToAsc(string Mystr, int ctr)
         {
             int result = 0;
-            // On Windows the copy is UTF-16 with a closing zero, so ctr is a zero-based code-unit
+            // The copy is UTF-16 with a closing zero, so ctr is a zero-based code-unit
             // index and ctr equal to the length gives 0.
-            IntPtr IntPtrMyData = Marshal.StringToHGlobalAuto(Mystr);
+            IntPtr IntPtrMyData = Marshal.StringToHGlobalUni(Mystr);
             IntPtr MyData = IntPtrMyData;
             try
             {

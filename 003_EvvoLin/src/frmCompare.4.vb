@@ -1,7 +1,8 @@
 Partial Public Class frmCompare
     Inherits System.Windows.Forms.Form
 
-    Private Sub SNotesCategory_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SNotesCategory_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
+        optSPublic.CheckedChanged, optSPrivate.CheckedChanged, optSShared1.CheckedChanged, optSShared2.CheckedChanged, optSShared3.CheckedChanged, optSImportLogs.CheckedChanged
 
             ' Late-bound match on the control's Name. If no case matches, the previous category is
             ' kept.
@@ -27,7 +28,8 @@ Partial Public Class frmCompare
 
     End Sub
 
-    Private Sub DNotesCategory_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub DNotesCategory_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
+        optDPublic.CheckedChanged, optDPrivate.CheckedChanged, optDShared1.CheckedChanged, optDShared2.CheckedChanged, optDShared3.CheckedChanged, optDImportLogs.CheckedChanged
 
             ' CheckedChanged fires for the button being cleared as well as the one being set, so
             ' one click runs the repopulate twice.

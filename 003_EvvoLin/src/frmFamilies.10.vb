@@ -4,8 +4,7 @@ Imports PublicModules.language
 Partial Public Class frmFamilies
     Inherits System.Windows.Forms.Form
 
-    Dim stDisconnectMsg, stDisconnectedMsg, stConnectedPersons, stMustHave, stNoSex, _
-        stAlreadyExist, stWrongSex, stUndefinedSex, stSelectOnList As String
+    Dim stDisconnectMsg As String
 
 
 #Region "Language & Properties"

@@ -322,6 +322,10 @@ Partial Public Class frmIndividualRec
         txtIndFName.Focus() : Me.Cursor = Cursors.Default
     End Sub
 
+    Public Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
+        saveCurrentRecord()
+    End Sub
+
     ''' <summary>
     ''' Validates the required fields, checks for a duplicate name, and then writes the record.
     ''' exitModule closes the form after a successful write.

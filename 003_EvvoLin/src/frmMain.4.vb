@@ -250,7 +250,7 @@ Partial Public Class frmMain
     Private Sub btnAboutRalnoRia_Activate(ByVal sender As Object, ByVal e As EventArgs)
         showWinForm(Me, New frmAbout, False, True)
     End Sub
-    Private Sub mnuAboutRalnoRia_Activate(ByVal sender As Object, ByVal e As EventArgs) Handles mnuAboutRalnoRia2.Click
+    Private Sub mnuAboutRalnoRia_Activate(ByVal sender As Object, ByVal e As EventArgs) Handles mnuAboutWinFamily2.Click
         showWinForm(Me, New frmAbout, False, True)
     End Sub
     Private Sub mnuImportExport_Activate(ByVal sender As Object, ByVal e As EventArgs) Handles mnuGedcom.Click
@@ -626,7 +626,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub mnuUpdatefromEVOOS_Activate(ByVal sender As Object, ByVal e As EventArgs) Handles mnuUpdatefromEVOOS2.Click
+    Private Sub mnuUpdatefromEVOOS_Activate(ByVal sender As Object, ByVal e As EventArgs) Handles mnuUpdatefromLANTARA2.Click
 
     End Sub
 
@@ -693,7 +693,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub btnRalnoRiacom_Activate(ByVal sender As Object, ByVal e As EventArgs) Handles rbralnoriacom.Click
+    Private Sub btnRalnoRiacom_Activate(ByVal sender As Object, ByVal e As EventArgs) Handles rbwinfamilycom.Click
         If IsConnectionAvailable() Then
             ' Opens the first address in url.txt. Nothing happens when offline.
             loadWebsite(1)

@@ -3,7 +3,6 @@ Partial Public Class frmMain
 
 #Region "Declaration"
 
-    Friend WithEvents rpralnoriacom As Telerik.WinControls.UI.RadPanelBarGroupElement
 
 #End Region
 
@@ -133,7 +132,7 @@ Partial Public Class frmMain
         If rpsearch.Selected = True Then mnuSearch_Activate(sender, EventArgs.Empty)
         If rpstatistics.Selected = True Then mnuStatistics_Activate(sender, EventArgs.Empty)
         If rpwebsites.Selected = True Then mnuWebPageDesign_Activate(sender, EventArgs.Empty)
-        If rpralnoriacom.Selected = True Then
+        If rpwinfamilycom.Selected = True Then
             ' The website group loads its page only when a connection is available; otherwise
             ' selecting it does nothing.
             If IsConnectionAvailable() = True Then

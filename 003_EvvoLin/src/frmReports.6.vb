@@ -71,7 +71,7 @@ Partial Public Class frmReports
         Dim StrAge As String
         Dim strBirthDate As String
         Dim RestrictedOptions As ReportType
-        Dim rptTemp As rptPersonalData
+        Dim rptTemp As ReportInfo.rptPersonalData
         Dim strSex As String
         Dim strGivenName As String
         Dim strFilter As String = Nothing
@@ -89,7 +89,7 @@ Partial Public Class frmReports
         StrAge = String.Empty
         IndID = 0
 
-        rptTemp = New rptPersonalData
+        rptTemp = New ReportInfo.rptPersonalData
         RestrictedOptions = IndividualOption()
         rptTemp = IndexSorting(Nothing, Nothing)
 

@@ -1,0 +1,22 @@
+#!/bin/bash
+# Builds every part and runs all the tests (the C# parts' and 003's) under Mono, with an Xvfb display for the forms.
+set -eo pipefail
+cd "$(dirname "$0")"
+dotnet build EvvoLin.slnx -v:q -nologo
+runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48)/xunit.console.exe
+export MONO_IOMAP=all
+if [ -z "$DISPLAY" ]; then
+  Xvfb :99 -screen 0 1280x1024x24 >/dev/null 2>&1 &
+  xvfb=$!
+  trap 'kill $xvfb' EXIT
+  export DISPLAY=:99
+  sleep 1
+fi
+status=0
+for dll in tests/SmallParts.Tests/bin/Debug/net48/SmallParts.Tests.dll tests/EvvoLin.Tests/bin/Debug/net48/EvvoLin.Tests.dll; do
+  (cd "$(dirname "$dll")" && mono "$runner" "$(basename "$dll")") | tee -a /tmp/xunit-summary.$$ || status=1
+done
+# One closing line for all the runs: "N passed, N failed".
+awk '/Total: /{for(i=1;i<=NF;i++){if($i=="Total:")t+=$(i+1);if($i=="Failed:")f+=$(i+1);if($i=="Errors:")e+=$(i+1)}} END{gsub(",","",t);print t-f-e " passed, " f+e " failed"}' /tmp/xunit-summary.$$
+rm -f /tmp/xunit-summary.$$
+exit $status
