@@ -254,10 +254,10 @@ Partial Public Class frmImportExportDetails
             OleDbProvider.disposeConnection()
             boYesClicked = True
             sw = File.CreateText(stImportLogPath)
-            ' The ANSEL flag is checked first and wins over the others. ANSEL files are read in
-            ' the system code page and then converted line by line through AV.
+            ' The ANSEL flag is checked first and wins over the others. ANSEL files are read one
+            ' byte to one character (Latin-1) and then converted line by line through AV.
             If boGedAnsel Then
-                sr = New StreamReader(stFile, System.Text.Encoding.Default)
+                sr = New StreamReader(stFile, System.Text.Encoding.GetEncoding(28591))
             Else
                 If boGetUTF8 Then
                     sr = New StreamReader(stFile, System.Text.Encoding.UTF8)

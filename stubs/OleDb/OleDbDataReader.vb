@@ -1,0 +1,93 @@
+' Stand-in for System.Data.OleDb.OleDbDataReader and OleDbDataAdapter (Jet provider) over SQLite.
+Imports Mono.Data.Sqlite
+
+Namespace Global.System.Data.OleDb
+
+    Public Class OleDbDataReader
+        Implements IDisposable
+
+        Private ReadOnly _rd As SqliteDataReader
+
+        Friend Sub New(ByVal reader As SqliteDataReader)
+            _rd = reader
+        End Sub
+
+        Public Function Read() As Boolean
+            Return _rd.Read()
+        End Function
+
+        ''' <summary>The value of the named column (name without case), DBNull when null.</summary>
+        Default Public ReadOnly Property Item(ByVal name As String) As Object
+            Get
+                Return _rd(name)
+            End Get
+        End Property
+
+        Default Public ReadOnly Property Item(ByVal ordinal As Integer) As Object
+            Get
+                Return _rd(ordinal)
+            End Get
+        End Property
+
+        Public Function GetInt32(ByVal ordinal As Integer) As Integer
+            Return Convert.ToInt32(_rd.GetValue(ordinal))
+        End Function
+
+        ''' <summary>With CommandBehavior.CloseConnection this closes the connection too.</summary>
+        Public Sub Close()
+            _rd.Close()
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            _rd.Dispose()
+        End Sub
+
+    End Class
+
+    Public Class OleDbDataAdapter
+        Implements IDisposable
+
+        Private _cmd As OleDbCommand
+
+        Public Sub New()
+        End Sub
+
+        Public Sub New(ByVal selectCommand As OleDbCommand)
+            _cmd = selectCommand
+        End Sub
+
+        Public Sub New(ByVal selectCommandText As String, ByVal selectConnection As OleDbConnection)
+            _cmd = New OleDbCommand(selectCommandText, selectConnection)
+        End Sub
+
+        ''' <summary>Runs the command and loads its rows into the named table; a statement with no rows (UPDATE) adds no table.</summary>
+        Public Function Fill(ByVal dataSet As DataSet, ByVal srcTable As String) As Integer
+            Return Run(Function(da As SqliteDataAdapter) da.Fill(dataSet, srcTable))
+        End Function
+
+        Public Function Fill(ByVal dataTable As DataTable) As Integer
+            Return Run(Function(da As SqliteDataAdapter) da.Fill(dataTable))
+        End Function
+
+        Private Function Run(ByVal fill As Func(Of SqliteDataAdapter, Integer)) As Integer
+            Dim opened As Boolean = False
+            If _cmd.Connection.State <> ConnectionState.Open Then
+                _cmd.Connection.Open()
+                opened = True
+            End If
+            Try
+                Using da As New SqliteDataAdapter(_cmd.Build())
+                    Return fill(da)
+                End Using
+            Finally
+                If opened Then _cmd.Connection.Close()
+            End Try
+        End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            If _cmd IsNot Nothing Then _cmd.Dispose()
+        End Sub
+
+    End Class
+
+End Namespace

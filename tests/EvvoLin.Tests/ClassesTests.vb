@@ -1,0 +1,122 @@
+Imports System.IO
+Imports System.Data.OleDb
+Imports Xunit
+Imports EvvoLin
+
+''' <summary>
+''' The address book, the statistics tables, the ANSEL converter and the import of the earlier
+''' version's families.
+''' </summary>
+<Collection("Database")>
+Public Class ClassesTests
+
+    ''' <summary>
+    ''' A new family made from the new-family template beside the program, opened as the current
+    ''' family.
+    ''' </summary>
+    Private Shared Sub OpenFamily(ByVal name As String)
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "evvolin-" & Guid.NewGuid.ToString("N"), name)
+        Directory.CreateDirectory(dir)
+        File.Copy(Path.Combine(Path.GetDirectoryName(GetType(Globals).Assembly.Location), "ralnoria.ge7"), Path.Combine(dir, name & Globals.Extension))
+        OleDbProvider.disposeConnection()
+        Globals.glbfamily = dir
+    End Sub
+
+    Private Shared Function AddPerson(ByVal given As String, ByVal sex As String, Optional ByVal addressID As Integer = 0) As Integer
+        Dim p As New businessInfo.tblIndividualRecords With {.GivenName = given, .Surname = "Smith", .Sex = sex, .AddressID = addressID}
+        p.IndividualRecordID = businessDB.tblIndividualRecords.add(p)
+        businessDB.tblPersonalName.add(p)
+        Return p.IndividualRecordID
+    End Function
+
+    Private Shared Sub SetDeath(ByVal id As Integer, ByVal age As Integer, ByVal deathDate As String)
+        OleDbProvider.ExecuteOleDbCommand("UPDATE tbl_IndividualRecords SET Age=@Age, DEATDATE=@DEATDATE WHERE IndividualRecordID=@ID",
+            New OleDbParameter() {New OleDbParameter("@Age", age), New OleDbParameter("@DEATDATE", deathDate), New OleDbParameter("@ID", id)})
+    End Sub
+
+    <Fact>
+    Public Sub AddedAddressIsFoundByIndiAddSel()
+        OpenFamily("Addresses")
+        Dim a As New businessInfo.tblAddresses With {.Address = "12 High St", .City = "Leeds", .Country = "England"}
+        Dim addressID As Integer = businessDB.tblAddresses.add(a)
+        Assert.True(addressID > 0)
+        AddPerson("John", "Male", addressID)
+        AddPerson("Mary", "Female")
+
+        Dim rows As DataRowCollection = businessDB.tblAddresses.IndiAddSel("", "Leeds", "").Tables(0).Rows
+        Assert.Equal(1, rows.Count)
+        Assert.Equal("Smith, John", rows(0)("Fullname"))
+        Assert.Equal("12 High St, Leeds, England", rows(0)("Description"))
+        Assert.Equal(0, businessDB.tblAddresses.IndiAddSel("AND", "Leeds", "York").Tables(0).Rows.Count)
+    End Sub
+
+    ''' <summary>
+    ''' Age of death for the descendants of a father: he (70) and his daughter (40) are counted in
+    ''' their five-year bands, a stranger (50) is not.
+    ''' </summary>
+    <Fact>
+    Public Sub AgeOfDeathOfDescendantsCountsOnlyTheFamily()
+        OpenFamily("Statistics")
+        Dim father As Integer = AddPerson("John", "Male")
+        Dim daughter As Integer = AddPerson("Ann", "Female")
+        Dim stranger As Integer = AddPerson("Tom", "Male")
+        SetDeath(father, 70, "05 MAR 1970")
+        SetDeath(daughter, 40, "01 JUN 1960")
+        SetDeath(stranger, 50, "01 JAN 1980")
+        Dim family As Integer = businessDB.tblFamilyRecords.add()
+        businessDB.tblSpouseToFamilyLink.AddParent(father, Tags.HUSB, family)
+        businessDB.tblChildToFamilyLink.AddChild(daughter, family)
+
+        Dim dt As DataTable = Includes.populate(Options.Graph_AgeOfDeath, Include.Descendant, father, False)
+        Assert.Equal(1, CInt(dt.Rows(0)("M14")))
+        Assert.Equal(1, CInt(dt.Rows(0)("F8")))
+        Assert.Equal(0, CInt(dt.Rows(0)("M10")))
+    End Sub
+
+    ''' <summary>
+    ''' ANSEL writes the mark before its letter (E2 acute, E8 umlaut); A2 is the letter Ø.
+    ''' </summary>
+    <Fact>
+    Public Sub AnselTextConvertsBothWays()
+        Dim ansel As String = "Ren" & ChrW(&HE2) & "e M" & ChrW(&HE8) & "uller " & ChrW(&HA2) & "ster"
+        Dim text As String = "Ren" & ChrW(&HE9) & " M" & ChrW(&HFC) & "ller " & ChrW(&HD8) & "ster"
+        Dim av As New AnsiConverter
+        av.fill()
+        av.ToAnselConversion = False
+        Assert.Equal(text, av.ToAnsi(ansel))
+        av.ToAnselConversion = True
+        Assert.Equal(ansel, av.ToAnsi(text))
+    End Sub
+
+    ''' <summary>
+    ''' A family folder of the earlier version (Smith\Smith.ge7 with its images) is copied in; a
+    ''' folder without its database is no family, and a family already there is left as it is.
+    ''' </summary>
+    <Fact>
+    Public Sub UpgWFBringsInTheEarlierFamilies()
+        Dim root As String = Path.Combine(Path.GetTempPath(), "evvolin-" & Guid.NewGuid.ToString("N"))
+        Dim old As String = Path.Combine(root, "wf7")
+        Dim current As String = Path.Combine(root, "family")
+        Directory.CreateDirectory(Path.Combine(old, "Smith", "images"))
+        File.WriteAllText(Path.Combine(old, "Smith", "Smith.ge7"), "smith")
+        File.WriteAllText(Path.Combine(old, "Smith", "images", "a.jpg"), "photo")
+        Directory.CreateDirectory(Path.Combine(old, "backup"))
+        Directory.CreateDirectory(Path.Combine(old, "Jones"))
+        File.WriteAllText(Path.Combine(old, "Jones", "Jones.ge7"), "old jones")
+        Directory.CreateDirectory(Path.Combine(current, "Jones"))
+        File.WriteAllText(Path.Combine(current, "Jones", "Jones.ge7"), "new jones")
+
+        Dim upg As New WFTools.UpgWF
+        upg.familypath = current
+        upg.wf7familypath = old
+        upg.version7aviable = True
+        upg.exeupdate()
+
+        Assert.Equal("smith", File.ReadAllText(Path.Combine(current, "Smith", "Smith.ge7")))
+        Assert.True(File.Exists(Path.Combine(current, "Smith", "images", "a.jpg")))
+        Assert.False(Directory.Exists(Path.Combine(current, "backup")))
+        Assert.Equal("new jones", File.ReadAllText(Path.Combine(current, "Jones", "Jones.ge7")))
+        Directory.Delete(root, True)
+    End Sub
+
+End Class
