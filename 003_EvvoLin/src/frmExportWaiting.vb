@@ -1,6 +1,5 @@
 Imports System.Text
 Imports EvvoLin.businessDB
-Imports EvvoLin.businessInfo
 
 ''' <summary>
 ''' Progress form that writes the export file. Application.DoEvents in each row loop repaints the
@@ -1158,7 +1157,7 @@ Public Class frmExportWaiting
     ''' A link with an empty File is skipped entirely.
     ''' </summary>
     Private Function ExportMultiMediaLink(ByVal MultiMediaLinkOwnerType As OwnerType, ByVal MultiMediaLinkOwnerID As Integer, ByVal stLevel As String) As String
-        Dim MultimediaRecord As New tblMultimediaRecords
+        Dim MultimediaRecord As New businessInfo.tblMultimediaRecords
         Dim strBuilder As New StringBuilder
         Dim dtsTable As New DataSet
         Dim iRow As Short
