@@ -410,7 +410,7 @@ Public Class ExportForTreeView
                 ' A stored path that does not exist as given is treated as relative to the
                 ' multimedia folder for its extension. The combined path is not checked again.
                 If Not System.IO.File.Exists(strPath) Then
-                    Dim fi = New System.IO.FileInfo(getMultimediaDirectory(System.IO.Path.GetExtension(strPath), appSettings.g("family")) & strPath)
+                    Dim fi = New System.IO.FileInfo(getMultimediaDirectory(System.IO.Path.GetExtension(strPath), appSettings.f("family")) & strPath)
                     strPath = fi.ToString
                 End If
 

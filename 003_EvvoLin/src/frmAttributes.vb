@@ -36,7 +36,7 @@ Public Class frmAttributes
         ' A stored residence stays a residence, also when a caller reopens it without isResi.
         Dim _tblAttribute As New businessInfo.tblIndividualAttributes
         If IndividualAttributeID > 0 Then _tblAttribute = businessDB.tblIndividualAttributes.sel(IndividualAttributeID)
-        _isResi = isResi OrElse _tblAttribute.AttrDescription = Tags.RESI.ToString
+        _isResi = isResi OrElse (_tblAttribute IsNot Nothing AndAlso _tblAttribute.AttrDescription = Tags.RESI.ToString)
 
         langSettings()
         PopulateEvents()
@@ -60,7 +60,7 @@ Public Class frmAttributes
             For Each _control As Object In Panel3.Controls
                 If TypeOf _control Is TextBox Then
                     _control.readonly = True
-                ElseIf TypeOf _control Is Button Or TypeOf _control Is ComboBox Or TypeOf _control Is Telerik.WinControls.UI.RadComboBox Then
+                ElseIf TypeOf _control Is Button Or TypeOf _control Is ComboBox Then
                     If _control.Name <> "btnCancel" Then
                         _control.Enabled = False
                     End If

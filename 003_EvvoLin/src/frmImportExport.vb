@@ -58,7 +58,7 @@ Public Class frmImportExport
             cboSearch.SelectedIndex = main._SearchFor
             ' This replaces the caption set in langSettings and appends the current family name,
             ' so it must come after that call.
-            optAddToFamily.Text = language.Data(lang, langType.app, "add_to_family", False) & ": " & Me.frmMain.rbddfamily.Text
+            optAddToFamily.Text = language.d(lang, langType.app, "add_to_family", False) & ": " & Me.frmMain.rbddfamily.Text
             strFields(0) = "IndividualRecordID"
             strFields(1) = "GivenName"
             strFields(2) = "Surname"
@@ -79,43 +79,43 @@ Public Class frmImportExport
 
     Private Sub langSettings()
         Try
-            lang = appSettings.Data("language")
-            glbfamily = appSettings.Data("family")
-            XpCaptionPane1.CaptionText = language.Data(lang, langType.app, "import_export", False)
-            XpImport.HeaderText = language.Data(lang, langType.app, "import", False)
+            lang = appSettings.f("language")
+            glbfamily = appSettings.f("family")
+            XpCaptionPane1.CaptionText = language.d(lang, langType.app, "import_export", False)
+            XpImport.HeaderText = language.d(lang, langType.app, "import", False)
             btnImport.Text = XpImport.HeaderText
-            grpImport.Text = language.Data(lang, langType.app, "save_on", False)
-            optNewDB.Text = language.Data(lang, langType.app, "new_family", False)
-            optAddToFamily.Text = language.Data(lang, langType.app, "add_to_family", False) & ":"
-            XpExport.HeaderText = language.Data(lang, langType.app, "export", False)
+            grpImport.Text = language.d(lang, langType.app, "save_on", False)
+            optNewDB.Text = language.d(lang, langType.app, "new_family", False)
+            optAddToFamily.Text = language.d(lang, langType.app, "add_to_family", False) & ":"
+            XpExport.HeaderText = language.d(lang, langType.app, "export", False)
             btnExport.Text = XpExport.HeaderText
-            grpIndividual.Text = language.Data(lang, langType.app, "person_to_be_exported", False)
-            optAllPerson.Text = language.Data(lang, langType.app, "all_persons", False)
-            optAncOfPerson.Text = language.Data(lang, langType.app, "ancestor_of_person", False)
-            optAncAndDes.Text = language.Data(lang, langType.app, "ancestor_and_descendant_of_person", False)
-            optDesSpouse.Text = language.Data(lang, langType.app, "descendants_and_spouse", False)
-            optDesSpouseParents.Text = language.Data(lang, langType.app, "descendants_and_spouses_parents", False)
-            optFamily.Text = language.Data(lang, langType.app, "family_person_and_spouses", False)
-            lblSearchFor.Text = language.Data(lang, langType.app, "search_for", False) & ":"
-            grpOptions.Text = language.Data(lang, langType.app, "options", False)
-            optAnsel.Text = language.Data(lang, langType.app, "ansel", False)
-            optAscii.Text = language.Data(lang, langType.app, "ascii_ansi", False)
-            grpInclude.Text = language.Data(lang, langType.app, "include2", False)
-            cbexpdeletedid.Text = language.Data(lang, langType.app, "expdeletedid", False)
-            cbexpprivatenote.Text = language.Data(lang, langType.app, "notesprivate", False)
-            btnClose.Text = language.Data(lang, langType.app, "close", False)
-            lstIndividual.Columns("colID").Text = language.Data(lang, langType.app, "id", False)
-            lstIndividual.Columns("colGivenName").Text = language.Data(lang, langType.app, "given_name", False)
-            lstIndividual.Columns("colSurname").Text = language.Data(lang, langType.app, "surname", False)
+            grpIndividual.Text = language.d(lang, langType.app, "person_to_be_exported", False)
+            optAllPerson.Text = language.d(lang, langType.app, "all_persons", False)
+            optAncOfPerson.Text = language.d(lang, langType.app, "ancestor_of_person", False)
+            optAncAndDes.Text = language.d(lang, langType.app, "ancestor_and_descendant_of_person", False)
+            optDesSpouse.Text = language.d(lang, langType.app, "descendants_and_spouse", False)
+            optDesSpouseParents.Text = language.d(lang, langType.app, "descendants_and_spouses_parents", False)
+            optFamily.Text = language.d(lang, langType.app, "family_person_and_spouses", False)
+            lblSearchFor.Text = language.d(lang, langType.app, "search_for", False) & ":"
+            grpOptions.Text = language.d(lang, langType.app, "options", False)
+            optAnsel.Text = language.d(lang, langType.app, "ansel", False)
+            optAscii.Text = language.d(lang, langType.app, "ascii_ansi", False)
+            grpInclude.Text = language.d(lang, langType.app, "include2", False)
+            cbexpdeletedid.Text = language.d(lang, langType.app, "expdeletedid", False)
+            cbexpprivatenote.Text = language.d(lang, langType.app, "notesprivate", False)
+            btnClose.Text = language.d(lang, langType.app, "close", False)
+            lstIndividual.Columns("colID").Text = language.d(lang, langType.app, "id", False)
+            lstIndividual.Columns("colGivenName").Text = language.d(lang, langType.app, "given_name", False)
+            lstIndividual.Columns("colSurname").Text = language.d(lang, langType.app, "surname", False)
             cboSearch.Items.Clear()
             cboSearch.Items.Add(lstIndividual.Columns("colID").Text)
             cboSearch.Items.Add(lstIndividual.Columns("colGivenName").Text)
             cboSearch.Items.Add(lstIndividual.Columns("colSurname").Text)
-            stSelectIndividual = language.Data(lang, langType.err, "select_individual", False)
-            stOperationCancelled = language.Data(lang, langType.err, "operation_cancelled", False)
-            stGedcomIncomplete = language.Data(lang, langType.err, "gedcom_incomplete", False)
-            stEnterFamilyName = language.Data(lang, langType.app, "enter_family_name", False)
-            stCreatingNewFamily = language.Data(lang, langType.app, "creating_new_family", False)
+            stSelectIndividual = language.d(lang, langType.err, "select_individual", False)
+            stOperationCancelled = language.d(lang, langType.err, "operation_cancelled", False)
+            stGedcomIncomplete = language.d(lang, langType.err, "gedcom_incomplete", False)
+            stEnterFamilyName = language.d(lang, langType.app, "enter_family_name", False)
+            stCreatingNewFamily = language.d(lang, langType.app, "creating_new_family", False)
         Catch ex As Exception
             ErrorLog.Log(ex)
         End Try

@@ -71,7 +71,7 @@ Partial Public Class frmIndividualRec
             ' else, such as a qualified date, is kept as text.
             If IsDate(tblIndividualEvents.EventDate) Then
 
-                Dim stDate As String = DateFormater.Dateformat(appSettings("dateformat").ToString, CDate(tblIndividualEvents.EventDate))
+                Dim stDate As String = DateFormater.Dateformat(appSettings.f("dateformat").ToString, CDate(tblIndividualEvents.EventDate))
 
                 lstEvent.Items(i2).SubItems(2).Text = stDate
 

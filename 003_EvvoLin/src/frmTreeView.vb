@@ -37,7 +37,7 @@ Public Class frmTreeView
 
     Private Function LangConvert(ByVal sTag As String) As String
 
-        Return language.f(lang, langType.app, sTag, False)
+        Return language.d(lang, langType.app, sTag, False)
 
     End Function
 

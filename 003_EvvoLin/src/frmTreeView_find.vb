@@ -15,7 +15,7 @@ Public Class frmTreeView_find
     End Sub
 
     Private Function LangConvert(ByVal sTag As String) As String
-        Return language.f(lang, langType.app, sTag, False)
+        Return language.d(lang, langType.app, sTag, False)
     End Function
 
     Private Sub Button_Ok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Ok.Click

@@ -83,14 +83,14 @@ Public Class frmValidation
             ' The dataset starts empty. Whichever checked rule runs first supplies its table.
             dsValidation = New DataSet
             ' This label prefixes the age shown in the four age-limit rules.
-            stPeriodName = language.GetText(lang, langType.app, "persons_age", False)
+            stPeriodName = language.d(lang, langType.app, "persons_age", False)
 
 
             '#--------date format------------------------------------------------------------------------------#
             If chkDateFormat.Checked = True Then
 
                 ' stEventDate3 is reused here only as the error prefix for this rule.
-                stEventDate3 = language.GetText(lang, langType.app, "error_in", False)
+                stEventDate3 = language.d(lang, langType.app, "error_in", False)
 
                 ' There are three branches: individual events, individual attributes and family
                 ' events. Each keeps only non-empty dates that the database's IsDate rejects.
@@ -164,7 +164,7 @@ Public Class frmValidation
                         ' prefixed with the "error_in" label. Rows with an empty tag keep their
                         ' text unchanged.
                         dtValidation.Rows(i).BeginEdit()
-                        dtValidation.Rows(i).Item("Description") = stEventDate3 & " " & language.GetText(lang, langType.app, dtValidation.Rows(i).Item("Description").ToString.ToLower, False)
+                        dtValidation.Rows(i).Item("Description") = stEventDate3 & " " & language.d(lang, langType.app, dtValidation.Rows(i).Item("Description").ToString.ToLower, False)
                         dtValidation.Rows(i).EndEdit()
 
                     End If
@@ -215,10 +215,10 @@ Public Class frmValidation
 
                     ' The label variables do not follow field order: stEventDate2 holds the death
                     ' label and stEventDate3 the christening label.
-                    stEventDate1 = language.GetText(lang, langType.app, "birt", False).ToUpper
-                    stEventDate3 = language.GetText(lang, langType.app, "chr", False).ToUpper
-                    stEventDate2 = language.GetText(lang, langType.app, "deat", False).ToUpper
-                    stEventDate4 = language.GetText(lang, langType.app, "buri", False).ToUpper
+                    stEventDate1 = language.d(lang, langType.app, "birt", False).ToUpper
+                    stEventDate3 = language.d(lang, langType.app, "chr", False).ToUpper
+                    stEventDate2 = language.d(lang, langType.app, "deat", False).ToUpper
+                    stEventDate4 = language.d(lang, langType.app, "buri", False).ToUpper
 
 
                     For i = 0 To dtValidation.Rows.Count - 1
@@ -283,7 +283,7 @@ Public Class frmValidation
 
                 Try
 
-                    stEventDate1 = language.GetText(lang, langType.app, "divorce_date", False)
+                    stEventDate1 = language.d(lang, langType.app, "divorce_date", False)
                     ' The nested IIf picks the first non-empty value in the order written.
                     ' Description gets the marriage-type date, starting with MARRDATE. EventDate
                     ' gets the ending date, starting with DIVDATE and ending with ENDADDR.
@@ -391,7 +391,7 @@ Public Class frmValidation
             If chkUnconntectedPersons.Checked = True Then
 
 
-                stEventDate1 = language.GetText(lang, langType.app, "the_person", False)
+                stEventDate1 = language.d(lang, langType.app, "the_person", False)
 
                 ' This query has no Del or isDefault filter. Every name row of a person with
                 ' isConnected False is listed.
@@ -425,7 +425,7 @@ Public Class frmValidation
             '#----------------------check on age--------------------------------------------------------------#
             If chkPersonAge.Checked = True Then
 
-                stEventDate1 = language.GetText(lang, langType.app, "very_high", False)
+                stEventDate1 = language.d(lang, langType.app, "very_high", False)
                 ' Val returns a Double that is narrowed to Short. A decimal such as 12.6 becomes
                 ' 13, and a value above 32767 overflows. This line sits outside the inner Try, so
                 ' an overflow ends the whole run in the outer handler.
@@ -841,36 +841,36 @@ Public Class frmValidation
     Private Sub langSettings()
         Try
 
-            lang = appSettings.GetValue("language")
-            glbfamily = appSettings.GetValue("family")
+            lang = appSettings.f("language")
+            glbfamily = appSettings.f("family")
 
-            Me.Text = language.GetText(lang, langType.app, "validation_rules", False)
-            XpCaptionPane1.CaptionText = language.GetText(lang, langType.app, "details", False)
+            Me.Text = language.d(lang, langType.app, "validation_rules", False)
+            XpCaptionPane1.CaptionText = language.d(lang, langType.app, "details", False)
 
             'controls
-            chkDateFormat.Text = language.GetText(lang, langType.app, "date_format_for_person", False)
-            chkEventSequence.Text = language.GetText(lang, langType.app, "proper_sequence", False)
-            chkMarriagesSequence.Text = language.GetText(lang, langType.app, "sequence_of_multiple", False)
-            chkPersonsPictures.Text = language.GetText(lang, langType.app, "existence_of_persons", False)
-            chkFamilysPictures.Text = language.GetText(lang, langType.app, "existence_of_familys", False)
-            chkDivorceDate.Text = language.GetText(lang, langType.app, "divorce_data", False)
-            chkChildrensSequence.Text = language.GetText(lang, langType.app, "sequence_of_childrens", False)
-            chkUnconntectedPersons.Text = language.GetText(lang, langType.app, "unconnected_person", False)
+            chkDateFormat.Text = language.d(lang, langType.app, "date_format_for_person", False)
+            chkEventSequence.Text = language.d(lang, langType.app, "proper_sequence", False)
+            chkMarriagesSequence.Text = language.d(lang, langType.app, "sequence_of_multiple", False)
+            chkPersonsPictures.Text = language.d(lang, langType.app, "existence_of_persons", False)
+            chkFamilysPictures.Text = language.d(lang, langType.app, "existence_of_familys", False)
+            chkDivorceDate.Text = language.d(lang, langType.app, "divorce_data", False)
+            chkChildrensSequence.Text = language.d(lang, langType.app, "sequence_of_childrens", False)
+            chkUnconntectedPersons.Text = language.d(lang, langType.app, "unconnected_person", False)
 
-            chkPersonAge.Text = language.GetText(lang, langType.app, "person_age", False)
-            chkPersonNotMarried.Text = language.GetText(lang, langType.app, "person_not_married_before", False)
-            chkPersonMarried.Text = language.GetText(lang, langType.app, "person_married_before", False)
-            chkPersonNotHaveChildrenB4.Text = language.GetText(lang, langType.app, "person_not_have_children_before", False)
-            chkPersonHaveChildrenB4.Text = language.GetText(lang, langType.app, "person_have_children_before", False)
-            chkPersonNotHaveChildrenAfter.Text = language.GetText(lang, langType.app, "person_not_have_children_after", False)
-            chkPersonHaveChildrenAfter.Text = language.GetText(lang, langType.app, "person_have_children_after", False)
+            chkPersonAge.Text = language.d(lang, langType.app, "person_age", False)
+            chkPersonNotMarried.Text = language.d(lang, langType.app, "person_not_married_before", False)
+            chkPersonMarried.Text = language.d(lang, langType.app, "person_married_before", False)
+            chkPersonNotHaveChildrenB4.Text = language.d(lang, langType.app, "person_not_have_children_before", False)
+            chkPersonHaveChildrenB4.Text = language.d(lang, langType.app, "person_have_children_before", False)
+            chkPersonNotHaveChildrenAfter.Text = language.d(lang, langType.app, "person_not_have_children_after", False)
+            chkPersonHaveChildrenAfter.Text = language.d(lang, langType.app, "person_have_children_after", False)
 
 
-            btnOk.Text = language.GetText(lang, langType.app, "ok", False)
-            btnCancel.Text = language.GetText(lang, langType.app, "close", False)
+            btnOk.Text = language.d(lang, langType.app, "ok", False)
+            btnCancel.Text = language.d(lang, langType.app, "close", False)
 
-            stValidation = language.GetText(lang, langType.err, "validation_entry", False)
-            stUpdated = language.GetText(lang, langType.err, "updated", False)
+            stValidation = language.d(lang, langType.err, "validation_entry", False)
+            stUpdated = language.d(lang, langType.err, "updated", False)
 
         Catch Err As Exception
             ErrorLog.Log(Err)
@@ -1094,7 +1094,7 @@ Public Class frmValidation
     ''' Looks up an application text in the current language.
     ''' </summary>
     Private Function LangConvert(ByVal sTag As String) As String
-        Return language.GetText(lang, langType.app, sTag, False)
+        Return language.d(lang, langType.app, sTag, False)
     End Function
    
 End Class

@@ -33,7 +33,7 @@ Public Class MainMenuTests
         Dim f = BuildMainForm()
         Try
             Dim menu = f.Controls.OfType(Of MenuStrip)().Single()
-            Assert.Equal({"&File", "&Data", "&Tools", "&View", "&Reports", "&Help"}, menu.Items.Cast(Of ToolStripItem)().Select(Function(i) i.Text).ToArray())
+            Assert.Equal("&File &Data &Tools &View &Reports &Help", String.Join(" ", menu.Items.Cast(Of ToolStripItem)().Select(Function(i) i.Text)))
             Dim fileMenu = MenuItem(menu.Items, "&File")
             Assert.False(MenuItem(fileMenu.DropDownItems, "Open DB from other location").Available)
 
@@ -42,7 +42,7 @@ Public Class MainMenuTests
 
             Dim ds As New DataSet
             ds.ReadXml(config)
-            Assert.Equal("families\Smith", ds.Tables(0).Rows(0)("family"))
+            Assert.Equal("families\Smith", CStr(ds.Tables(0).Rows(0)("family")))
         Finally
             f.Dispose()
             Globals.WFConfigPath = oldConfigPath
