@@ -11,7 +11,7 @@ Partial Public Class frmCompare
     Inherits System.Windows.Forms.Form
 
     Private Sub optAllPerson_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optAllPerson.CheckedChanged
-        lstFill(tblIndividualRecords.Individual_Sel(0, "", "", "", True))
+        lstFill(businessDB.tblIndividualRecords.Individual_Sel(0, "", "", "", True))
     End Sub
 
     Private Sub lstFill(ByVal ds As DataSet)
@@ -32,19 +32,19 @@ Partial Public Class frmCompare
     End Sub
 
     Private Sub optAllGivenName_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optAllGivenName.CheckedChanged
-        lstFill(tblIndividualRecords.GetSameGivenName)
+        lstFill(businessDB.tblIndividualRecords.GetSameGivenName)
         lstSearch.Columns(1).SortDirection = SortDirection.Ascending
         lstSearch.Columns(1).Sort()
     End Sub
 
     Private Sub optAllSurname_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optAllSurname.CheckedChanged
-        lstFill(tblIndividualRecords.GetSameSurname)
+        lstFill(businessDB.tblIndividualRecords.GetSameSurname)
         lstSearch.Columns(2).SortDirection = SortDirection.Ascending
         lstSearch.Columns(2).Sort()
     End Sub
 
     Private Sub optAllCompleName_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optAllCompleName.CheckedChanged
-        lstFill(tblIndividualRecords.GetSameCompleName)
+        lstFill(businessDB.tblIndividualRecords.GetSameCompleName)
         lstSearch.Columns(0).SortDirection = SortDirection.Ascending
         lstSearch.Columns(0).Sort()
     End Sub
@@ -55,7 +55,7 @@ Partial Public Class frmCompare
             MsgBox(stEnterDataSearch, MsgBoxStyle.Information)
             Exit Sub
         End If
-        lstFill(tblIndividualRecords.GetSimilarName(txtName1.Text.Trim, txtName2.Text.Trim))
+        lstFill(businessDB.tblIndividualRecords.GetSimilarName(txtName1.Text.Trim, txtName2.Text.Trim))
         lstSearch.Columns(0).SortDirection = SortDirection.Ascending
         lstSearch.Columns(0).Sort()
     End Sub
@@ -96,7 +96,7 @@ Partial Public Class frmCompare
     Private Sub PopulateNames(ByVal ID As Integer, ByVal isDefault As Boolean)
         If ID = 0 Then Exit Sub
         Dim tblIndividualRecords As New businessInfo.tblIndividualRecords
-        tblIndividualRecords = tblPersonalName.sel(ID, True)
+        tblIndividualRecords = businessDB.tblPersonalName.sel(ID, True)
         With Me
             If boSource Then
                 .txtSIndName.Text = "(" & tblIndividualRecords.IndividualRecordID & ") " & tblIndividualRecords.GivenName & " " & tblIndividualRecords.Surname
@@ -160,7 +160,7 @@ Partial Public Class frmCompare
             fields(0) = "Surname"
             fields(1) = "GivenName"
             fields(2) = "Nickname"
-            ds = tblPersonalName.AlternateName_Sel(iIndividualRecordID, False)
+            ds = businessDB.tblPersonalName.AlternateName_Sel(iIndividualRecordID, False)
             ' Only the source side gets checkboxes; the destination lists are for comparison.
             If boSource Then
                 populateGlacialListWithCheckbox(lstSIndNames, fields, "PersonalNameID", ds, True)
@@ -178,7 +178,7 @@ Partial Public Class frmCompare
     Private Sub PopulateEvents()
         Dim ds As New DataSet
         Try
-            ds = tblIndividualEvents.Event_Sel(iIndividualRecordID)
+            ds = businessDB.tblIndividualEvents.Event_Sel(iIndividualRecordID)
 
             Dim fields(5) As String
             fields(0) = "Description"
@@ -241,7 +241,7 @@ Partial Public Class frmCompare
             fields(0) = "Description"
             fields(1) = "EventDetailID"
             fields(2) = "Tag"
-            ds = tblIndividualAttributes.Attribute_Sel(iIndividualRecordID)
+            ds = businessDB.tblIndividualAttributes.Attribute_Sel(iIndividualRecordID)
             If boSource Then
                 populateGlacialListWithCheckbox(lstSIndAttributes, fields, "IndividualAttributeID", ds, True)
                 For intRow As Int16 = 0 To lstSIndAttributes.Items.Count - 1
@@ -269,7 +269,7 @@ Partial Public Class frmCompare
         If iIndividualRecordID = 0 Then Exit Sub
         Dim ds As New DataSet
         Try
-            ds = tblSourceCitation.sel(iIndividualRecordID, OwnerType.IndRec)
+            ds = businessDB.tblSourceCitation.sel(iIndividualRecordID, OwnerType.IndRec)
 
             Dim fields(2) As String
             fields(0) = "Title"
@@ -299,7 +299,7 @@ Partial Public Class frmCompare
         fields(1) = "format"
         fields(2) = "file"
         Dim ds As New DataSet
-        ds = tblMultimediaLinks.Multimedia_Sel(OwnerType.IndRec, iIndividualRecordID)
+        ds = businessDB.tblMultimediaLinks.Multimedia_Sel(OwnerType.IndRec, iIndividualRecordID)
         If boSource Then
             populateGlacialListWithCheckbox(lstSMultimedia, fields, "MultimediaLinkID", ds, True)
         Else
@@ -373,7 +373,7 @@ Partial Public Class frmCompare
                 ' these loops use it, and no new loop over iCnt may run inside one of them.
                 For .iCnt = 0 To .lstSIndNames.Items.Count - 1
                     If .lstSIndNames.Items(.iCnt).SubItems(0).Checked = True Then
-                        tblPersonalName1 = tblPersonalName.sel(.lstSIndNames.Items(.iCnt).Tag)
+                        tblPersonalName1 = businessDB.tblPersonalName.sel(.lstSIndNames.Items(.iCnt).Tag)
 
                         ' The same tblPersonalName2 object is reused for every ticked name; each
                         ' field is overwritten before add.
@@ -389,7 +389,7 @@ Partial Public Class frmCompare
                         End With   'tblPersonalName2
                         ' A new name row is added to the destination and its existing names are
                         ' kept, so merging the same name twice stores it twice.
-                        tblPersonalName.add(tblPersonalName2, False, False)
+                        businessDB.tblPersonalName.add(tblPersonalName2, False, False)
                     End If
                 Next
             End With
@@ -411,7 +411,7 @@ Partial Public Class frmCompare
                         ' there.
                         If Me.lstSIndEvents.Items(Me.iCnt).SubItems(5).Text = "BIRT" Or Me.lstSIndEvents.Items(Me.iCnt).SubItems(5).Text = "CHR" Or Me.lstSIndEvents.Items(Me.iCnt).SubItems(5).Text = "DEAT" Or Me.lstSIndEvents.Items(Me.iCnt).SubItems(5).Text = "BURI" Then
                             IndEventID = GetIndividualEventID(CInt(.txtDIndName.Tag), Me.lstSIndEvents.Items(Me.iCnt).SubItems(5).Text.Trim)
-                            If IndEventID <> 0 Then tblIndividualEvents.delete(IndEventID)
+                            If IndEventID <> 0 Then businessDB.tblIndividualEvents.delete(IndEventID)
                         End If
                         tblIndividualEvents.IndividualRecordID = .txtDIndName.Tag
                         tblIndividualEvents.EventDescription = Me.lstSIndEvents.Items(Me.iCnt).SubItems(5).Text
@@ -420,7 +420,7 @@ Partial Public Class frmCompare
                         ' place in the fields array. The detail row is copied rather than shared
                         ' with the source event.
                         tblIndividualEvents.EventDetailID = InsertEventDetails(CInt(Me.lstSIndEvents.Items(Me.iCnt).SubItems(6).Text))
-                        newIndEventID = tblIndividualEvents.add(tblIndividualEvents)
+                        newIndEventID = businessDB.tblIndividualEvents.add(tblIndividualEvents)
 
                         ' The event is added first because newIndEventID becomes the owner of
                         ' these copies. The item Tag holds the source IndividualEventID, the key
@@ -441,7 +441,7 @@ Partial Public Class frmCompare
         Try
             ' Each of the owner's notes is copied as a new note and then linked to iID. An error
             ' stops the loop and is only logged; notes already copied stay.
-            ds = tblNotes.NoteIDSel(TagOwnerType, iOwnerID)
+            ds = businessDB.tblNotes.NoteIDSel(TagOwnerType, iOwnerID)
             For cnt1 As Int16 = 0 To ds.Tables(0).Rows.Count - 1
                 Dim insertedNoteID As Integer = InsertNotes(CInt(ds.Tables(0).Rows(cnt1).Item("NoteID")))
                 UpdateNotes(iID, insertedNoteID)
@@ -468,7 +468,7 @@ Partial Public Class frmCompare
                         ' and nothing on the destination is deleted first.
                         tblIndividualAttributes.EventDetailID = InsertEventDetails(CInt(.lstSIndAttributes.Items(.iCnt).SubItems(2).Text))
 
-                        tmpNewIndividualAttributeID = tblIndividualAttributes.add(tblIndividualAttributes)
+                        tmpNewIndividualAttributeID = businessDB.tblIndividualAttributes.add(tblIndividualAttributes)
 
                         MergeMultimedia(.lstSIndAttributes.Items(.iCnt).Tag, OwnerType.IndAtt, tmpNewIndividualAttributeID)
                         MergeSourceCitation(.lstSIndAttributes.Items(.iCnt).Tag, OwnerType.IndAtt, tmpNewIndividualAttributeID)
@@ -492,7 +492,7 @@ Partial Public Class frmCompare
                         tblMultimediaLinks.OwnerID = CInt(.txtDIndName.Tag)
                         tblMultimediaLinks.OwnerType = OwnerType.IndRec.ToString
                         tblMultimediaLinks.MultimediaRecordID = InsertMultimediaRecords(CInt(.lstSMultimedia.Items(.iCnt).Tag))
-                        tblMultimediaLinks.add(tblMultimediaLinks)
+                        businessDB.tblMultimediaLinks.add(tblMultimediaLinks)
                     End If
                 Next
             End With
@@ -505,13 +505,13 @@ Partial Public Class frmCompare
         Dim tblMultimediaLinks As New businessInfo.tblMultimediaLinks
         Dim ds As New DataSet
         Try
-            ds = tblMultimediaLinks.MultimediaRecordID_Sel(TagOwnerType, iOwnerID)
+            ds = businessDB.tblMultimediaLinks.MultimediaRecordID_Sel(TagOwnerType, iOwnerID)
             For dscnt As Int16 = 0 To ds.Tables(0).Rows.Count - 1
                 tblMultimediaLinks.OwnerID = iID
                 ' OwnerType is stored as the enum member's name, not its number.
                 tblMultimediaLinks.OwnerType = TagOwnerType.ToString
                 tblMultimediaLinks.MultimediaRecordID = CInt(InsertMultimediaRecords(ds.Tables(0).Rows(dscnt).Item("MultimediaRecordID")))
-                tblMultimediaLinks.add(tblMultimediaLinks)
+                businessDB.tblMultimediaLinks.add(tblMultimediaLinks)
             Next
         Catch ex As Exception
             ErrorLog.Log(ex)
@@ -524,7 +524,7 @@ Partial Public Class frmCompare
         Dim ds As New DataSet
         Dim newSourceCitationID As Int32
         Try
-            ds = tblSourceCitation.SourceCitIDsel(TagOwnerType, iOwnerID)
+            ds = businessDB.tblSourceCitation.SourceCitIDsel(TagOwnerType, iOwnerID)
             For ds2cnt As Int16 = 0 To ds.Tables(0).Rows.Count - 1
                 newSourceCitationID = InsertSourceCitation(CInt(ds.Tables(0).Rows(ds2cnt).Item("SourceCitationID")))
                 UpdateSourceCitation(iID, newSourceCitationID)

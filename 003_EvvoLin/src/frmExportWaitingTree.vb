@@ -136,14 +136,14 @@ Public Class frmExportWaitingTree
 
             wOutput.Write(ExportIndividualTreeAncestor("SELECT * FROM tbl_IndividualRecords WHERE Del=0 AND IndividualRecordID=" & iIndividualRecordID, 0))
 
-            dtsSpouseToFamilyLink = tblSpouseToFamilyLink.GetParent(iIndividualRecordID, True, False)
+            dtsSpouseToFamilyLink = businessDB.tblSpouseToFamilyLink.GetParent(iIndividualRecordID, True, False)
             For iRow = 0 To dtsSpouseToFamilyLink.Tables(0).Rows.Count - 1
                 If Me.boCancel = True Then Return
                 GetAncestorTree(CInt(dtsSpouseToFamilyLink.Tables(0).Rows(iRow).Item("ParentID")), boGetSiblings)
             Next iRow
 
             If boSiblings AndAlso Not dtsSpouseToFamilyLink.Tables(0).Rows.Count - 1 Then
-                dtsChildToFamilyLink = tblChildToFamilyLink.ChildToFamily_Sel(CInt(dtsSpouseToFamilyLink.Tables(0).Rows(0).Item("FamilyRecordID")), iIndividualRecordID, True)
+                dtsChildToFamilyLink = businessDB.tblChildToFamilyLink.ChildToFamily_Sel(CInt(dtsSpouseToFamilyLink.Tables(0).Rows(0).Item("FamilyRecordID")), iIndividualRecordID, True)
                 For iRow2 = 0 To dtsChildToFamilyLink.Tables(0).Rows.Count - 1
                     GetDescTree(CInt(dtsChildToFamilyLink.Tables(0).Rows(iRow2).Item("IndividualRecordID")))
                 Next
@@ -177,7 +177,7 @@ Public Class frmExportWaitingTree
 
             wOutput.Write(ExportIndividualTreeAncestor("SELECT Top 1 * FROM tbl_IndividualRecords WHERE Del=0 AND IndividualRecordID=" & iIndividualRecordID, 0))
 
-            dtsSpouseToFamilyLink = tblSpouseToFamilyLink.GetParent(iIndividualRecordID, True, False)
+            dtsSpouseToFamilyLink = businessDB.tblSpouseToFamilyLink.GetParent(iIndividualRecordID, True, False)
             For iRow = 0 To dtsSpouseToFamilyLink.Tables(0).Rows.Count - 1
                 ' A cancelled branch returns here, and the callers above return at their own
                 ' checks.
@@ -188,7 +188,7 @@ Public Class frmExportWaitingTree
             ' True when at least one parent row exists. Siblings come only from the first row's
             ' family.
             If boSiblings AndAlso Not dtsSpouseToFamilyLink.Tables(0).Rows.Count - 1 Then
-                dtsChildToFamilyLink = tblChildToFamilyLink.ChildToFamily_Sel(CInt(dtsSpouseToFamilyLink.Tables(0).Rows(0).Item("FamilyRecordID")), iIndividualRecordID, True)
+                dtsChildToFamilyLink = businessDB.tblChildToFamilyLink.ChildToFamily_Sel(CInt(dtsSpouseToFamilyLink.Tables(0).Rows(0).Item("FamilyRecordID")), iIndividualRecordID, True)
                 For iRow2 = 0 To dtsChildToFamilyLink.Tables(0).Rows.Count - 1
                     GetDescTree(CInt(dtsChildToFamilyLink.Tables(0).Rows(iRow2).Item("IndividualRecordID")))
                 Next
@@ -222,7 +222,7 @@ Public Class frmExportWaitingTree
 
         Try
             boGetSiblings = boSiblings
-            dtsChildToFamilyLink = tblChildToFamilyLink.FamilyRecordID_Sel(iIndividualRecordID, False)
+            dtsChildToFamilyLink = businessDB.tblChildToFamilyLink.FamilyRecordID_Sel(iIndividualRecordID, False)
             For iRow = 0 To dtsChildToFamilyLink.Tables(0).Rows.Count - 1
                 If Me.boCancel = True Then Return
                 If boSiblings = False Then
@@ -231,13 +231,13 @@ Public Class frmExportWaitingTree
                     wOutput.Write(ExportFamilyTree("SELECT * FROM tbl_FamilyRecords WHERE Del=0 AND FamilyRecordID=" & dtsChildToFamilyLink.Tables(0).Rows(iRow).Item("FamilyRecordID"), 0, 0, 0))
                 End If
 
-                dtsSpouseToFamilyLink = tblPersonalName.Parents_sel(CInt(dtsChildToFamilyLink.Tables(0).Rows(iRow).Item("FamilyRecordID")))
+                dtsSpouseToFamilyLink = businessDB.tblPersonalName.Parents_sel(CInt(dtsChildToFamilyLink.Tables(0).Rows(iRow).Item("FamilyRecordID")))
                 For iRow1 = 0 To dtsSpouseToFamilyLink.Tables(0).Rows.Count - 1
                     GetAncestorFamilyTree(CInt(dtsSpouseToFamilyLink.Tables(0).Rows(iRow1).Item("IndividualRecordID")), boGetSiblings)
                 Next
 
                 If boSiblings Then
-                    dtsChildToFamilyLink2 = tblChildToFamilyLink.ChildToFamily_Sel(CInt(dtsChildToFamilyLink.Tables(0).Rows(iRow).Item("FamilyRecordID")), iIndividualRecordID, True)
+                    dtsChildToFamilyLink2 = businessDB.tblChildToFamilyLink.ChildToFamily_Sel(CInt(dtsChildToFamilyLink.Tables(0).Rows(iRow).Item("FamilyRecordID")), iIndividualRecordID, True)
                     For iRow2 = 0 To dtsChildToFamilyLink2.Tables(0).Rows.Count - 1
                         GetDescFamilyTree(CInt(dtsChildToFamilyLink2.Tables(0).Rows(iRow2).Item("IndividualRecordID")))
                     Next
@@ -274,7 +274,7 @@ Public Class frmExportWaitingTree
         Try
             wOutput.Write(ExportIndividualTree("SELECT * FROM tbl_IndividualRecords WHERE Del=0 And IndividualRecordID=" & iIndividualRecordID, 0))
 
-            dtsChildToFamilyLink = tblChildToFamilyLink.GetChild(iIndividualRecordID, True, False, 0)
+            dtsChildToFamilyLink = businessDB.tblChildToFamilyLink.GetChild(iIndividualRecordID, True, False, 0)
             For iRow = 0 To dtsChildToFamilyLink.Tables(0).Rows.Count - 1
                 If Me.boCancel = True Then Return
                 ' ExportChildToFamilyLinkTree overwrites Me.ctr inside every ExportIndividualTree
@@ -284,7 +284,7 @@ Public Class frmExportWaitingTree
                 ' and it is not.
                 ctr1 = CShort(Me.ctr + 1 + iRow)
                 If boGetSpouse Then
-                    dtsSpouseToFamilyLink = tblSpouseToFamilyLink.SpouseToFamily_Sel(CInt(dtsChildToFamilyLink.Tables(0).Rows(iRow).Item("FamilyRecordID")), iIndividualRecordID)
+                    dtsSpouseToFamilyLink = businessDB.tblSpouseToFamilyLink.SpouseToFamily_Sel(CInt(dtsChildToFamilyLink.Tables(0).Rows(iRow).Item("FamilyRecordID")), iIndividualRecordID)
                     ' Not binds tighter than And, and And is bitwise here. Not (Count - 1) is
                     ' nonzero when a row exists, and the comparison is -1 or 0, so the spouse is
                     ' written only when a row exists and ctr1 is below 3.
@@ -327,7 +327,7 @@ Public Class frmExportWaitingTree
         boGetSpouseFamily = boSpouseFamily
 
         Try
-            dtsSpouseToFamilyLink = tblSpouseToFamilyLink.FamilyRecordID_Sel(iIndividualRecordID)
+            dtsSpouseToFamilyLink = businessDB.tblSpouseToFamilyLink.FamilyRecordID_Sel(iIndividualRecordID)
             For iRow = 0 To dtsSpouseToFamilyLink.Tables(0).Rows.Count - 1
                 If Me.boCancel = True Then Return
                 If boGetSpouse = False Then
@@ -339,13 +339,13 @@ Public Class frmExportWaitingTree
                 ' The other spouse's parent families go out as FAM records only;
                 ' GetSpouseFamilyTree writes no INDI for those parents.
                 If boGetSpouseFamily = True Then
-                    dtsSpouseToFamilyLink2 = tblSpouseToFamilyLink.SpouseToFamily_Sel(CInt(dtsSpouseToFamilyLink.Tables(0).Rows(iRow).Item("FamilyRecordID")), iIndividualRecordID)
+                    dtsSpouseToFamilyLink2 = businessDB.tblSpouseToFamilyLink.SpouseToFamily_Sel(CInt(dtsSpouseToFamilyLink.Tables(0).Rows(iRow).Item("FamilyRecordID")), iIndividualRecordID)
                     If Not dtsSpouseToFamilyLink2.Tables(0).Rows.Count - 1 Then
                         GetSpouseFamilyTree(CInt(dtsSpouseToFamilyLink2.Tables(0).Rows(0).Item("IndividualRecordID")))
                     End If
                 End If
 
-                dtsChildToFamilyLink = tblChildToFamilyLink.ChildToFamily_Sel(CInt(dtsSpouseToFamilyLink.Tables(0).Rows(iRow).Item("FamilyRecordID")))
+                dtsChildToFamilyLink = businessDB.tblChildToFamilyLink.ChildToFamily_Sel(CInt(dtsSpouseToFamilyLink.Tables(0).Rows(iRow).Item("FamilyRecordID")))
                 For iRow1 = 0 To dtsChildToFamilyLink.Tables(0).Rows.Count - 1
                     GetDescFamilyTree(CInt(dtsChildToFamilyLink.Tables(0).Rows(iRow1).Item("IndividualRecordID")), boGetSpouse, boGetSpouseFamily)
                 Next
@@ -367,7 +367,7 @@ Public Class frmExportWaitingTree
         Dim iIndex As Integer
 
         Try
-            dtsSpouseToFamilyLink = tblSpouseToFamilyLink.GetParent(CStr(iIndividualRecordID), True, False)
+            dtsSpouseToFamilyLink = businessDB.tblSpouseToFamilyLink.GetParent(CStr(iIndividualRecordID), True, False)
 
             For iIndex = 0 To dtsSpouseToFamilyLink.Tables(0).Rows.Count - 1
                 wOutput.Write(ExportIndividualTree("SELECT * FROM tbl_IndividualRecords WHERE Del=0 AND IndividualRecordID=" & dtsSpouseToFamilyLink.Tables(0).Rows(iIndex).Item("ParentID"), 0))
@@ -390,7 +390,7 @@ Public Class frmExportWaitingTree
         Dim iIndex As Integer
 
         Try
-            dtsChildToFamilyLink = tblChildToFamilyLink.FamilyRecordID_Sel(iIndividualRecordID, False)
+            dtsChildToFamilyLink = businessDB.tblChildToFamilyLink.FamilyRecordID_Sel(iIndividualRecordID, False)
             For iIndex = 0 To dtsChildToFamilyLink.Tables(0).Rows.Count - 1
                 wOutput.Write(ExportFamilyTree("SELECT * FROM tbl_FamilyRecords WHERE Del=0 AND FamilyRecordID=" & dtsChildToFamilyLink.Tables(0).Rows(iIndex).Item("FamilyRecordID"), 0, 0, 0))
             Next
@@ -415,14 +415,14 @@ Public Class frmExportWaitingTree
         Try
             wOutput.Write(ExportIndividualTree("SELECT * FROM tbl_IndividualRecords WHERE Del=0 AND IndividualRecordID=" & iIndividualRecordID, 0))
 
-            dtsSpouseToFamilyLink = tblSpouseToFamilyLink.FamilyRecordID_Sel(iIndividualRecordID)
+            dtsSpouseToFamilyLink = businessDB.tblSpouseToFamilyLink.FamilyRecordID_Sel(iIndividualRecordID)
             For iRow = 0 To dtsSpouseToFamilyLink.Tables(0).Rows.Count - 1
                 If Me.boCancel = True Then Return
-                dtsSpouseToFamilyLink2 = tblSpouseToFamilyLink.SpouseToFamily_Sel(CInt(dtsSpouseToFamilyLink.Tables(0).Rows(iRow).Item("FamilyRecordID")), iIndividualRecordID)
+                dtsSpouseToFamilyLink2 = businessDB.tblSpouseToFamilyLink.SpouseToFamily_Sel(CInt(dtsSpouseToFamilyLink.Tables(0).Rows(iRow).Item("FamilyRecordID")), iIndividualRecordID)
                 If Not dtsSpouseToFamilyLink2.Tables(0).Rows.Count - 1 Then
                     wOutput.Write(ExportIndividualTree("SELECT * FROM tbl_IndividualRecords WHERE Del=0 AND IndividualRecordID=" & dtsSpouseToFamilyLink2.Tables(0).Rows(0).Item("IndividualRecordID"), 0))
                 End If
-                dtsChildToFamilyLink = tblChildToFamilyLink.ChildToFamily_Sel(CInt(dtsSpouseToFamilyLink.Tables(0).Rows(iRow).Item("FamilyRecordID")))
+                dtsChildToFamilyLink = businessDB.tblChildToFamilyLink.ChildToFamily_Sel(CInt(dtsSpouseToFamilyLink.Tables(0).Rows(iRow).Item("FamilyRecordID")))
                 For iRow1 = 0 To dtsChildToFamilyLink.Tables(0).Rows.Count - 1
                     wOutput.Write(ExportIndividualTree("SELECT * FROM tbl_IndividualRecords WHERE Del=0 AND IndividualRecordID=" & dtsChildToFamilyLink.Tables(0).Rows(iRow1).Item("IndividualRecordID"), 0))
                 Next
@@ -1135,7 +1135,7 @@ Public Class frmExportWaitingTree
         Dim iRow As Integer
 
         Try
-            dtsTable = tblNotes.NotesSel(NoteOwnerType, NoteOwnerID, True)
+            dtsTable = businessDB.tblNotes.NotesSel(NoteOwnerType, NoteOwnerID, True)
             lblField.Text = "Notes"
             iRow = 0
 
@@ -1319,7 +1319,7 @@ Public Class frmExportWaitingTree
     ''' A link with an empty File is skipped entirely.
     ''' </summary>
     Private Function ExportMultiMediaLinkTree(ByVal MultiMediaLinkOwnerType As OwnerType, ByVal MultiMediaLinkOwnerID As Integer, ByVal stLevel As String) As String
-        Dim MultimediaRecord As New tblMultimediaRecords
+        Dim MultimediaRecord As New businessInfo.tblMultimediaRecords
         Dim strBuilder As New StringBuilder
         Dim dtsTable As New DataSet
         Dim iRow As Short
@@ -1332,7 +1332,7 @@ Public Class frmExportWaitingTree
             For iRow = 0 To dtsTable.Tables(0).Rows.Count - 1
                 System.Windows.Forms.Application.DoEvents()
 
-                MultimediaRecord = tblMultimediaLinks.sel(CInt(dtsTable.Tables(0).Rows(iRow)("MultimediaLinkID")))
+                MultimediaRecord = businessDB.tblMultimediaLinks.sel(CInt(dtsTable.Tables(0).Rows(iRow)("MultimediaLinkID")))
                 If MultimediaRecord.File <> "" Then
                     strBuilder.Append(TaggingTree(stLevel, Tags.OBJE.ToString, "", True))
                     If MultimediaRecord.Format <> "" Then
@@ -1437,7 +1437,7 @@ Public Class frmExportWaitingTree
 
             strCharacter = "ANSEL"
 
-            tblHeader.updateFilename(Me.stFile, strCharacter)
+            businessDB.tblHeader.updateFilename(Me.stFile, strCharacter)
             ' Lines are joined by a leading CRLF rather than ended by one. HEAD goes out first
             ' without it, and every later line or record starts with CRLF.
             Me.wOutput.Write(ExportHeaderTree("SELECT * FROM tbl_Header"))

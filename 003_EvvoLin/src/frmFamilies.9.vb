@@ -35,10 +35,10 @@ Partial Public Class frmFamilies
                     MsgBoxStyle.Critical + MsgBoxStyle.YesNo, "Disconnect person") _
                     = MsgBoxResult.Yes Then
 
-                    dsSharedFamily = tblSpouseToFamilyLink.FamilyRecordID_Sel(iPartnerID)
+                    dsSharedFamily = businessDB.tblSpouseToFamilyLink.FamilyRecordID_Sel(iPartnerID)
 
                     For i = 0 To dsSharedFamily.Tables(0).Rows.Count - 1
-                        iSharedFamilyRecNo = tblSpouseToFamilyLink.sel( _
+                        iSharedFamilyRecNo = businessDB.tblSpouseToFamilyLink.sel( _
                             CInt(txtIndividual.Tag), _
                             CInt(dsSharedFamily.Tables(0).Rows(i)("FamilyRecordID")))
 
@@ -51,7 +51,7 @@ Partial Public Class frmFamilies
                         End If
                     Next
 
-                    tblSpouseToFamilyLink.disconnect(iPartnerID, iFamilyRecNo)
+                    businessDB.tblSpouseToFamilyLink.disconnect(iPartnerID, iFamilyRecNo)
                     If stDescription <> "" Then
                         businessDB.tblFamilyRecords.UpdateFamily(iFamilyRecNo, Nothing, stDescription)
                     End If
@@ -59,8 +59,8 @@ Partial Public Class frmFamilies
                     ' FindChild giving 0 means the family has no children left. The individual's
                     ' own link is removed before the record is deleted, so no link points at a
                     ' deleted family.
-                    If tblChildToFamilyLink.FindChild(iFamilyRecNo) = Nothing Then
-                        tblSpouseToFamilyLink.disconnect(txtIndividual.Tag, iFamilyRecNo)
+                    If businessDB.tblChildToFamilyLink.FindChild(iFamilyRecNo) = Nothing Then
+                        businessDB.tblSpouseToFamilyLink.disconnect(txtIndividual.Tag, iFamilyRecNo)
                         businessDB.tblFamilyRecords.delete(iFamilyRecNo)
                     End If
 
@@ -104,26 +104,26 @@ Partial Public Class frmFamilies
                     = MsgBoxResult.Yes Then
 
                     '            Find the FamilyRecNo of the disconnecting Child
-                    dswork = tblChildToFamilyLink.FamilyRecordID_Sel(iChildID, True)
+                    dswork = businessDB.tblChildToFamilyLink.FamilyRecordID_Sel(iChildID, True)
                     ' Not on an Integer is bitwise, so Not (Count - 1) is zero only when Count is
                     ' 0. With 0 rows it gives Not -1 = 0 and row 0 is skipped. With 1 row it gives
                     ' Not 0 = -1, and with 3 rows Not 2 = -3, so row 0 is read.
                     If Not dswork.Tables(0).Rows.Count - 1 Then _
                        iFamilyRecNo = dswork.Tables(0).Rows(0)("FamilyRecordID")
                     dswork.Dispose()
-                    tblChildToFamilyLink.disconnect(iChildID)
+                    businessDB.tblChildToFamilyLink.disconnect(iChildID)
 
                     '           Find children count
-                    iChildrenCount = tblChildToFamilyLink.ChildCount(iFamilyRecNo)
+                    iChildrenCount = businessDB.tblChildToFamilyLink.ChildCount(iFamilyRecNo)
                     ' A child count of 0 means the family is empty of children. The record is only
                     ' removed when a single spouse remains; with two spouses the couple's family
                     ' stays.
                     If iChildrenCount = Nothing Then
-                        dswork = tblSpouseToFamilyLink.SpouseToFamily_Sel(iFamilyRecNo)
+                        dswork = businessDB.tblSpouseToFamilyLink.SpouseToFamily_Sel(iFamilyRecNo)
                         If dswork.Tables(0).Rows.Count = 1 Then
                             ' The last spouse link goes before the family record, so nothing
                             ' refers to the deleted record.
-                            tblSpouseToFamilyLink.disconnect(dswork.Tables(0).Rows(0)("IndividualRecordID"), iFamilyRecNo)
+                            businessDB.tblSpouseToFamilyLink.disconnect(dswork.Tables(0).Rows(0)("IndividualRecordID"), iFamilyRecNo)
                             businessDB.tblFamilyRecords.delete(iFamilyRecNo)
                         End If
                         dswork.Dispose()
@@ -164,24 +164,24 @@ Partial Public Class frmFamilies
                 'If iGrandParent is NOT null than it's going down the level to disconnect the Parents
                 If iGrandParent <> Nothing Then
                     'Find his Family Rec No,
-                    dswork = tblChildToFamilyLink.FamilyRecordID_Sel(txtPerson.Tag, True)
+                    dswork = businessDB.tblChildToFamilyLink.FamilyRecordID_Sel(txtPerson.Tag, True)
                     ' Bitwise Not test as above: the family number is taken from row 0 only when
                     ' at least one row came back.
                     If Not dswork.Tables(0).Rows.Count - 1 Then _
                         iFamilyRecNo = dswork.Tables(0).Rows(0)("FamilyRecordID")
 
                     '           Delete and Disconnect Family Record
-                    tblSpouseToFamilyLink.disconnect(iGrandParent, iFamilyRecNo)
+                    businessDB.tblSpouseToFamilyLink.disconnect(iGrandParent, iFamilyRecNo)
                     businessDB.tblFamilyRecords.delete(iFamilyRecNo)
                 End If
 
                 ' For a couple, the family shared with the person in txtFamily is found by the
                 ' same first-match search used in btnDisPartner_Click.
                 If boSingleParent = False Then
-                    dswork = tblSpouseToFamilyLink.FamilyRecordID_Sel(txtPerson.Tag)
+                    dswork = businessDB.tblSpouseToFamilyLink.FamilyRecordID_Sel(txtPerson.Tag)
 
                     For i = 0 To dswork.Tables(0).Rows.Count - 1
-                        iSharedFamilyRecNo = tblSpouseToFamilyLink.sel( _
+                        iSharedFamilyRecNo = businessDB.tblSpouseToFamilyLink.sel( _
                             CInt(txtFamily.Tag), _
                             CInt(dswork.Tables(0).Rows(i)("FamilyRecordID")))
 
@@ -192,21 +192,21 @@ Partial Public Class frmFamilies
                         End If
                     Next
                 Else
-                    dswork = tblChildToFamilyLink.FamilyRecordID_Sel(txtFamily.Tag, True)
+                    dswork = businessDB.tblChildToFamilyLink.FamilyRecordID_Sel(txtFamily.Tag, True)
                     ' Bitwise Not test as above: row 0 is read only when the query returned rows.
                     If Not dswork.Tables(0).Rows.Count - 1 Then _
                         iFamilyRecNo = dswork.Tables(0).Rows(0)("FamilyRecordID")
 
                     ' In a single-parent family the child links are cleared before the family
                     ' record is deleted.
-                    tblChildToFamilyLink.SingleParentDisconnect(iFamilyRecNo)
+                    businessDB.tblChildToFamilyLink.SingleParentDisconnect(iFamilyRecNo)
                     businessDB.tblFamilyRecords.delete(iFamilyRecNo)
                 End If
 
 
                 '          Disconnect person and family records
-                tblChildToFamilyLink.disconnect(txtPerson.Tag)
-                tblSpouseToFamilyLink.disconnect(txtPerson.Tag, iFamilyRecNo)
+                businessDB.tblChildToFamilyLink.disconnect(txtPerson.Tag)
+                businessDB.tblSpouseToFamilyLink.disconnect(txtPerson.Tag, iFamilyRecNo)
 
                 ' This runs after the links are removed, so the connection flags reflect the new
                 ' state.
@@ -219,7 +219,7 @@ Partial Public Class frmFamilies
 
                 '       Reset Single Parent Rec to Mother/Father if it's not already Mother/Father
                 If boSingleParent Then
-                    dswork = tblChildToFamilyLink.FamilyRecordID_Sel(txtFamily.Tag, False)
+                    dswork = businessDB.tblChildToFamilyLink.FamilyRecordID_Sel(txtFamily.Tag, False)
                     ' Bitwise Not test as above: iFamilyRecNo keeps its earlier value when no row
                     ' is returned.
                     If Not dswork.Tables(0).Rows.Count - 1 Then _
@@ -257,10 +257,10 @@ Partial Public Class frmFamilies
         stHeaderArr(3) = "SpouseFamRecID"
 
         Try
-            dsPartner = tblSpouseToFamilyLink.GetSpouse(IndividualRecordID, True)
+            dsPartner = businessDB.tblSpouseToFamilyLink.GetSpouse(IndividualRecordID, True)
             BusinessRules.populateGlacialList(Me.lstPartner, stHeaderArr, "SpouseID", dsPartner, True, False)
 
-            dsFamilyID = tblSpouseToFamilyLink.FamilyRecordID_Sel(IndividualRecordID)
+            dsFamilyID = businessDB.tblSpouseToFamilyLink.FamilyRecordID_Sel(IndividualRecordID)
 
             i = 0
             For Each dr As DataRow In dsFamilyID.Tables(0).Rows
@@ -268,7 +268,7 @@ Partial Public Class frmFamilies
                 ' checked. The counter i follows the For Each position.
                 If IsDBNull(dsFamilyID.Tables(0).Rows(i)("FamilyRecordID")) Then Exit For
 
-                If tblSpouseToFamilyLink.isSingleParentRec(dsFamilyID.Tables(0).Rows(i)("FamilyRecordID")) Then
+                If businessDB.tblSpouseToFamilyLink.isSingleParentRec(dsFamilyID.Tables(0).Rows(i)("FamilyRecordID")) Then
                     item = New GlacialComponents.Controls.GLItem
                     Subitem4 = New GlacialComponents.Controls.GLSubItem
                     Subitem2 = New GlacialComponents.Controls.GLSubItem
@@ -315,7 +315,7 @@ Partial Public Class frmFamilies
         stHeaderArr(3) = "ChildLineNo"
         stHeaderArr(4) = "FamilyRecordID"
 
-        dsChild = tblChildToFamilyLink.GetChild(IndividualRecordID, True, False, 0)
+        dsChild = businessDB.tblChildToFamilyLink.GetChild(IndividualRecordID, True, False, 0)
 
         ' A typed DateTime column makes the later sort chronological instead of by text.
         dsChild.Tables(0).Columns.Add("BirthDate", GetType(System.DateTime))
@@ -394,7 +394,7 @@ Partial Public Class frmFamilies
                      ByVal btnAdd As System.Windows.Forms.Button, ByVal btnEdit As System.Windows.Forms.Button, _
                      ByVal btnDis As System.Windows.Forms.Button)
 
-        txtBox.Text = tblPersonalName.selName(iIndividualRecordID)
+        txtBox.Text = businessDB.tblPersonalName.selName(iIndividualRecordID)
         txtBox.Tag = iIndividualRecordID
 
         dtAdd(iIndividualRecordID)
@@ -416,9 +416,9 @@ Partial Public Class frmFamilies
         For i = 0 To dtInFamily.Rows.Count - 1
             ' connected returning Nothing (0) in both link tables means the person is in no
             ' family. This only ever clears the flag; it never sets it back to True.
-            If tblSpouseToFamilyLink.connected((dtInFamily.Rows(i)("IndividualRecordID"))) = Nothing AndAlso _
-            tblChildToFamilyLink.connected(dtInFamily.Rows(i)("IndividualRecordID")) = Nothing Then
-                tblIndividualRecords.updateConnection(dtInFamily.Rows(i)("IndividualRecordID"), False)
+            If businessDB.tblSpouseToFamilyLink.connected((dtInFamily.Rows(i)("IndividualRecordID"))) = Nothing AndAlso _
+            businessDB.tblChildToFamilyLink.connected(dtInFamily.Rows(i)("IndividualRecordID")) = Nothing Then
+                businessDB.tblIndividualRecords.updateConnection(dtInFamily.Rows(i)("IndividualRecordID"), False)
             End If
         Next i
 
@@ -462,7 +462,7 @@ Partial Public Class frmFamilies
         Dim dsPartner As New DataSet
 
         Try
-            dsPartner = tblSpouseToFamilyLink.GetSpouse(iIndividualRecordID, True)
+            dsPartner = businessDB.tblSpouseToFamilyLink.GetSpouse(iIndividualRecordID, True)
             ' Same bitwise test: True when there is at least one partner row. With no rows the
             ' function falls through and returns the default False.
             If Not dsPartner.Tables(0).Rows.Count - 1 Then Return True
@@ -480,7 +480,7 @@ Partial Public Class frmFamilies
         Dim dsPartner As New DataSet, i As Integer
 
         Try
-            dsPartner = tblSpouseToFamilyLink.GetSpouse(iIndividualRecordID, True)
+            dsPartner = businessDB.tblSpouseToFamilyLink.GetSpouse(iIndividualRecordID, True)
 
             For i = 0 To dsPartner.Tables(0).Rows.Count - 1
                 If iSpouseID = dsPartner.Tables(0).Rows(i)("SpouseID") Then

@@ -19,7 +19,7 @@ Partial Public Class frmFamilyInfo
                 If lstIndEvents.Items(liEvents).SubItems(4).Text.ToUpper <> "EVEN" Then
                     lstIndEvents.Items(liEvents).SubItems(0).Text = d(lang, langType.app, LCase(lstIndEvents.Items(liEvents).SubItems(4).Text))
                 End If
-                lstIndEvents.Items(liEvents).SubItems(1).Text = getCurrentSystemDate(lstIndEvents.Items(liEvents).SubItems(1).Text)
+                lstIndEvents.Items(liEvents).SubItems(1).Text = DateFormater.getCurrentSystemDate(lstIndEvents.Items(liEvents).SubItems(1).Text)
             Next
         Catch ex As Exception
             log(ex)
@@ -70,7 +70,7 @@ Partial Public Class frmFamilyInfo
                 _Description = r.Item("Description".Trim)
                 cboEvent.Tag = r("EventID")
 
-                txtDate.Text = getCurrentSystemDate(r.Item("EventDate"))
+                txtDate.Text = DateFormater.getCurrentSystemDate(r.Item("EventDate"))
                 ' Tag records the date format the text was written in, so later parsing can use
                 ' the same format.
                 txtDate.Tag = appSettings.f("dateformat")

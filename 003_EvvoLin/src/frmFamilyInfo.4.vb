@@ -87,11 +87,11 @@ Partial Public Class frmFamilyInfo
         ' Text that IsDate accepts is rewritten in _DateFormat. Text it rejects is left as typed
         ' for the Leave check to flag.
         If IsDate(Me.txtDate1.Text.Trim) = True Then
-            txtDate1.Text = Dateformat(_DateFormat, txtDate1.Text.Trim)
+            txtDate1.Text = DateFormater.Dateformat(_DateFormat, txtDate1.Text.Trim)
         End If
 
         If IsDate(txtDate2.Text.Trim) = True Then
-            txtDate2.Text = Dateformat(_DateFormat, txtDate2.Text.Trim)
+            txtDate2.Text = DateFormater.Dateformat(_DateFormat, txtDate2.Text.Trim)
         End If
 
         cboMarriage1.BackColor = Color.White

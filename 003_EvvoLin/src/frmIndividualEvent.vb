@@ -440,24 +440,24 @@ Public Class frmIndividualEvent
                     End If
                 End If
             End If
-        ElseIf isApproxDateValid(txtDate.Text.Trim) Then
+        ElseIf DateFormater.isApproxDateValid(txtDate.Text.Trim) Then
             ' For approximate dates, the first applicable check returns its result directly, and
             ' later checks are skipped.
             If _EventTag = "BURI" And _
                 (frmIndividualRec._DeathDate <> "") Then
-                If isApproxDateValid(frmIndividualRec._DeathDate) Then
+                If DateFormater.isApproxDateValid(frmIndividualRec._DeathDate) Then
                     Return checkSameDate(frmIndividualRec._DeathDate, txtDate.Text.Trim, ">")
                 End If
             End If
             If (_EventTag = "BIRT" Or _EventTag = "CHR") And (frmIndividualRec._DeathDate <> "") Then
-                If isApproxDateValid(frmIndividualRec._DeathDate) And _
-                    isApproxDateValid(txtDate.Text.Trim) Then
+                If DateFormater.isApproxDateValid(frmIndividualRec._DeathDate) And _
+                    DateFormater.isApproxDateValid(txtDate.Text.Trim) Then
                     Return checkSameDate(frmIndividualRec._DeathDate, txtDate.Text.Trim)
                 End If
             End If
 
             If (_EventTag = "BIRT" Or _EventTag = "CHR") And (frmIndividualRec._BurialDate <> "") Then
-                If isApproxDateValid(DateFormater.DateformatReverse(_DateFormat, CStr(txtDate.Text.Trim))) Then
+                If DateFormater.isApproxDateValid(DateFormater.DateformatReverse(_DateFormat, CStr(txtDate.Text.Trim))) Then
                     Return checkSameDate(frmIndividualRec._BurialDate, txtDate.Text.Trim)
                 End If
             End If
@@ -496,8 +496,8 @@ Public Class frmIndividualEvent
         ' date, or is purely numeric, such as a year.
         If txtDate.Text.Trim <> "" Then
             If Not (cboEvent.SelectedItem Is Nothing) Or _EventID > 0 Then
-                If isApproxDateValid(txtDate.Text) Then Return (True)
-                Dim sdDate As String = parsedate(_DateFormat, txtDate.Text)
+                If DateFormater.isApproxDateValid(txtDate.Text) Then Return (True)
+                Dim sdDate As String = DateFormater.parsedate(_DateFormat, txtDate.Text)
                 If IsDate(sdDate) Then
                     Return (True)
                 ElseIf IsNumeric(txtDate.Text) Then

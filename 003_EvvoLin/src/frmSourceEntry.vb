@@ -183,7 +183,7 @@ Public Class frmSourceEntry
                 ' Kept so UpdateRecord can fall back to it when the combo has no selected item.
                 ._DataEventPlace = r.DataEventPlace
                 .cboAddress.SelectedText = DirectCast(r.DataEventPlace, String)
-                .txtDataEventDate.Text = getCurrentSystemDate(r.DataEventDate)
+                .txtDataEventDate.Text = DateFormater.getCurrentSystemDate(r.DataEventDate)
                 .txtAgency.Text = r.DataAgency
                 .txtSourceOriginator.Text = r.SourceOriginator
                 .txtTitle.Text = r.Title

@@ -60,10 +60,10 @@ Public Class Combination_Descendant_BookForm
     End Sub
 
     Private Shared Sub tableConstructor()
-        dtSpouse = tblFamilyRecords.Familysel(1).Tables(0)
-        dtChild = tblChildToFamilyLink.ChildToFamilyLink_Sel.Tables(0)
-        dtPersonalDetails = tblIndividualRecords.GetPersonalDetails(0).Tables(0)
-        dtMarriageDetails = tblFamilyRecords.MarriageDetails.Tables(0)
+        dtSpouse = businessDB.tblFamilyRecords.Familysel(1).Tables(0)
+        dtChild = businessDB.tblChildToFamilyLink.ChildToFamilyLink_Sel.Tables(0)
+        dtPersonalDetails = businessDB.tblIndividualRecords.GetPersonalDetails(0).Tables(0)
+        dtMarriageDetails = businessDB.tblFamilyRecords.MarriageDetails.Tables(0)
         individualRecordTableConstructor()
         columnRowLevelTableConstructor()
 
