@@ -80,7 +80,7 @@ Public Class Backup_dll
     ''' </summary>
     Public Shared Sub CreateZipFile(ByVal strsource As String, ByVal strdestination As String)
         Dim strFiles() As String = System.IO.Directory.GetFiles(strsource)
-        Dim objCrc32 As New ICSharpCode.SharpZipLib.Checksums.Crc32
+        Dim objCrc32 As New ICSharpCode.SharpZipLib.Checksum.Crc32
         Dim strFile As String
         Dim objZipStream As New ZipOutputStream(System.IO.File.Create(strdestination & ".zip"))
         Dim bytbuffer As Byte()

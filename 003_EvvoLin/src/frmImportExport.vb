@@ -348,7 +348,7 @@ Public Class frmImportExport
             x.frmImportExport = Me
             x.ShowDialog()
             If boPrevFamily = True Then
-                ChangeFamilyDefault(stPrevFamily)
+                ChangeFamilyDefault(New IO.DirectoryInfo(stPrevFamily).Name)
             End If
         Catch ex As Exception
             ErrorLog.Log(ex)

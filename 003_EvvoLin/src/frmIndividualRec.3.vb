@@ -202,7 +202,7 @@ Partial Public Class frmIndividualRec
 
 #Region "Show usercontrols"
 
-    Public Sub showMultimedia(ByVal MultimediaLinkID As Integer, OwnerType As OwnerType, ByVal IndividualRecordID As Integer, ByVal IndividualAttributeID As Integer, ByVal IndividualEventID As Integer, ByVal SourceCitationID As Integer, ByVal SourceRecordID As Integer, ByVal isEditable As Boolean, ByVal isEditableParentWindow As Boolean)
+    Public Sub showMultimedia(Optional ByVal MultimediaLinkID As Integer = 0, Optional OwnerType As OwnerType = OwnerType.None, Optional ByVal IndividualRecordID As Integer = 0, Optional ByVal IndividualAttributeID As Integer = 0, Optional ByVal IndividualEventID As Integer = 0, Optional ByVal SourceCitationID As Integer = 0, Optional ByVal SourceRecordID As Integer = 0, Optional ByVal isEditable As Boolean = False, Optional ByVal isEditableParentWindow As Boolean = True)
 
         Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
 
@@ -289,7 +289,7 @@ Partial Public Class frmIndividualRec
 
     End Sub
 
-    Public Sub showSourceCitation(ByVal OwnerID As Integer, ByVal OwnerType As EvvoLin.OwnerType, ByVal SourceCitationID As Integer, ByVal SourceRecordID As Integer, ByVal isEditable As Boolean, ByVal isEditableParentWindow As Boolean)
+    Public Sub showSourceCitation(ByVal OwnerID As Integer, ByVal OwnerType As EvvoLin.OwnerType, Optional ByVal SourceCitationID As Integer = 0, Optional ByVal SourceRecordID As Integer = 0, Optional ByVal isEditable As Boolean = False, Optional ByVal isEditableParentWindow As Boolean = True)
         Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
 
         hidePanel()
@@ -328,7 +328,7 @@ Partial Public Class frmIndividualRec
 
     End Sub
 
-    Private Sub showNames(ByVal isEditable As Boolean)
+    Private Sub showNames(Optional ByVal isEditable As Boolean = False)
 
         hidePanel()
 

@@ -73,7 +73,7 @@ Partial Public Class frmIndividualRec
   Public Shared _OwnerID As Integer = 0
   Public Shared _OwnerType As OwnerType = OwnerType.None
 
-  Public _Source As Source
+  Public _Source As SourceOwner
   Public _SourceOwner As SourceOwner
   Public _MultimediaOwner As MultimediaOwner
 

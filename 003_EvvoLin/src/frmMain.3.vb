@@ -262,9 +262,9 @@ Partial Public Class frmMain : Inherits System.Windows.Forms.Form
     End Sub
 
     ''' <summary>
-    ''' Three menu entries share this handler.
+    ''' Three menu entries share this handler (Tools>Design through mnuTreeDesign_Activate).
     ''' </summary>
-    Private Sub mnuFamilyTree_Activate(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuFamilyTree2.Click, mnuFamilyTree3.Click, rbfamilytree.Click
+    Private Sub mnuFamilyTree_Activate(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuFamilyTree3.Click, rbfamilytree.Click
         If Not frmFamilyTree Is Nothing Then
             Exit Sub
         End If
@@ -346,7 +346,7 @@ Partial Public Class frmMain : Inherits System.Windows.Forms.Form
         End Try
     End Sub
 
-    Private Sub mnuWebPages_Activate(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuWebPages2.Click, mnuWebPages3.Click
+    Private Sub mnuWebPages_Activate(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuWebPages3.Click
         btnWebPages_Activate(sender, e)
     End Sub
 

@@ -15,7 +15,7 @@ Public Class frmNotesEditor
     Private _isSharedNotes As Boolean = False
 
     Public Sub New(ByVal OwnerType As OwnerType, _
-                   ByVal _rtfNote As Object, _
+                   Optional ByVal _rtfNote As Object = "", _
                    Optional ByVal isSharedNotes As Boolean = False, _
                    Optional ByVal OwnerID As Integer = 0, _
                    Optional ByVal NotesCategory As NotesCategory = NotesCategory.public_notes, _

@@ -358,7 +358,7 @@ Partial Public Class frmReports
     ''' One handler serves all these radio buttons. CheckedChanged also fires for the button losing
     ''' the check, so this body runs twice on a switch and rebuilds the panels each time.
     ''' </summary>
-    Private Sub rdbIndex_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbIndex.CheckedChanged, rdbPersonal.CheckedChanged, rdbWorksheet.CheckedChanged, rdbWorksheetBlank.CheckedChanged, rdbMissing.CheckedChanged, rdbDescendant.CheckedChanged, rdbFamily.CheckedChanged, rdbRefMosaic.CheckedChanged, rdbPlace.CheckedChanged, rdbOverview.CheckedChanged, rdbFix.CheckedChanged, rdbShared.CheckedChanged
+    Private Sub rdbIndex_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbIndex.CheckedChanged, rdbList.CheckedChanged, rdbPersonal.CheckedChanged, rdbWorksheet.CheckedChanged, rdbWorksheetBlank.CheckedChanged, rdbMissing.CheckedChanged, rdbDescendant.CheckedChanged, rdbFamily.CheckedChanged, rdbRefMosaic.CheckedChanged, rdbPlace.CheckedChanged, rdbOverview.CheckedChanged, rdbFix.CheckedChanged, rdbShared.CheckedChanged
 
 
         Try

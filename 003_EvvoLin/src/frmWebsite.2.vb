@@ -13,7 +13,7 @@ Partial Public Class frmWebsite
     ''' <summary>
     ''' Every table loaded by fillDataset accumulates in this one DataSet.
     ''' </summary>
-    Dim dsAll As New DataSet
+    Friend dsAll As New DataSet
 
     Dim frmdialog As New frmWebsiteDialog
 

@@ -51,7 +51,7 @@ Namespace businessInfo
         Public getAge As String
     End Class
     ''' <summary>
-    ''' Holds parent IDs and the birth and death text that getFamilyTreeTable prints. birtDate and
+    ''' Holds parent IDs and the birth and death text that GetFullInfo prints. birtDate and
     ''' deatDate start empty, which the box treats as unknown.
     ''' </summary>
     Public Class Parent
@@ -69,7 +69,7 @@ Namespace businessInfo
         ''' tblPersonalName through tblIndividualRecords, and getGenderClass becomes the table's CSS
         ''' class.
         ''' </summary>
-        Public ReadOnly Property getFamilyTreeTable(ByVal intWithLink As Boolean, ByVal chkBirth As Boolean, ByVal chkDeath As Boolean, ByVal BirthSymbol As String, ByVal DeathSymbol As String, Optional ByVal showDetails As Boolean = False) As String
+        Public ReadOnly Property GetFullInfo(ByVal intWithLink As Boolean, ByVal chkBirth As Boolean, ByVal chkDeath As Boolean, ByVal BirthSymbol As String, ByVal DeathSymbol As String, Optional ByVal showDetails As Boolean = False) As String
             Get
                 Dim getTable As String
                 getTable = "<TABLE width=100% border cellpadding=""5"" cellspacing=""0"" class=""" & getGenderClass & """>" & _
@@ -120,7 +120,7 @@ Namespace businessInfo
                     ' and year. Day is an integer, so the 5th is written "5", not "05". Text that
                     ' is not a date is stored unchanged.
                     If IsDate(value) Then
-                        _EventDate = Day(CDate(value)) & " " & DateFormater.getMonthName(DateValue(value)) & " " & Year(DateValue(value))
+                        _EventDate = DateAndTime.Day(CDate(value)) & " " & DateFormater.getMonthName(DateValue(value)) & " " & Year(DateValue(value))
                     Else
                         _EventDate = value
                     End If
@@ -441,7 +441,7 @@ Namespace businessInfo
                     ' Same rewrite as tblEventDetails.EventDate. A parsable date becomes day,
                     ' month name and year, and anything else is kept as typed.
                     If IsDate(value) Then
-                        _DataDate = Day(CDate(value)) & " " & DateFormater.getMonthName(DateValue(value)) & " " & Year(DateValue(value))
+                        _DataDate = DateAndTime.Day(CDate(value)) & " " & DateFormater.getMonthName(DateValue(value)) & " " & Year(DateValue(value))
                     Else
                         _DataDate = value
                     End If

@@ -160,7 +160,7 @@ Public Class Descendant_BookForm
 
 
         document_sb.Append(svgElement.footer())
-        svgElement.writeElement(WFStorePath & "\BrivoRio7Tree\default.svgz", document_sb)
+        svgElement.writeElement(WFStorePath & "\WinFam7Tree\default.svgz", document_sb)
 
 
         document_sb = New StringBuilder
@@ -173,7 +173,7 @@ Public Class Descendant_BookForm
         document_sb.Append(svgElement.footer())
 
         'write a dat file
-        svgElement.writeElement(WFStorePath & "\BrivoRio7Tree\bookform.dat", document_sb)
+        svgElement.writeElement(WFStorePath & "\WinFam7Tree\bookform.dat", document_sb)
 
     End Sub
     Private Sub tableConstructor()
