@@ -650,10 +650,10 @@ Partial Public Class frmMain
     Private Sub mnuShowHideLeftPane_Activate(ByVal sender As Object, ByVal e As EventArgs) Handles mnuShowLeftPane.Click
         ' The setting is stored as the text "True" or "False". CBool throws on any other text.
         If CBool(f("leftpaneSettings")) = False Then
-            EditConfig(WFConfigPath & "\appSettings.config", "leftpaneSettings", CStr(True))
+            EditConfig(WFConfigPath & "\appsettings.config", "leftpaneSettings", CStr(True))
             ShowHideLeftPaneAction(True)
         Else
-            EditConfig(WFConfigPath & "\appSettings.config", "leftpaneSettings", CStr(False))
+            EditConfig(WFConfigPath & "\appsettings.config", "leftpaneSettings", CStr(False))
             ShowHideLeftPaneAction(False)
         End If
 

@@ -458,7 +458,7 @@ Partial Public Class frmWebsite
     ''' <summary>
     ''' One handler serves every colour swatch. The swatch's BackColor is the chosen colour.
     ''' </summary>
-    Private Sub pbPageBackgroundColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbPageBackgroundColor.Click, pbPersonalBodyText.Click, pbEventsHeaderText.Click, pbEventsHeaderBG.Click, pbEventsBodyText.Click, pbEventsBodyBG.Click, pbAttributesHeaderText.Click, pbAttributesHeaderBG.Click, pbAttributesBodyText.Click, pbAttributesBodyBG.Click, pbWomenText.Click, pbWomenBG.Click, pbTreeHeaderText.Click, pbTreeHeaderBG.Click, pbTreeBodyText.Click, pbTreeBodyBG.Click, pbPersonalHeaderText.Click, pbPersonalHeaderBG.TextChanged, pbPersonalBodyBG.Click, pbPageLinkVisited.Click, pbPageLinkHover.Click, pbPageLink.Click, pbNotesText.Click, pbNotesBG.Click, pbMenText.Click, pbMenBG.Click, pbFamilyText.Click, pbFamilyBG.Click
+    Private Sub pbPageBackgroundColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbPageBackgroundColor.Click, pbPersonalBodyText.Click, pbEventsHeaderText.Click, pbEventsHeaderBG.Click, pbEventsBodyText.Click, pbEventsBodyBG.Click, pbAttributesHeaderText.Click, pbAttributesHeaderBG.Click, pbAttributesBodyText.Click, pbAttributesBodyBG.Click, pbWomenText.Click, pbWomenBG.Click, pbTreeHeaderText.Click, pbTreeHeaderBG.Click, pbTreeBodyText.Click, pbTreeBodyBG.Click, pbPersonalHeaderText.Click, pbPersonalHeaderBG.Click, pbPersonalBodyBG.Click, pbPageLinkVisited.Click, pbPageLinkHover.Click, pbPageLink.Click, pbNotesText.Click, pbNotesBG.Click, pbMenText.Click, pbMenBG.Click, pbFamilyText.Click, pbFamilyBG.Click
 
         ' The current colour is preset, so cancelling keeps it.
         dlColor.Color = sender.BackColor

@@ -52,7 +52,7 @@ Public Class appSettings
 
         Dim ds As New DataSet
         Dim sd As String
-        ds.ReadXml(Globals.WFConfigPath & "\appSettings.config")
+        ds.ReadXml(Globals.WFConfigPath & "\appsettings.config")
         sd = ds.Tables(0).Rows(0)(dataName)
         ds.Dispose()
         Return sd

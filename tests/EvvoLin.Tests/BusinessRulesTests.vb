@@ -38,7 +38,7 @@ Public Class BusinessRulesTests
     Private Shared Sub OpenFamily()
         Dim dir As String = Path.Combine(Path.GetTempPath(), "evvolin-" & Guid.NewGuid.ToString("N"), "rules")
         Directory.CreateDirectory(dir)
-        File.Copy(Path.Combine(Path.GetDirectoryName(GetType(Globals).Assembly.Location), "ralnoria.ge7"), Path.Combine(dir, "rules" & Globals.Extension))
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ralnoria.ge7"), Path.Combine(dir, "rules" & Globals.Extension))
         OleDbProvider.disposeConnection()
         Globals.glbfamily = dir
     End Sub
