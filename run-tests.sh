@@ -13,10 +13,12 @@ if [ -z "$DISPLAY" ]; then
   sleep 1
 fi
 status=0
+# The tests write the program's registry settings and store folder: keep them in a home of their own.
+testhome=$(mktemp -d)
 for dll in tests/SmallParts.Tests/bin/Debug/net48/SmallParts.Tests.dll tests/EvvoLin.Tests/bin/Debug/net48/EvvoLin.Tests.dll; do
-  (cd "$(dirname "$dll")" && mono "$runner" "$(basename "$dll")") | tee -a /tmp/xunit-summary.$$ || status=1
+  (cd "$(dirname "$dll")" && HOME=$testhome mono "$runner" "$(basename "$dll")" -noshadow) | tee -a /tmp/xunit-summary.$$ || status=1
 done
 # One closing line for all the runs: "N passed, N failed".
 awk '/Total: /{for(i=1;i<=NF;i++){if($i=="Total:")t+=$(i+1);if($i=="Failed:")f+=$(i+1);if($i=="Errors:")e+=$(i+1)}} END{gsub(",","",t);print t-f-e " passed, " f+e " failed"}' /tmp/xunit-summary.$$
-rm -f /tmp/xunit-summary.$$
+rm -rf /tmp/xunit-summary.$$ "$testhome"
 exit $status

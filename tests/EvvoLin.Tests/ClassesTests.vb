@@ -30,8 +30,13 @@ Public Class ClassesTests
     End Function
 
     Private Shared Sub SetDeath(ByVal id As Integer, ByVal age As Integer, ByVal deathDate As String)
-        OleDbProvider.ExecuteOleDbCommand("UPDATE tbl_IndividualRecords SET Age=@Age, DEATDATE=@DEATDATE WHERE IndividualRecordID=@ID",
-            New OleDbParameter() {New OleDbParameter("@Age", age), New OleDbParameter("@DEATDATE", deathDate), New OleDbParameter("@ID", id)})
+        ' The program's OleDbParameter (the stand-in compiled into it) shares its name with System.Data's, so it is made by name.
+        Dim parameterType As Type = GetType(OleDbProvider).Assembly.GetType("System.Data.OleDb.OleDbParameter")
+        Dim p As Array = Array.CreateInstance(parameterType, 3)
+        p(0) = Activator.CreateInstance(parameterType, "@Age", age)
+        p(1) = Activator.CreateInstance(parameterType, "@DEATDATE", deathDate)
+        p(2) = Activator.CreateInstance(parameterType, "@ID", id)
+        OleDbProvider.ExecuteOleDbCommand("UPDATE tbl_IndividualRecords SET Age=@Age, DEATDATE=@DEATDATE WHERE IndividualRecordID=@ID", p)
     End Sub
 
     <Fact>
