@@ -10,7 +10,7 @@ Partial Public Class frmFamilies
     ''' a row with LineNo 3 takes 2, and the row holding 2 takes 3. A row must be selected in the
     ''' list named by stObjectName. Any other stObjectName value does nothing.
     ''' </summary>
-    Private Sub mnuUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDown.Click
+    Private Sub mnuUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuUp.Click
         Dim iSelectedNo As Short
         Dim iMaxNo As Short
         Dim iFamilyID As Integer
@@ -59,7 +59,7 @@ Partial Public Class frmFamilies
     ''' Moves the selected row one place later with the same swap. For example, LineNo 2 becomes 3
     ''' and the row holding 3 becomes 2.
     ''' </summary>
-    Private Sub mnuDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuUp.Click
+    Private Sub mnuDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDown.Click
         ' LineNo values must fit in a Short, from -32768 to 32767.
         Dim iSelectedNo As Short
         Dim iMaxNo As Short

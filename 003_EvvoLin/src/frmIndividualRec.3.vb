@@ -373,7 +373,7 @@ Partial Public Class frmIndividualRec
     End Sub
 
 
-    Private Sub lnkInd_AddEvents_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkInd_AddEvents.LinkClicked, lnkShow.LinkClicked
+    Private Sub lnkInd_AddEvents_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkInd_AddEvents.LinkClicked
 
         If Not isRequiredFieldIsNull() Then Exit Sub
 

@@ -365,10 +365,10 @@ Partial Public Class frmIndividualRec
         BusinessRules.populateIndividualRecord(lstSearch, False, True)
     End Sub
 
-    Private Sub optAllMen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optAllPerson.Click, _
-                                                                                                    optAllMen.Click, _
-                                                                                                    optAllWomen.Click, _
-                                                                                                    optUnConnected.Click
+    Private Sub optAllMen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optAllPerson.CheckedChanged, _
+                                                                                                    optAllMen.CheckedChanged, _
+                                                                                                    optAllWomen.CheckedChanged, _
+                                                                                                    optUnConnected.CheckedChanged
         If optAllMen.Checked Then
             _SearchOption = SearchOption.AllMen
         ElseIf optAllPerson.Checked Then
@@ -443,6 +443,9 @@ Partial Public Class frmIndividualRec
 
     Private Sub btnAddress_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddress.Click
         frmAddAddress = New frmAddAddress(OwnerType.IndRec)
+        frmAddAddress.frmIndividualRec = Me
+        pnlAddressEntry.Controls.Add(frmAddAddress.pnlAddressEntry)
+        pnlAddress.Visible = True
     End Sub
 
 #End Region

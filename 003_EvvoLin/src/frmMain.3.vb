@@ -404,7 +404,7 @@ Partial Public Class frmMain : Inherits System.Windows.Forms.Form
     End Sub
 
     Private Sub mnuPrintOutDesign_Activate(ByVal sender As Object, ByVal e As System.EventArgs)
-
+        mnuReports_Activate(sender, e)
     End Sub
 
     Private Sub mnuSwapFLName_Activate(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuSwap.Click

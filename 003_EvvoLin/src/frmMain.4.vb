@@ -425,9 +425,9 @@ Partial Public Class frmMain
             showWinForm(Me, frmFamilies, True, True)
         Else
             If Not frmIndividualRec Is Nothing Then
-                frmIndividualRec.PopulateNames(iPersonalNameID, True)
-                ' The ID must be set before PopulateAllRecords, which loads by it.
+                ' The ID must be set before PopulateNames, which shows it, and PopulateAllRecords.
                 frmIndividualRec._IndividualRecordID = iID
+                frmIndividualRec.PopulateNames(iID, True)
                 frmIndividualRec.PopulateAllRecords()
                 ' A reload replaces what the form showed, so no change remains pending.
                 _isChange = False

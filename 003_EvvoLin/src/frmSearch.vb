@@ -292,7 +292,7 @@ Public Class frmSearch
                 If InStr(Me.lstIndividual.SelectedItems(0).subitems(1).text, "Family") Then
                     Me.frmMain.search(True, CInt(Me.lstIndividual.SelectedItems(0).subitems(0).text), 0)
                 Else
-                    Me.frmMain.search(False, CInt(Me.lstIndividual.SelectedItems(0).tag), CInt(Me.lstIndividual.SelectedItems(0).subitems(0).text))
+                    Me.frmMain.search(False, CInt(Me.lstIndividual.SelectedItems(0).subitems(0).text), CInt(Me.lstIndividual.SelectedItems(0).tag))
                 End If
             End If
         Catch ex As Exception
