@@ -100,7 +100,7 @@ Partial Public Module BusinessRules
     Public Function errProviderDate(ByVal txt As TextBox, ByVal err As ErrorProvider, ByVal dateFormat As String) As Boolean
         err.SetError(txt, Nothing)
         Dim stDate As String = txt.Text.Trim
-        If stDate = "" OrElse DateFormater.dfIsDateOrAprox(stDate, dateFormat) Then Return True
+        If stDate = "" OrElse DateFormater.isApproxDateValid(stDate) OrElse DateFormater.dfIsDate(stDate, dateFormat) Then Return True
         err.SetIconAlignment(txt, ErrorIconAlignment.MiddleLeft)
         If stDate.ToUpper.StartsWith(main.stBET) Then
             err.SetError(txt, stGBetweenDate & " " & stGInvalidDateRange)
@@ -338,7 +338,8 @@ Partial Public Module BusinessRules
             Case NotesCategory.shared1_notes, NotesCategory.shared2_notes, NotesCategory.shared3_notes
                 If note.Title.Trim <> "" Then rtb.Text = businessDB.tblNotes.getSharedNotes(note.Title, note.Text)
             Case Else
-                If CStr(note.SubmitterText).StartsWith("{\rtf") Then rtb.Rtf = note.SubmitterText Else rtb.Text = note.SubmitterText
+                Dim text As String = If(note.SubmitterText, "").ToString
+                If text.StartsWith("{\rtf") Then rtb.Rtf = text Else rtb.Text = text
         End Select
     End Sub
 #End Region
