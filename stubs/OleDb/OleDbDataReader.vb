@@ -62,12 +62,28 @@ Namespace Global.System.Data.OleDb
 
         ''' <summary>Runs the command and loads its rows into the named table; a statement with no rows (UPDATE) adds no table.</summary>
         Public Function Fill(ByVal dataSet As DataSet, ByVal srcTable As String) As Integer
-            Return Run(Function(da As SqliteDataAdapter) da.Fill(dataSet, srcTable))
+            Dim n As Integer = Run(Function(da As SqliteDataAdapter) da.Fill(dataSet, srcTable))
+            If dataSet.Tables.Contains(srcTable) Then TypeEmptyColumns(dataSet.Tables(srcTable))
+            Return n
         End Function
 
         Public Function Fill(ByVal dataTable As DataTable) As Integer
-            Return Run(Function(da As SqliteDataAdapter) da.Fill(dataTable))
+            Dim n As Integer = Run(Function(da As SqliteDataAdapter) da.Fill(dataTable))
+            TypeEmptyColumns(dataTable)
+            Return n
         End Function
+
+        ''' <summary>
+        ''' Jet types a computed column (names joined with + or &amp;) as text even when no row comes
+        ''' back; SQLite then leaves it Object, and merging such a table into one with a String column
+        ''' fails. An empty result gets String for its untyped columns.
+        ''' </summary>
+        Private Shared Sub TypeEmptyColumns(ByVal table As DataTable)
+            If table.Rows.Count > 0 Then Exit Sub
+            For Each col As DataColumn In table.Columns
+                If col.DataType Is GetType(Object) Then col.DataType = GetType(String)
+            Next
+        End Sub
 
         Private Function Run(ByVal fill As Func(Of SqliteDataAdapter, Integer)) As Integer
             Dim opened As Boolean = False
