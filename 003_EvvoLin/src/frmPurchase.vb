@@ -15,8 +15,9 @@ Public Class frmPurchase
     End Sub
 
     Private Sub btnRegister_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRegister.Click
-        Dim stOldUser As String = BusinessRules.RegistryRead("", "username")
-        Dim stOldKey As String = BusinessRules.RegistryRead("", "key")
+        ' A value never stored reads as Nothing; it is put back as "", which the check reads the same.
+        Dim stOldUser As String = If(BusinessRules.RegistryRead("", "username"), "")
+        Dim stOldKey As String = If(BusinessRules.RegistryRead("", "key"), "")
         BusinessRules.RegistryWrite("", "username", txtUserName.Text.Trim)
         BusinessRules.RegistryWrite("", "key", txtKey.Text.Trim)
         If keygen.VerifyRegistration() Then

@@ -1,5 +1,6 @@
 ' Stand-in for System.Data.OleDb.OleDbDataReader and OleDbDataAdapter (Jet provider) over SQLite.
 Imports Mono.Data.Sqlite
+Imports System.Text.RegularExpressions
 
 Namespace Global.System.Data.OleDb
 
@@ -63,22 +64,29 @@ Namespace Global.System.Data.OleDb
         ''' <summary>Runs the command and loads its rows into the named table; a statement with no rows (UPDATE) adds no table.</summary>
         Public Function Fill(ByVal dataSet As DataSet, ByVal srcTable As String) As Integer
             Dim n As Integer = Run(Function(da As SqliteDataAdapter) da.Fill(dataSet, srcTable))
-            If dataSet.Tables.Contains(srcTable) Then TypeEmptyColumns(dataSet.Tables(srcTable))
+            If dataSet.Tables.Contains(srcTable) Then JetColumns(dataSet.Tables(srcTable))
             Return n
         End Function
 
         Public Function Fill(ByVal dataTable As DataTable) As Integer
             Dim n As Integer = Run(Function(da As SqliteDataAdapter) da.Fill(dataTable))
-            TypeEmptyColumns(dataTable)
+            JetColumns(dataTable)
             Return n
         End Function
 
         ''' <summary>
+        ''' Gives the filled table the columns Jet gives. Jet names a selected IE.EventDetailID
+        ''' "EventDetailID"; SQLite names it "EventDetailID:1" when a RIGHT JOIN holds another column
+        ''' of that name, so such a name loses its ":n" unless the table has the plain name already.
         ''' Jet types a computed column (names joined with + or &amp;) as text even when no row comes
         ''' back; SQLite then leaves it Object, and merging such a table into one with a String column
         ''' fails. An empty result gets String for its untyped columns.
         ''' </summary>
-        Private Shared Sub TypeEmptyColumns(ByVal table As DataTable)
+        Private Shared Sub JetColumns(ByVal table As DataTable)
+            For Each col As DataColumn In table.Columns
+                Dim m As Match = Regex.Match(col.ColumnName, "^(.+):\d+$")
+                If m.Success AndAlso Not table.Columns.Contains(m.Groups(1).Value) Then col.ColumnName = m.Groups(1).Value
+            Next
             If table.Rows.Count > 0 Then Exit Sub
             For Each col As DataColumn In table.Columns
                 If col.DataType Is GetType(Object) Then col.DataType = GetType(String)
