@@ -208,7 +208,8 @@ namespace CrystalDecisions.CrystalReports.Engine
         }
     }
 
-    // The fields of a table are the columns of its data.
+    // The fields of a table are the columns of its data; a field the layout would hold but the data
+    // lacks is made when named (a sort on it then leaves the rows as they are).
     public class DatabaseFieldDefinitions : IEnumerable
     {
         readonly Table table;
@@ -227,8 +228,7 @@ namespace CrystalDecisions.CrystalReports.Engine
             get
             {
                 DataColumn column = Columns.FirstOrDefault(c => string.Equals(c.ColumnName, name, StringComparison.OrdinalIgnoreCase));
-                if (column == null) throw new ArgumentException("The table " + table.Name + " has no field " + name + ".");
-                return new DatabaseFieldDefinition(column.ColumnName);
+                return new DatabaseFieldDefinition(column == null ? name : column.ColumnName);
             }
         }
 

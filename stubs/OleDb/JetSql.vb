@@ -295,6 +295,20 @@ Namespace Global.System.Data.OleDb
                 Dim expr As String = Join(toks, it(0), asAt)
                 If n < it(1) AndAlso Not expr.EndsWith(toks(n).T, StringComparison.OrdinalIgnoreCase) Then names(toks(n).T) = "(" & expr & ")"
             Next
+            ' Jet names a column t.c "c"; SQLite does too, but not always after a RIGHT JOIN ("c:2"),
+            ' so a t.c whose c no other column of the list has gets that name given.
+            Dim plain As New List(Of Integer)
+            For Each it As Integer() In items
+                Dim s As New List(Of Integer)
+                For i As Integer = it(0) To it(1) - 1
+                    If toks(i).K <> Kind.Space AndAlso Not IsWord(toks(i), "DISTINCT") Then s.Add(i)
+                Next
+                If s.Count = 3 AndAlso toks(s(1)).T = "." AndAlso toks(s(2)).K = Kind.Word Then plain.Add(s(2))
+            Next
+            For Each p As Integer In plain
+                Dim c As String = toks(p).T
+                If plain.Where(Function(q) String.Compare(toks(q).T, c, True) = 0).Count = 1 AndAlso Not names.ContainsKey(c) Then toks(p).T = c & " AS " & c
+            Next
             If names.Count = 0 Then Exit Sub
             For Each it As Integer() In items
                 For i As Integer = it(0) To it(1) - 1

@@ -7,13 +7,13 @@ INSERT INTO tbl_Places (PlaceID, PlaceName, SubmitterText, SubmitterTextTemp) VA
  (1, 'Boston, Massachusetts, USA', '', ''), (2, 'Salem, Massachusetts, USA', '', ''), (3, 'Springfield, Illinois, USA', '', '');
 
 INSERT INTO tbl_IndividualRecords (IndividualRecordID, IndividualRecordIDRef, Sex, Alive, isConnected, REFN, Filename, [Timestamp],
-    BIRTID, BIRTDATE, BIRTADDR, DEATID, DEATDATE, DEATADDR, AddressID) VALUES
- (1, '', 'Male', 0, 1, '', '', '', 1, '12 MAR 1870', 'Boston, Massachusetts, USA', 2, '03 NOV 1941', 'Boston, Massachusetts, USA', 1),
- (2, '', 'Female', 0, 1, '', '', '', 3, '21 JUN 1874', 'Salem, Massachusetts, USA', 4, '17 JAN 1950', 'Boston, Massachusetts, USA', 1),
- (3, '', 'Male', 0, 1, '', '', '', 5, '02 FEB 1897', 'Boston, Massachusetts, USA', 6, '30 AUG 1968', 'Springfield, Illinois, USA', 3),
- (4, '', 'Female', 0, 1, '', '', '', 7, '14 SEP 1899', 'Boston, Massachusetts, USA', 8, '09 APR 1985', 'Salem, Massachusetts, USA', 2),
- (5, '', 'Male', 0, 1, '', '', '', 9, '05 MAY 1925', 'Springfield, Illinois, USA', 10, '22 DEC 2001', 'Springfield, Illinois, USA', 3),
- (6, '', 'Female', 1, 1, '', '', '', 11, '18 OCT 1928', 'Springfield, Illinois, USA', 0, '', '', 3);
+    BIRTID, BIRTDATE, BIRTADDR, DEATID, DEATDATE, DEATADDR, AddressID, Age) VALUES
+ (1, '', 'Male', 0, 1, '', '', '', 1, '12 MAR 1870', 'Boston, Massachusetts, USA', 2, '03 NOV 1941', 'Boston, Massachusetts, USA', 1, 71),
+ (2, '', 'Female', 0, 1, '', '', '', 3, '21 JUN 1874', 'Salem, Massachusetts, USA', 4, '17 JAN 1950', 'Boston, Massachusetts, USA', 1, 76),
+ (3, '', 'Male', 0, 1, '', '', '', 5, '02 FEB 1897', 'Boston, Massachusetts, USA', 6, '30 AUG 1968', 'Springfield, Illinois, USA', 3, 71),
+ (4, '', 'Female', 0, 1, '', '', '', 7, '14 SEP 1899', 'Boston, Massachusetts, USA', 8, '09 APR 1985', 'Salem, Massachusetts, USA', 2, 86),
+ (5, '', 'Male', 0, 1, '', '', '', 9, '05 MAY 1925', 'Springfield, Illinois, USA', 10, '22 DEC 2001', 'Springfield, Illinois, USA', 3, 76),
+ (6, '', 'Female', 1, 1, '', '', '', 11, '18 OCT 1928', 'Springfield, Illinois, USA', 0, '', '', 3, NULL);
 
 INSERT INTO tbl_PersonalName (IndividualRecordID, IndividualRecordIDRef, Fullname, NamePrefix, GivenName, GivenNamePrefix, Nickname,
     SurnamePrefix, Surname, NameSuffix, isDefault) VALUES
