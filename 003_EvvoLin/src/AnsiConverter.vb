@@ -96,18 +96,25 @@ Public Class AnsiConverter
         tblUnicode(ChrW(iUnicode)) = iAnsel
     End Sub
 
+    ' The lines this converter has given back. The import passes a converted line on to the
+    ' routine that handles its tag, and each routine converts the line it is given once more.
+    Private tblConverted As New System.Runtime.CompilerServices.ConditionalWeakTable(Of String, Object)
+
     ''' <summary>
     ''' Converts one line in the direction ToAnselConversion names. Nothing (the end of the file)
-    ''' comes back as Nothing.
+    ''' comes back as Nothing, and a line this converter gave back comes back as it is.
     ''' </summary>
     Public Function ToAnsi(ByVal stText As String) As String
         If stText Is Nothing Then Return Nothing
+        Dim o As Object = Nothing
+        If tblConverted.TryGetValue(stText, o) Then Return stText
         If tblAnsel Is Nothing Then fill()
         If ToAnselConversion Then
-            Return UnicodeToAnsel(stText)
+            ToAnsi = UnicodeToAnsel(stText)
         Else
-            Return AnselToUnicode(stText)
+            ToAnsi = AnselToUnicode(stText)
         End If
+        If Not tblConverted.TryGetValue(ToAnsi, o) Then tblConverted.Add(ToAnsi, Nothing)
     End Function
 
     ''' <summary>

@@ -23,7 +23,7 @@ Partial Public Class frmImportExportDetails
             ' collected fields.
             iDataID = InsertNoData("tbl_SourceCitation", "Datatext", "")
             Do
-
+                If boGedAnsel Then stRecord = AV.ToAnsi(stRecord)
                 Select Case GetGedcomTags(stRecord)
                     Case Tags.PAGE.ToString
                         ' Skips the four-letter tag; for "2 PAGE p. 12", InStr gives 3, so Mid
