@@ -344,7 +344,7 @@ Partial Public Class frmImportExportDetails
                                 End If
                             End If
                             boRet = False
-                            Me.Dispose()
+                            Me.Close()
                         Else
                             boRet = False
                         End If
