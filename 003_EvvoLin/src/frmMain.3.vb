@@ -102,9 +102,9 @@ Partial Public Class frmMain : Inherits System.Windows.Forms.Form
             For intCounter As Short = 0 To drList.Length - 1
                 strFamilyDir = drList(intCounter).trim
                 ' Mid is 1-based and LastIndexOf is 0-based, so +2 starts just after the last
-                ' backslash. For "C:\Fam\Smith", LastIndexOf gives 6, and Mid from 8 gives
-                ' "Smith". With no backslash it is -1 + 2 = 1, which gives the whole string.
-                Dim strDirectory As String = Mid(strFamilyDir, strFamilyDir.LastIndexOf("\") + 2)
+                ' separator (a backslash on Windows). For "C:\Fam\Smith", LastIndexOf gives 6, and Mid
+                ' from 8 gives "Smith". With no separator it is -1 + 2 = 1, which gives the whole string.
+                Dim strDirectory As String = Mid(strFamilyDir, strFamilyDir.LastIndexOf(System.IO.Path.DirectorySeparatorChar) + 2)
                 ' The dropdown and the Open menu each get their own item object for the same
                 ' folder.
                 Dim mnuItemddFamily As New Telerik.WinControls.UI.RadMenuItem
