@@ -89,6 +89,8 @@ Public Class ClassesTests
         av.fill()
         av.ToAnselConversion = False
         Assert.Equal(text, av.ToAnsi(ansel))
+        ' The import converts a line again in each routine it passes through.
+        Assert.Equal(text, av.ToAnsi(av.ToAnsi(ansel)))
         av.ToAnselConversion = True
         Assert.Equal(ansel, av.ToAnsi(text))
     End Sub
