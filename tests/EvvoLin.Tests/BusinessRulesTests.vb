@@ -35,14 +35,6 @@ Public Class BusinessRulesTests
         IO.File.Delete(file)
     End Sub
 
-    Private Shared Sub OpenFamily()
-        Dim dir As String = Path.Combine(Path.GetTempPath(), "evvolin-" & Guid.NewGuid.ToString("N"), "rules")
-        Directory.CreateDirectory(dir)
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ralnoria.ge7"), Path.Combine(dir, "rules" & Globals.Extension))
-        OleDbProvider.disposeConnection()
-        Globals.glbfamily = dir
-    End Sub
-
     Private Shared Function Column(ByVal name As String, ByVal id As Integer) As Object
         Dim t As DataTable = OleDbProvider.ExecuteDataTable("SELECT * FROM tbl_IndividualRecords")
         Return t.Select("IndividualRecordID = " & id)(0)(name)
@@ -50,7 +42,7 @@ Public Class BusinessRulesTests
 
     <Fact>
     Public Sub IsDeletedSetsTheDelFlagOfThatRowOnly()
-        OpenFamily()
+        TestFamily.Open("rules")
         Dim id1 As Integer = businessDB.tblIndividualRecords.add(New businessInfo.tblIndividualRecords With {.Sex = "Male"})
         Dim id2 As Integer = businessDB.tblIndividualRecords.add(New businessInfo.tblIndividualRecords With {.Sex = "Female"})
 
@@ -62,7 +54,7 @@ Public Class BusinessRulesTests
 
     <Fact>
     Public Sub IsDeletedOfAnEventClearsItOnTheIndividualRecord()
-        OpenFamily()
+        TestFamily.Open("rules")
         Dim id As Integer = businessDB.tblIndividualRecords.add(New businessInfo.tblIndividualRecords With {.Sex = "Male"})
         businessDB.tblIndividualRecords.update_Event_Attribute(id, 42, "BIRT", "1 JAN 1900", "Leeds", "")
 

@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Data.OleDb
 Imports Xunit
 Imports EvvoLin
 
@@ -9,25 +8,6 @@ Imports EvvoLin
 ''' </summary>
 <Collection("Database")>
 Public Class ClassesTests
-
-    ''' <summary>
-    ''' A new family made from the new-family template beside the program, opened as the current
-    ''' family.
-    ''' </summary>
-    Private Shared Sub OpenFamily(ByVal name As String)
-        Dim dir As String = Path.Combine(Path.GetTempPath(), "evvolin-" & Guid.NewGuid.ToString("N"), name)
-        Directory.CreateDirectory(dir)
-        File.Copy(Path.Combine(Path.GetDirectoryName(GetType(Globals).Assembly.Location), "ralnoria.ge7"), Path.Combine(dir, name & Globals.Extension))
-        OleDbProvider.disposeConnection()
-        Globals.glbfamily = dir
-    End Sub
-
-    Private Shared Function AddPerson(ByVal given As String, ByVal sex As String, Optional ByVal addressID As Integer = 0) As Integer
-        Dim p As New businessInfo.tblIndividualRecords With {.GivenName = given, .Surname = "Smith", .Sex = sex, .AddressID = addressID}
-        p.IndividualRecordID = businessDB.tblIndividualRecords.add(p)
-        businessDB.tblPersonalName.add(p)
-        Return p.IndividualRecordID
-    End Function
 
     Private Shared Sub SetDeath(ByVal id As Integer, ByVal age As Integer, ByVal deathDate As String)
         ' The program's OleDbParameter (the stand-in compiled into it) shares its name with System.Data's, so it is made by name.
@@ -41,12 +21,12 @@ Public Class ClassesTests
 
     <Fact>
     Public Sub AddedAddressIsFoundByIndiAddSel()
-        OpenFamily("Addresses")
+        TestFamily.Open("Addresses")
         Dim a As New businessInfo.tblAddresses With {.Address = "12 High St", .City = "Leeds", .Country = "England"}
         Dim addressID As Integer = businessDB.tblAddresses.add(a)
         Assert.True(addressID > 0)
-        AddPerson("John", "Male", addressID)
-        AddPerson("Mary", "Female")
+        TestFamily.AddPerson("John", "Smith", "Male", addressID)
+        TestFamily.AddPerson("Mary", "Smith")
 
         Dim rows As DataRowCollection = businessDB.tblAddresses.IndiAddSel("", "Leeds", "").Tables(0).Rows
         Assert.Equal(1, rows.Count)
@@ -61,10 +41,10 @@ Public Class ClassesTests
     ''' </summary>
     <Fact>
     Public Sub AgeOfDeathOfDescendantsCountsOnlyTheFamily()
-        OpenFamily("Statistics")
-        Dim father As Integer = AddPerson("John", "Male")
-        Dim daughter As Integer = AddPerson("Ann", "Female")
-        Dim stranger As Integer = AddPerson("Tom", "Male")
+        TestFamily.Open("Statistics")
+        Dim father As Integer = TestFamily.AddPerson("John", "Smith", "Male")
+        Dim daughter As Integer = TestFamily.AddPerson("Ann", "Smith")
+        Dim stranger As Integer = TestFamily.AddPerson("Tom", "Smith", "Male")
         SetDeath(father, 70, "05 MAR 1970")
         SetDeath(daughter, 40, "01 JUN 1960")
         SetDeath(stranger, 50, "01 JAN 1980")

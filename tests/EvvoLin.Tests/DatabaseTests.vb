@@ -10,39 +10,20 @@ Imports EvvoLin
 Public Class DatabaseTests
 
     Public Sub New()
-        Dim root As String = Path.Combine(Path.GetTempPath(), "evvolin-db-" & Guid.NewGuid.ToString("N")) & Path.DirectorySeparatorChar
-        Dim beside As String = Path.GetDirectoryName(GetType(Globals).Assembly.Location)
-        Directory.CreateDirectory(root & "fam")
-        File.Copy(Path.Combine(beside, "winconfig.ge7"), root & "winconfig.ge7")
-        File.Copy(Path.Combine(beside, "ralnoria.ge7"), root & "fam" & Path.DirectorySeparatorChar & "fam" & Globals.Extension)
-        OleDbProvider.disposeConnection()
-        Globals.WFFamilyPath = root
-        Globals.glbfamily = root & "fam"
-        Dim famFile As String = Globals.glbfamily & Path.DirectorySeparatorChar & "fam" & Globals.Extension
-        BusinessRules.DisconnectLinkTables()
-        For Each t As String In {"tbl_events", "tbl_dateformat", "tbl_Backup", "tbl_Report", "tbl_ReportType", "tmpPersonalData"}
-            BusinessRules.NewFamily(famFile, t)
-        Next
+        TestFamily.Open("fam")
     End Sub
-
-    Private Shared Function AddPerson(ByVal given As String, ByVal surname As String) As Integer
-        Dim p As New businessInfo.tblIndividualRecords With {.Sex = "Female"}
-        Dim id As Integer = businessDB.tblIndividualRecords.add(p)
-        businessDB.tblPersonalName.add(New businessInfo.tblPersonalName With {.GivenName = given, .Surname = surname, .IndividualRecordID = id})
-        Return id
-    End Function
 
     <Fact>
     Public Sub AddedPersonIsReadBackWithName()
-        Dim id As Integer = AddPerson("Anna", "Smith")
+        Dim id As Integer = TestFamily.AddPerson("Anna", "Smith")
         Assert.True(id > 0)
         Assert.Equal("Anna Smith", businessDB.tblPersonalName.selName(id))
     End Sub
 
     <Fact>
     Public Sub PlusJoinsTextInSearch()
-        AddPerson("Anna", "Smith")
-        AddPerson("Bert", "Jones")
+        TestFamily.AddPerson("Anna", "Smith")
+        TestFamily.AddPerson("Bert", "Jones")
         Dim rows As DataRowCollection = businessDB.tblPersonalName.sel("", "smith").Tables(0).Rows
         Assert.Equal(1, rows.Count)
         Assert.Equal("Smith, Anna", rows(0)("Fullname"))

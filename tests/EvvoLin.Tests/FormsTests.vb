@@ -6,15 +6,6 @@ Imports Xunit
 ''' </summary>
 Public Class FormsTests
 
-    Private Shared Sub LoadLanguage()
-        Globals.WFAppPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c)
-        Globals.lang = "english"
-        main.dsLangApp = New DataSet
-        main.dsLangApp.ReadXml(Path.Combine(Globals.WFAppPath, "language", "english", "english_app.xml"))
-        main.dsLangErr = New DataSet
-        main.dsLangErr.ReadXml(Path.Combine(Globals.WFAppPath, "language", "english", "english_err.xml"))
-    End Sub
-
     ''' <summary>
     ''' As frmMain.mnuNew_Activate uses it: shown modally, answered, then read.
     ''' </summary>
@@ -30,7 +21,7 @@ Public Class FormsTests
 
     <Fact>
     Public Sub InputBoxReturnsTheTypedValueAndTellsCancel()
-        LoadLanguage()
+        TestFamily.Open("Forms")
         Using ok As frmInputBox = Answer("Smith", "btnOK")
             Assert.False(ok.isCancel)
             Assert.Equal("Smith", ok.Controls("txtValue").Text)
@@ -42,7 +33,7 @@ Public Class FormsTests
 
     <Fact>
     Public Sub ConvertDateGivesTheJulianDayOfAGregorianDate()
-        LoadLanguage()
+        TestFamily.Open("Forms")
         Using f As New frmConvertDate
             f.Show()
             f.Controls("txtGregorian").Text = "2000-01-01"
@@ -57,21 +48,8 @@ Public Class FormsTests
     ''' </summary>
     <Fact>
     Public Sub AttributeScreenSavesAnOccupation()
-        LoadLanguage()
-        OleDbProvider.disposeConnection()
-        Globals.WFFamilyPath = Path.Combine(Path.GetTempPath(), "evvolin-forms-" & Guid.NewGuid.ToString("N")) & "/"
-        Globals.WFStorePath = Globals.WFFamilyPath & "store"
-        Globals.familyname = "Forms"
-        Globals.glbfamily = Globals.WFFamilyPath & Globals.familyname
-        Directory.CreateDirectory(Globals.glbfamily)
-        File.Copy(Path.Combine(Globals.WFAppPath, "winconfig.ge7"), Globals.WFFamilyPath & "winconfig.ge7")
-        Dim familyFile As String = Path.Combine(Globals.glbfamily, Globals.familyname & Globals.Extension)
-        File.Copy(Path.Combine(Globals.WFAppPath, "ralnoria.ge7"), familyFile)
-        BusinessRules.NewFamily(familyFile, "tbl_events")
-
-        Dim person As New businessInfo.tblIndividualRecords
-        person.Sex = "Male"
-        Dim id As Integer = businessDB.tblIndividualRecords.add(person)
+        TestFamily.Open("Forms")
+        Dim id As Integer = TestFamily.AddPerson("Carl", "Berg", "Male")
 
         Using f As New frmAttributes(0, id, OwnerType.IndAtt, True, False)
             Dim cboEvent As Object = f.Controls.Find("cboEvent", True)(0)
