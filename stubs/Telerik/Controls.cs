@@ -66,6 +66,12 @@ namespace Telerik.WinControls.UI
             get { return base.DropDownStyle == ComboBoxStyle.DropDownList ? RadDropDownStyle.DropDownList : RadDropDownStyle.DropDown; }
             set { base.DropDownStyle = value == RadDropDownStyle.DropDownList ? ComboBoxStyle.DropDownList : ComboBoxStyle.DropDown; }
         }
+        /// <summary>An index past the items (such as 0 on an empty list, as the person screen sets it) selects nothing.</summary>
+        public new int SelectedIndex
+        {
+            get { return base.SelectedIndex; }
+            set { base.SelectedIndex = value < Items.Count ? value : -1; }
+        }
         public void BeginInit() { }
         public void EndInit() { }
     }

@@ -22,6 +22,8 @@ Module TestFamily
         Globals.WFFamilyPath = root & "/family/"
         Directory.CreateDirectory(Globals.WFFamilyPath)
         File.Copy(Globals.WFAppPath & "/winconfig.ge7", Globals.WFFamilyPath & "winconfig.ge7")
+        main._DateFormat = "dd MMM yyyy"
+        BusinessRules.RegistryWrite("", "dateformat", main._DateFormat)
         BusinessRules.RegistryWrite("", "language", "english")
         Globals.lang = "english"
         main.CreateLanguageTable("app")
