@@ -62,12 +62,27 @@ Namespace Global.System.Data.OleDb
 
         ''' <summary>Runs the command and loads its rows into the named table; a statement with no rows (UPDATE) adds no table.</summary>
         Public Function Fill(ByVal dataSet As DataSet, ByVal srcTable As String) As Integer
-            Return Run(Function(da As SqliteDataAdapter) da.Fill(dataSet, srcTable))
+            Fill = Run(Function(da As SqliteDataAdapter) da.Fill(dataSet, srcTable))
+            If dataSet.Tables.Contains(srcTable) Then PlainNames(dataSet.Tables(srcTable))
         End Function
 
         Public Function Fill(ByVal dataTable As DataTable) As Integer
-            Return Run(Function(da As SqliteDataAdapter) da.Fill(dataTable))
+            Fill = Run(Function(da As SqliteDataAdapter) da.Fill(dataTable))
+            PlainNames(dataTable)
         End Function
+
+        ''' <summary>
+        ''' SQLite may name a column of a self-join "LineNo:1" where Jet names it "LineNo": the suffix goes
+        ''' when no other column has the plain name.
+        ''' </summary>
+        Private Shared Sub PlainNames(ByVal table As DataTable)
+            For Each c As DataColumn In table.Columns
+                Dim i As Integer = c.ColumnName.LastIndexOf(":"c)
+                If i > 0 AndAlso IsNumeric(c.ColumnName.Substring(i + 1)) AndAlso Not table.Columns.Contains(c.ColumnName.Substring(0, i)) Then
+                    c.ColumnName = c.ColumnName.Substring(0, i)
+                End If
+            Next
+        End Sub
 
         Private Function Run(ByVal fill As Func(Of SqliteDataAdapter, Integer)) As Integer
             Dim opened As Boolean = False

@@ -66,6 +66,12 @@ namespace Telerik.WinControls.UI
             get { return base.DropDownStyle == ComboBoxStyle.DropDownList ? RadDropDownStyle.DropDownList : RadDropDownStyle.DropDown; }
             set { base.DropDownStyle = value == RadDropDownStyle.DropDownList ? ComboBoxStyle.DropDownList : ComboBoxStyle.DropDown; }
         }
+        /// <summary>An index past the end of the list (e.g. 0 on an empty list) leaves the selection as it is.</summary>
+        public new int SelectedIndex
+        {
+            get { return base.SelectedIndex; }
+            set { if (value < Items.Count) base.SelectedIndex = value; }
+        }
         public void BeginInit() { }
         public void EndInit() { }
     }
