@@ -1,6 +1,5 @@
 ' Stand-in for System.Data.OleDb.OleDbDataReader and OleDbDataAdapter (Jet provider) over SQLite.
 Imports Mono.Data.Sqlite
-Imports System.Text.RegularExpressions
 
 Namespace Global.System.Data.OleDb
 
@@ -63,33 +62,28 @@ Namespace Global.System.Data.OleDb
 
         ''' <summary>Runs the command and loads its rows into the named table; a statement with no rows (UPDATE) adds no table.</summary>
         Public Function Fill(ByVal dataSet As DataSet, ByVal srcTable As String) As Integer
-            Dim n As Integer = Run(Function(da As SqliteDataAdapter) da.Fill(dataSet, srcTable))
-            If dataSet.Tables.Contains(srcTable) Then JetColumns(dataSet.Tables(srcTable))
-            Return n
+            Fill = Run(Function(da As SqliteDataAdapter) da.Fill(dataSet, srcTable))
+            If dataSet.Tables.Contains(srcTable) Then PlainNames(dataSet.Tables(srcTable))
         End Function
 
         Public Function Fill(ByVal dataTable As DataTable) As Integer
-            Dim n As Integer = Run(Function(da As SqliteDataAdapter) da.Fill(dataTable))
-            JetColumns(dataTable)
-            Return n
+            Fill = Run(Function(da As SqliteDataAdapter) da.Fill(dataTable))
+            PlainNames(dataTable)
         End Function
 
         ''' <summary>
-        ''' Gives the filled table the columns Jet gives. Jet names a selected IE.EventDetailID
-        ''' "EventDetailID"; SQLite names it "EventDetailID:1" when a RIGHT JOIN holds another column
-        ''' of that name, so such a name loses its ":n" unless the table has the plain name already.
-        ''' Jet types a computed column (names joined with + or &amp;) as text even when no row comes
-        ''' back; SQLite then leaves it Object, and merging such a table into one with a String column
-        ''' fails. An empty result gets String for its untyped columns.
+        ''' SQLite may name a column of a self-join "LineNo:1" where Jet names it "LineNo": the suffix goes
+        ''' when no other column has the plain name. Jet types a computed column (names joined with + or
+        ''' &amp;) as text even when no row comes back; SQLite then leaves it Object, and merging such a
+        ''' table into one with a String column fails. An empty result gets String for its untyped columns.
         ''' </summary>
-        Private Shared Sub JetColumns(ByVal table As DataTable)
-            For Each col As DataColumn In table.Columns
-                Dim m As Match = Regex.Match(col.ColumnName, "^(.+):\d+$")
-                If m.Success AndAlso Not table.Columns.Contains(m.Groups(1).Value) Then col.ColumnName = m.Groups(1).Value
-            Next
-            If table.Rows.Count > 0 Then Exit Sub
-            For Each col As DataColumn In table.Columns
-                If col.DataType Is GetType(Object) Then col.DataType = GetType(String)
+        Private Shared Sub PlainNames(ByVal table As DataTable)
+            For Each c As DataColumn In table.Columns
+                Dim i As Integer = c.ColumnName.LastIndexOf(":"c)
+                If i > 0 AndAlso IsNumeric(c.ColumnName.Substring(i + 1)) AndAlso Not table.Columns.Contains(c.ColumnName.Substring(0, i)) Then
+                    c.ColumnName = c.ColumnName.Substring(0, i)
+                End If
+                If table.Rows.Count = 0 AndAlso c.DataType Is GetType(Object) Then c.DataType = GetType(String)
             Next
         End Sub
 
