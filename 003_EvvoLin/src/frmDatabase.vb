@@ -75,8 +75,8 @@ Partial Public Class frmDatabase
         For i As Int16 = 0 To folders.Length - 1
             Line = folders(i).trim
             ' Mid$ counts from 1 and LastIndexOf from 0, so +2 starts just past the last
-            ' backslash. For "C:\WF\Smith", LastIndexOf gives 5 and Mid$ from 7 gives "Smith".
-            Familyname = Mid$(Line, Line.LastIndexOf("\") + 2)
+            ' separator (a backslash on Windows). For "C:\WF\Smith", LastIndexOf gives 5 and Mid$ from 7 gives "Smith".
+            Familyname = Mid$(Line, Line.LastIndexOf(Path.DirectorySeparatorChar) + 2)
             lstDatabaselist.Items.Add(Familyname)
         Next
     End Sub
