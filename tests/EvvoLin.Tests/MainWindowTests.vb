@@ -6,64 +6,24 @@ Imports Xunit
 ''' </summary>
 Public Class MainWindowTests
 
-    Private ReadOnly answered As New List(Of String)
-    Private ReadOnly answer As New Timer With {.Interval = 300}
-
-    ''' <summary>
-    ''' The load tells the user to connect (no network here), closing asks to exit, and some
-    ''' menus open dialogs: a timer running in those modal loops notes each form and closes it.
-    ''' </summary>
-    Public Sub New()
-        AddHandler answer.Tick, Sub()
-                                    For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList()
-                                        answered.Add(box.GetType().Name)
-                                        box.Close()
-                                    Next
-                                End Sub
-    End Sub
-
-    Private Function OpenMainWindow() As frmMain
-        main._isChange = False
-        main.createIndividualRecord()
-        main.SplashFrm = New frmSplash
-        answer.Start()
-        Dim f As New frmMain
-        f.Show()
-        Application.DoEvents()
-        Return f
-    End Function
-
-    Private Shared Sub Click(ByVal f As frmMain, ByVal menuName As String, ByVal itemName As String)
-        Dim menu As MenuStrip = f.Controls.OfType(Of MenuStrip)().Single()
-        Dim top As ToolStripMenuItem = menu.Items.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Name = menuName)
-        top.DropDownItems.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Name = itemName).PerformClick()
-    End Sub
-
-    Private Shared Function Names(ByVal list As GlacialComponents.Controls.GlacialList) As List(Of String)
-        Dim texts As New List(Of String)
-        For i As Integer = 0 To list.Items.Count - 1
-            texts.AddRange(Enumerable.Range(0, list.Columns.Count).Select(Function(c) list.Items(i).SubItems(c).Text))
-        Next
-        Return texts
-    End Function
-
     ''' <summary>Data > Individual records opens the person screen listing the family's people.</summary>
     <Fact>
     Public Sub MainWindowOpensOnTheFamilyAndListsItsPeople()
         TestFamily.Open("Window")
         TestFamily.AddPerson("Ada", "Lovell")
         TestFamily.AddPerson("Carl", "Berg", "Male")
-        Using f As frmMain = OpenMainWindow()
+        Dim f As frmMain = MainWindow.Open()
+        Try
             Assert.Equal("Window", f.rbddfamily.Text)
-            Click(f, "mnuData2", "mnuIndividualRecords")
+            MainWindow.Click(f, "mnuData2", "mnuIndividualRecords")
 
-            Dim person As frmIndividualRec = f.MdiChildren.OfType(Of frmIndividualRec)().Single()
-            Dim list = person.Controls.Find("lstSearch", True).Cast(Of GlacialComponents.Controls.GlacialList)().Single()
-            Assert.Contains(Names(list), Function(n) n.Contains("Lovell"))
-            Assert.Contains(Names(list), Function(n) n.Contains("Berg"))
-            f.Close()
-        End Using
-        answer.Stop()
+            Dim person As frmIndividualRec = MainWindow.Child(Of frmIndividualRec)(f)
+            Dim rows As List(Of String) = MainWindow.Rows(MainWindow.Find(Of GlacialComponents.Controls.GlacialList)(person, "lstSearch"))
+            Assert.Contains(rows, Function(n) n.Contains("Lovell"))
+            Assert.Contains(rows, Function(n) n.Contains("Berg"))
+        Finally
+            MainWindow.Close(f)
+        End Try
     End Sub
 
     ''' <summary>
@@ -73,23 +33,23 @@ Public Class MainWindowTests
     <Fact>
     Public Sub SaveRecordStoresANewPersonAndAboutOpensFrmAbout()
         TestFamily.Open("Joined")
-        Using f As frmMain = OpenMainWindow()
-            Click(f, "mnuData2", "mnuIndividualRecords")
-            Dim person As frmIndividualRec = f.MdiChildren.OfType(Of frmIndividualRec)().Single()
-            ' the toolbar's New button, a RadButtonElement shown as an item of a tool strip
-            Dim strips As IEnumerable(Of ToolStrip) = person.Controls.Find("RadToolStrip1", True).OfType(Of ToolStrip)()
-            strips.SelectMany(Function(t) t.Items.Find("btnAddNew", True)).Single().PerformClick()
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            MainWindow.Click(f, "mnuData2", "mnuIndividualRecords")
+            Dim person As frmIndividualRec = MainWindow.Child(Of frmIndividualRec)(f)
+            MainWindow.ToolItem(person, "btnAddNew").PerformClick()
             person.txtIndFName.Text = "Edith"
             person.txtIndSurname.Text = "Stone"
             person.cboInd_Sex.SelectedIndex = 1
-            person.Controls.Find("btnSave", True).Cast(Of Button)().Single().PerformClick()
+            MainWindow.Find(Of Button)(person, "btnSave").PerformClick()
             Assert.True(businessDB.tblPersonalName.found("Edith", "Stone"))
 
-            Click(f, "mnuHelp2", "mnuAboutWinFamily2")
-            Assert.Contains("frmAbout", answered)
-            f.Close()
-        End Using
-        answer.Stop()
+            MainWindow.Click(f, "mnuHelp2", "mnuAboutWinFamily2")
+            Assert.Contains(MainWindow.Seen, Function(s) s.StartsWith("frmAbout"))
+            Assert.Equal(1, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_PersonalName WHERE GivenName = @given", "Edith"))
+        Finally
+            MainWindow.Close(f)
+        End Try
     End Sub
 
 End Class
