@@ -202,14 +202,9 @@ Partial Public Class frmMain : Inherits System.Windows.Forms.Form
         End Try
     End Function
     Private Sub mnuCloseApp_Activate(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuExit.Click
-        ' The database connection is released and the app exits only when the user answers Yes.
-        If MsgBox(stExitApplication, MsgBoxStyle.YesNo Or MsgBoxStyle.Information) = MsgBoxResult.Yes Then
-            ' disposes database connection
-            ErrorLog.LogString("Exit app, OleDbProvider.disposeConnectio")
-            OleDbProvider.disposeConnection()
-            ErrorLog.LogString("Exit")
-            Application.Exit()
-        End If
+        ' Closing the main window asks once (frmMain_Closing); Yes releases the database
+        ' connection and ends the app.
+        Me.Close()
     End Sub
     ''' <summary>
     ''' Resets the selected record id, the partner id and every pending add-relative flag together,

@@ -86,12 +86,10 @@ Partial Public Class frmMain
                 MsgBox(stPleaseConnect & "...", MsgBoxStyle.Information)
             End If
 
-            ' When the trial is over, the purchase form is shown and then the application exits.
-            ' The Crystal thread below still starts, because Application.Exit does not leave this
-            ' method.
+            ' When the trial is over, the purchase form is shown and then the application ends.
             If boExceedTrial Then
                 showWinForm(Me, New frmPurchase, False, True)
-                Application.Exit()
+                End
             End If
             Dim th1 As New System.Threading.Thread(AddressOf loadCrystal)
             th1.Start()
@@ -122,6 +120,7 @@ Partial Public Class frmMain
         ' Any open child form is handled before CreateNewFamily disposes the connection.
         hasInstance()
         fname = CreateNewFamily(fname)
+        If fname Is Nothing Then Exit Sub
         MsgBox(stNewFamily, MsgBoxStyle.OkOnly, stNewFamilyCreated)
         Families()
     End Sub
@@ -546,7 +545,9 @@ Partial Public Class frmMain
                 System.IO.Directory.Delete(FBrowser.SelectedPath & "\" & family, True)
             End If
 
-            ' The whole current family folder is copied, subfolders included.
+            ' The whole current family folder is copied, subfolders included, after the connection
+            ' to the old family's file is released.
+            disposeConnection()
             CopyDirectory(glbfamily, FBrowser.SelectedPath & "\" & family)
             EditConfig(WFConfigPath & "\appsettings.config", "family", FBrowser.SelectedPath & "\" & family)
             ' The copied database keeps the old family name until this rename, which restores the
@@ -627,7 +628,11 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub mnuUpdatefromEVOOS_Activate(ByVal sender As Object, ByVal e As EventArgs) Handles mnuUpdatefromLANTARA2.Click
-
+        If IsConnectionAvailable() Then
+            checkupdate()
+        Else
+            MsgBox(stPleaseConnect & "...", MsgBoxStyle.Information)
+        End If
     End Sub
 
     Private Sub mnuPlaces_Activate(ByVal sender As Object, ByVal e As EventArgs) Handles mnuPlaces2.Click
@@ -637,10 +642,11 @@ Partial Public Class frmMain
 
     Private Sub frmMain_Closing(ByVal sender As Object, ByVal e As CancelEventArgs) Handles Me.Closing
 
-        ' Yes ends the whole application, including every child form. No cancels the close.
+        ' Yes releases the database connection and lets the main window close, which ends the
+        ' application. No cancels the close.
         If MsgBox(stExitApplication, MsgBoxStyle.Information + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
             e.Cancel = False
-            Application.Exit()
+            OleDbProvider.disposeConnection()
         Else
             e.Cancel = True
         End If
