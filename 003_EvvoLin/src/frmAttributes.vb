@@ -391,9 +391,9 @@ Public Class frmAttributes
             End If
             ' A name with a backslash is a full path; otherwise the family's folder for its type.
             If InStr(lstMultimedia.SelectedItems(0).subitems(2).text, "\") Then
-                Process.Start(lstMultimedia.SelectedItems(0).subitems(2).text)
+                Process.Start("xdg-open", """" & lstMultimedia.SelectedItems(0).subitems(2).text & """")
             Else
-                Process.Start(getMultimediaDirectory(lstMultimedia.SelectedItems(0).subitems(1).text, appSettings.f("family")) & lstMultimedia.SelectedItems(0).subitems(2).text)
+                Process.Start("xdg-open", """" & getMultimediaDirectory(lstMultimedia.SelectedItems(0).subitems(1).text, appSettings.f("family")) & lstMultimedia.SelectedItems(0).subitems(2).text & """")
             End If
         Catch ex As Exception
             ErrorLog.Log(ex)

@@ -17,7 +17,7 @@ Public Class frmFiles
     Private Sub btnOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpen.Click, lstFiles.DoubleClick
         If lstFiles.SelectedItem Is Nothing Then Exit Sub
         Try
-            Process.Start(Globals.glbfamily & "\files\" & lstFiles.SelectedItem.ToString)
+            Process.Start("xdg-open", """" & Globals.glbfamily & "\files\" & lstFiles.SelectedItem.ToString & """")
         Catch ex As Exception
             ErrorLog.Log(ex)
         End Try

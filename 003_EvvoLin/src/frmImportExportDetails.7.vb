@@ -340,7 +340,7 @@ Partial Public Class frmImportExportDetails
                                     ' Overwrites the copy from any earlier import, then opens it
                                     ' with the program Windows associates with .txt files.
                                     File.Copy(stImportLogPath, Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) + "\logs\ImportLog.txt", True)
-                                    System.Diagnostics.Process.Start(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) + "\logs\ImportLog.txt")
+                                    System.Diagnostics.Process.Start("xdg-open", """" & Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) + "\logs\ImportLog.txt""")
                                 End If
                             End If
                             boRet = False

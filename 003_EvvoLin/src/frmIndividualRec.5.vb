@@ -304,9 +304,9 @@ Partial Public Class frmIndividualRec
             ' A value with a backslash is used as a full path. Otherwise it is appended directly
             ' to the returned directory, which must therefore end with a separator.
             If InStr(lstMultimedia.SelectedItems(0).subitems(2).text, "\") <> 0 Then
-                _Process.Start(lstMultimedia.SelectedItems(0).subitems(2).text)
+                _Process.Start("xdg-open", """" & lstMultimedia.SelectedItems(0).subitems(2).text & """")
             Else
-                _Process.Start(BusinessRules.getMultimediaDirectory(lstMultimedia.SelectedItems(0).subitems(1).text, appSettings.f("family")) & lstMultimedia.SelectedItems(0).subitems(2).text)
+                _Process.Start("xdg-open", """" & BusinessRules.getMultimediaDirectory(lstMultimedia.SelectedItems(0).subitems(1).text, appSettings.f("family")) & lstMultimedia.SelectedItems(0).subitems(2).text & """")
             End If
         Catch ex As Exception
             ' Failures to open the file are only logged, and the user sees no message.

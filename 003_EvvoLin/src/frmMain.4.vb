@@ -244,7 +244,7 @@ Partial Public Class frmMain
         showWinForm(Me, New frmFiles, True, True)
     End Sub
     Private Sub btnPurchase_Activate(ByVal sender As Object, ByVal e As EventArgs) Handles mnuPurchase2.Click
-        Process.Start("http://shop.example/order/")
+        Process.Start("xdg-open", "http://shop.example/order/")
     End Sub
     Private Sub btnAboutRalnoRia_Activate(ByVal sender As Object, ByVal e As EventArgs)
         showWinForm(Me, New frmAbout, False, True)
@@ -605,7 +605,7 @@ Partial Public Class frmMain
             ' The log is copied to Documents\logs, overwriting any earlier copy, and the copy is
             ' opened rather than the file in the family folder.
             System.IO.File.Copy(importLog, Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "\logs\ImportLog.txt", True)
-            Process.Start(Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "\logs\ImportLog.txt")
+            Process.Start("xdg-open", """" & Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "\logs\ImportLog.txt""")
             Me.Cursor = Cursors.Default
         Else
             MessageBox.Show(stImportLogs, stFileNotFound, MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -2014,7 +2014,7 @@ Public Class frmWebsiteDialog
         Else
             Try
                 If Directory.Exists(frmWebsite.strPath) Then
-                    System.Diagnostics.Process.Start(frmWebsite.strPath)
+                    System.Diagnostics.Process.Start("xdg-open", """" & frmWebsite.strPath & """")
                 End If
             Catch ex As Exception
                 ErrorLog.Log(ex)

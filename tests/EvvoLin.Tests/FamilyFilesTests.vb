@@ -1,0 +1,114 @@
+Imports System.IO
+Imports Xunit
+
+''' <summary>
+''' The File menu's family jobs (FD1–FD4): a family is a folder holding a .ge7 file of its name.
+''' </summary>
+Public Class FamilyFilesTests
+
+    ''' <summary>Answers a folder dialog with the folder given, an input box with the text given, and a question with Yes.</summary>
+    Private Shared Function Answer(ByVal f As frmMain, ByVal folder As String, ByVal typed As String) As Func(Of Form, Boolean)
+        Return Function(box)
+                   If MainWindow.AllControls(box).OfType(Of TreeView)().Any() Then
+                       f.FBrowser.SelectedPath = folder
+                       box.DialogResult = DialogResult.OK
+                       Return True
+                   ElseIf MainWindow.AllControls(box).OfType(Of TextBox)().Any() Then
+                       MainWindow.AllControls(box).OfType(Of TextBox)().First().Text = typed
+                       Return MainWindow.ClickButton(box, "OK")
+                   End If
+                   Return MainWindow.ClickButton(box, "Yes")
+               End Function
+    End Function
+
+    ''' <summary>File > New makes the family folder and file and says so; a name that exists gives the error box only.</summary>
+    <Fact>
+    Public Sub NewFamilyMakesItsFileAndRefusesANameThatExists()
+        TestFamily.Open("First")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            MainWindow.Respond = Answer(f, Nothing, "Second")
+            MainWindow.Click(f, "mnuFile", "mnuNew")
+            Assert.True(File.Exists(Globals.WFFamilyPath & "Second/Second.ge7"))
+            Assert.Equal("Second", Globals.familyname)
+            Assert.Contains(MainWindow.Seen, Function(s) s.Contains("New family"))
+
+            MainWindow.Seen.Clear()
+            MainWindow.Click(f, "mnuFile", "mnuNew")
+            Assert.Contains(MainWindow.Seen, Function(s) s.Contains("exists"))
+            Assert.DoesNotContain(MainWindow.Seen, Function(s) s.Contains("New family"))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+    ''' <summary>A family folder made by TestFamily.Open with one person in it; the connection to it is released.</summary>
+    Private Shared Function FamilyWith(ByVal name As String, ByVal given As String) As String
+        TestFamily.Open(name)
+        TestFamily.AddPerson(given, "Lovell")
+        OleDbProvider.disposeConnection()
+        Return Globals.glbfamily
+    End Function
+
+    ''' <summary>File > Open > a family of the family folder switches the window to that family's file.</summary>
+    <Fact>
+    Public Sub OpenSwitchesToTheChosenFamily()
+        Dim other As String = FamilyWith("Other", "Ada")
+        TestFamily.Open("Home")
+        Directory.CreateDirectory(Globals.WFFamilyPath & "Other")
+        File.Copy(other & "/Other.ge7", Globals.WFFamilyPath & "Other/Other.ge7")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            Dim open As ToolStripMenuItem = f.Controls.OfType(Of MenuStrip)().Single().Items.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Name = "mnuFile").DropDownItems.Find("mnuOpen", True).OfType(Of ToolStripMenuItem)().Single()
+            open.DropDownItems.Cast(Of ToolStripItem)().Single(Function(i) i.Text = "Other").PerformClick()
+            Assert.Equal("Other", f.rbddfamily.Text)
+            Assert.Equal(1, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_PersonalName WHERE GivenName = @given", "Ada"))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+    ''' <summary>File > Open DB from other location opens a family folder elsewhere; a folder without its database is refused.</summary>
+    <Fact>
+    Public Sub OpenFromAnotherFolderOpensItsFamilyAndRefusesAFolderWithoutOne()
+        Dim away As String = FamilyWith("Away", "Ada")
+        TestFamily.Open("Home")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            MainWindow.Respond = Answer(f, Globals.WFStorePath, Nothing)
+            MainWindow.Click(f, "mnuFile", "mnuOpenDB2")
+            Assert.Contains(MainWindow.Seen, Function(s) s.Contains("No family database"))
+
+            MainWindow.Respond = Answer(f, away, Nothing)
+            MainWindow.Click(f, "mnuFile", "mnuOpenDB2")
+            Assert.Equal("Away", f.rbddfamily.Text)
+            Assert.Equal(1, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_PersonalName WHERE GivenName = @given", "Ada"))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+    ''' <summary>File > Save As copies the family to a new folder and name; a person added afterwards is stored in the copy.</summary>
+    <Fact>
+    Public Sub SaveAsStoresNewPeopleInTheCopy()
+        TestFamily.Open("Original")
+        TestFamily.AddPerson("Ada", "Lovell")
+        Dim target As String = Path.Combine(Path.GetTempPath(), "evvolin-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(target)
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            MainWindow.Respond = Answer(f, target, "Copy")
+            MainWindow.Click(f, "mnuFile", "mnuSaveAs2")
+            Assert.True(File.Exists(target & "/Copy/Copy.ge7"), String.Join(" ; ", MainWindow.Seen) & " " & String.Join(",", Directory.GetFileSystemEntries(target)))
+            Assert.Equal("Copy", f.rbddfamily.Text)
+
+            TestFamily.AddPerson("Carl", "Berg", "Male")
+            OleDbProvider.disposeConnection()
+            Assert.Equal(1, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_PersonalName WHERE GivenName = @given", "Carl"))
+            Assert.Equal(1, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_PersonalName WHERE GivenName = @given", "Ada"))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+End Class
