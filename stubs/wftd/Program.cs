@@ -20,7 +20,7 @@ static class Program
             if (line.StartsWith("0 ")) person = line.EndsWith(" INDI");
             else if (person && line.StartsWith("1 NAME "))
             {
-                list.Items.Add(line.Substring(7).Replace("/", " ").Trim());
+                list.Items.Add(line.Substring(7).Replace("/", "").Trim());
                 person = false;
             }
         }
