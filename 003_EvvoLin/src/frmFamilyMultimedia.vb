@@ -229,7 +229,7 @@ Public Class frmFamilyMultimedia
                 ext = Path.GetExtension(.txtFileName.Text)
                 tbl.Format = ext
                 Dim fullpathFile As String
-                fullpathFile = BusinessRules.getMultimediaDirectory(ext, appSettings.f("family")) + FN
+                fullpathFile = IIf(optCopyFile.Checked, BusinessRules.getMultimediaDirectory(ext, appSettings.f("family")), "") + FN
                 '' controllo se è già memorizzato un file con lo stesso nome 
 
                 If Not File.Exists(fullpathFile) Then
@@ -240,9 +240,9 @@ Public Class frmFamilyMultimedia
                     End If
                     ID = businessDB.tblMultimediaRecords.add(tbl)
                 Else
-                    ' The existing record is found by bare file name; an ID of 0 means none was
+                    ' The existing record is found by its stored file name (a link: the full path); an ID of 0 means none was
                     ' found, so a new record is added.
-                    ID = businessDB.tblMultimediaRecords.sel(Path.GetFileName(.txtFileName.Text))
+                    ID = businessDB.tblMultimediaRecords.sel(FN)
                     tbl.MultimediaRecordID = ID
                     If (ID = 0) Then
                         ID = businessDB.tblMultimediaRecords.add(tbl)
@@ -258,6 +258,7 @@ Public Class frmFamilyMultimedia
                     ' A new link first looks for one already joining this record to the same
                     ' owner.
                     _MultimediaLinkID = businessDB.tblMultimediaLinks.sel(ID, _OwnerID, _OwnerType)
+                    tbl.MultimediaLinkID = _MultimediaLinkID
 
                     If _MultimediaLinkID > 0 Then
                         Call businessDB.tblMultimediaLinks.edit(tbl)
@@ -266,6 +267,7 @@ Public Class frmFamilyMultimedia
                     Call businessDB.tblMultimediaLinks.add(tbl)
 
                 Else
+                    tbl.MultimediaLinkID = _MultimediaLinkID
                     Call businessDB.tblMultimediaLinks.edit(tbl)
                 End If
 

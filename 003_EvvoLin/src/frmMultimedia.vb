@@ -236,9 +236,10 @@ Public Class frmMultimedia
 
                 '/ Copy File to working directory
                 '/--------------------------------------------------------------
-                Dim stNewFilename As String = BusinessRules.getMultimediaDirectory(stFilename, appSettings.f("family")) & newFilename
+                Dim stNewFilename As String = IIf(optCopyFile.Checked, BusinessRules.getMultimediaDirectory(stFilename, appSettings.f("family")), "") & newFilename
 
-                ' If a file of that name is already in the working folder, it is not copied again.
+                ' If a file of that name is already in the working folder (a link: the linked file
+                ' itself), it is not copied again.
                 ' The media record is then looked up by file name, and it is edited if found or
                 ' added if not.
                 If Not IO.File.Exists(stNewFilename) Then
@@ -254,7 +255,7 @@ Public Class frmMultimedia
                     MultimediaRecordID = businessDB.tblMultimediaRecords.add(objMultimedia)
                 Else
 
-                    MultimediaRecordID = businessDB.tblMultimediaRecords.sel(System.IO.Path.GetFileName(.txtFileName.Text))
+                    MultimediaRecordID = businessDB.tblMultimediaRecords.sel(newFilename)
                     objMultimedia.MultimediaRecordID = MultimediaRecordID
 
                     If MultimediaRecordID = 0 Then
@@ -276,6 +277,7 @@ Public Class frmMultimedia
                     ' With no link ID, look for an existing link with the same record, owner ID
                     ' and owner type, and edit it, so saving twice does not add a duplicate link.
                     _MultimediaLinkID = businessDB.tblMultimediaLinks.sel(MultimediaRecordID, _OwnerID, _OwnerType)
+                    objMultimedia.MultimediaLinkID = _MultimediaLinkID
 
                     If _MultimediaLinkID > 0 Then
                         businessDB.tblMultimediaLinks.edit(objMultimedia)
@@ -283,6 +285,7 @@ Public Class frmMultimedia
                         businessDB.tblMultimediaLinks.add(objMultimedia)
                     End If
                 Else
+                    objMultimedia.MultimediaLinkID = _MultimediaLinkID
                     businessDB.tblMultimediaLinks.edit(objMultimedia)
                 End If
 

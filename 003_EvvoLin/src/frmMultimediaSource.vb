@@ -174,7 +174,7 @@ Public Class frmMultimediaSource
                 ' Format and the folder chosen by getMultimediaDirectory.
                 Dim Extension As String = IO.Path.GetExtension(txtFileName.Text)
                 oMultimediaLink.Format = Extension
-                Dim SavedFileName As String = BusinessRules.getMultimediaDirectory(Extension, appSettings.f("family")) & MultimediaFileName
+                Dim SavedFileName As String = CStr(IIf(optCopyFile.Checked, BusinessRules.getMultimediaDirectory(Extension, appSettings.f("family")), "")) & MultimediaFileName
                 ' File.Copy without overwrite throws when the target exists, so a copy is only
                 ' attempted for a target that is not there yet. If the target exists, the record
                 ' is looked up and edited instead.
@@ -187,9 +187,9 @@ Public Class frmMultimediaSource
                     MultimediaRecordID = businessDB.tblMultimediaRecords.add(oMultimediaLink)
                 Else
 
-                    ' The lookup is by bare file name, and a result of 0 means no record exists,
+                    ' The lookup is by the stored file name (a link: the full path), and a result of 0 means no record exists,
                     ' so one is added.
-                    MultimediaRecordID = businessDB.tblMultimediaRecords.sel(System.IO.Path.GetFileName(txtFileName.Text))
+                    MultimediaRecordID = businessDB.tblMultimediaRecords.sel(MultimediaFileName)
                     oMultimediaLink.MultimediaRecordID = MultimediaRecordID
                     If MultimediaRecordID = 0 Then
                         MultimediaRecordID = businessDB.tblMultimediaRecords.add(oMultimediaLink)
@@ -202,12 +202,14 @@ Public Class frmMultimediaSource
                 oMultimediaLink.MultimediaRecordID = MultimediaRecordID
                 If _MultimediaLinkID = 0 Then
                     _MultimediaLinkID = businessDB.tblMultimediaLinks.sel(MultimediaRecordID, _SourceRecordID, _OwnerType)
+                    oMultimediaLink.MultimediaLinkID = _MultimediaLinkID
                     If _MultimediaLinkID > 0 Then
                         businessDB.tblMultimediaLinks.edit(oMultimediaLink)
                     End If
 
                     businessDB.tblMultimediaLinks.add(oMultimediaLink)
                 Else
+                    oMultimediaLink.MultimediaLinkID = _MultimediaLinkID
                     businessDB.tblMultimediaLinks.edit(oMultimediaLink)
                 End If
 

@@ -1,0 +1,74 @@
+Imports System.IO
+Imports System.Reflection
+Imports Xunit
+Imports EvvoLin
+
+''' <summary>
+''' Multimedia of people, events, families and sources: adding, editing (copied or linked), the
+''' person's photo, and opening a linked file, each from the person or family screen's own links.
+''' </summary>
+<Collection("Database")>
+Public Class MultimediaTests
+
+    ''' <summary>Clicks a link label as its user does (its Click, or its LinkClicked, event).</summary>
+    Private Shared Sub ClickLink(ByVal parent As Control, ByVal name As String)
+        Dim link As LinkLabel = MainWindow.Find(Of LinkLabel)(parent, name)
+        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(link, {EventArgs.Empty})
+        GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(link, {New LinkLabelLinkClickedEventArgs(If(link.Links.Count > 0, link.Links(0), New LinkLabel.Link()))})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Opens the first person of the person screen's list, as a double-click on it does.</summary>
+    Private Shared Sub OpenFirstPerson(ByVal person As frmIndividualRec)
+        Dim list As GlacialComponents.Controls.GlacialList = MainWindow.Find(Of GlacialComponents.Controls.GlacialList)(person, "lstSearch")
+        list.Items(0).Selected = True
+        GetType(Control).GetMethod("OnDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(list, {EventArgs.Empty})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>A small file of the test's own, standing for a picture or a document.</summary>
+    Private Shared Function TempFile(ByVal extension As String) As String
+        Dim name As String = Path.Combine(Path.GetTempPath(), "evvolin-" & Guid.NewGuid.ToString("N") & extension)
+        Using bmp As New Bitmap(4, 4)
+            bmp.Save(name, Imaging.ImageFormat.Png)
+        End Using
+        Return name
+    End Function
+
+    ''' <summary>
+    ''' Data > Individual records, Add multimedia as a link, then Edit it: the title changes in the
+    ''' one record the link points at, and no second record is made.
+    ''' </summary>
+    <Fact>
+    Public Sub EditingALinkedItemKeepsOneRecord()
+        TestFamily.Open("Media")
+        Dim id As Integer = TestFamily.AddPerson("Ada", "Lovell")
+        Dim picture As String = TempFile(".png")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            MainWindow.Click(f, "mnuData2", "mnuIndividualRecords")
+            Dim person As frmIndividualRec = MainWindow.Child(Of frmIndividualRec)(f)
+            OpenFirstPerson(person)
+            ClickLink(person, "lnkInd_AddMultimedia")
+            Dim media As frmMultimedia = person.frmMultimedia
+            media.optProvideLink.Checked = True
+            media.txtTitle.Text = "Portrait"
+            media.txtFileName.Text = picture
+            media.btnSave.PerformClick()
+            Assert.Equal(1, person.lstMultimedia.Items.Count)
+
+            person.lstMultimedia.Items(0).Selected = True
+            ClickLink(person, "lnkInd_EditMultimedia")
+            Assert.Equal(picture, person.frmMultimedia.txtFileName.Text)
+            person.frmMultimedia.txtTitle.Text = "Portrait, 1850"
+            person.frmMultimedia.btnSave.PerformClick()
+
+            Assert.Equal(1, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_MultimediaRecords WHERE del = 0"))
+            Assert.Equal("Portrait, 1850", MainWindow.Scalar("SELECT r.Title FROM tbl_MultimediaLinks l INNER JOIN tbl_MultimediaRecords r ON l.MultimediaRecordID = r.MultimediaRecordID WHERE l.del = 0 AND l.OwnerID = @id", id))
+            Assert.Equal(1, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_MultimediaLinks WHERE del = 0"))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+End Class
