@@ -453,10 +453,10 @@ Public Class frmFamilyEvent
             End If
 
             Dim p As New Process
-            ' A filename containing a backslash is opened as a full path. Otherwise it is joined
+            ' A filename containing a backslash or slash is opened as a full path. Otherwise it is joined
             ' to the multimedia folder for its type (column 1) and the current family. Columns are
             ' title 0, type 1, filename 2.
-            If InStr(lstMultimedia.SelectedItems(0).subitems(2).text, "\") Then
+            If InStr(Replace(lstMultimedia.SelectedItems(0).subitems(2).text, "/", "\"), "\") Then
                 p.Start(lstMultimedia.SelectedItems(0).subitems(2).text)
             Else
                 p.Start(getMultimediaDirectory(lstMultimedia.SelectedItems(0).subitems(1).text, appSettings.f("family")) & lstMultimedia.SelectedItems(0).subitems(2).text)

@@ -21,11 +21,11 @@ Partial Public Class frmFamilyInfo
 
             Dim ProcessProperty As New Process
 
-            ' A backslash in the file name column means it already holds a full path and is
+            ' A backslash or slash in the file name column means it already holds a full path and is
             ' started as is. Otherwise the name is joined to the multimedia directory for the type
             ' column and the current family. InStr returns the position found or 0, and 0 counts
             ' as False.
-            If InStr(lstMultimedia.SelectedItems(0).subitems(2).text, "\") Then
+            If InStr(Replace(lstMultimedia.SelectedItems(0).subitems(2).text, "/", "\"), "\") Then
                 ProcessProperty.Start(lstMultimedia.SelectedItems(0).subitems(2).text)
             Else
                 ProcessProperty.Start(getMultimediaDirectory(lstMultimedia.SelectedItems(0).subitems(1).text, appSettings.f("family")) & _

@@ -486,10 +486,10 @@ Public Class frmFamilySourceCitation
             End If
 
             Dim proc As New System.Diagnostics.Process()
-            ' Subitem 2 is the Filename column. A value containing "\" is opened as a full path.
+            ' Subitem 2 is the Filename column. A value containing "\" or "/" is opened as a full path.
             ' Otherwise it is joined to the multimedia folder worked out from the Type column
             ' (subitem 1) and the family setting.
-            If InStr(CStr(Me.lstMultimedia.SelectedItems(0).subitems(2).text), "\") Then
+            If InStr(Replace(CStr(Me.lstMultimedia.SelectedItems(0).subitems(2).text), "/", "\"), "\") Then
                 ' Process.Start opens the file with the program associated with its type.
                 proc.Start(Me.lstMultimedia.SelectedItems(0).subitems(2).text)
             Else

@@ -768,9 +768,9 @@ Public Class frmIndividualEvent
                 Exit Sub
             End If
             Dim p As New Process
-            ' A file name containing a backslash is opened as a full path. Otherwise the family's
+            ' A file name containing a backslash or slash is opened as a full path. Otherwise the family's
             ' multimedia directory for the type in column 1 is prefixed.
-            If InStr(lstMultimedia.SelectedItems(0).subitems(2).text, "\") Then
+            If InStr(Replace(lstMultimedia.SelectedItems(0).subitems(2).text, "/", "\"), "\") Then
                 p.Start(lstMultimedia.SelectedItems(0).subitems(2).text)
             Else
                 p.Start(getMultimediaDirectory(lstMultimedia.SelectedItems(0).subitems(1).text, appSettings.f("family")) & lstMultimedia.SelectedItems(0).subitems(2).text)

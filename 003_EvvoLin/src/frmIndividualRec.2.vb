@@ -543,9 +543,9 @@ Partial Public Class frmIndividualRec
                 ' LastIndexOf is 0-based and Mid is 1-based, so the result keeps the dot. For
                 ' example, "a.jpg" gives index 1, Mid starts at 2, and the result is ".jpg".
                 _extension = Mid(oInfo.Filename, oInfo.Filename.LastIndexOf(".") + 1, oInfo.Filename.Length)
-                ' A name containing a backslash is used as a full path. Otherwise it is resolved
+                ' A name containing a backslash or slash is used as a full path. Otherwise it is resolved
                 ' in the multimedia directory for its extension.
-                If InStr(oInfo.Filename, "\") <> 0 Then
+                If InStr(Replace(oInfo.Filename, "/", "\"), "\") <> 0 Then
                     stFile = oInfo.Filename
                 Else
                     stFile = BusinessRules.getMultimediaDirectory(_extension, appSettings.f("family")) + oInfo.Filename

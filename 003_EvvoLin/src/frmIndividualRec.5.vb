@@ -301,9 +301,9 @@ Partial Public Class frmIndividualRec
             End If
 
             Dim _Process As New System.Diagnostics.Process()
-            ' A value with a backslash is used as a full path. Otherwise it is appended directly
+            ' A value with a backslash or slash is used as a full path. Otherwise it is appended directly
             ' to the returned directory, which must therefore end with a separator.
-            If InStr(lstMultimedia.SelectedItems(0).subitems(2).text, "\") <> 0 Then
+            If InStr(Replace(lstMultimedia.SelectedItems(0).subitems(2).text, "/", "\"), "\") <> 0 Then
                 _Process.Start(lstMultimedia.SelectedItems(0).subitems(2).text)
             Else
                 _Process.Start(BusinessRules.getMultimediaDirectory(lstMultimedia.SelectedItems(0).subitems(1).text, appSettings.f("family")) & lstMultimedia.SelectedItems(0).subitems(2).text)

@@ -717,9 +717,9 @@ Public Class frmSourceCitation
         Dim Message As New System.Diagnostics.Process()
 
         ' Subitems follow the designer columns: 0 Title, 1 Type, 2 Filename. A filename containing
-        ' a backslash is started as a full path. Otherwise it is joined to the multimedia
+        ' a backslash or slash is started as a full path. Otherwise it is joined to the multimedia
         ' directory for its type and the current family.
-        If InStr(lstMultimedia.SelectedItems(0).subitems(2).text, "\") <> 0 Then
+        If InStr(Replace(lstMultimedia.SelectedItems(0).subitems(2).text, "/", "\"), "\") <> 0 Then
           Message.Start(lstMultimedia.SelectedItems(0).subitems(2).text)
         Else
           Message.Start(getMultimediaDirectory(lstMultimedia.SelectedItems(0).subitems(1).text, appSettings.f("family")) & lstMultimedia.SelectedItems(0).subitems(2).text)

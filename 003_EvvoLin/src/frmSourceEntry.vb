@@ -389,7 +389,7 @@ Public Class frmSourceEntry
             End If
             Dim p As New Process
             'subitems(2) = filename
-            If InStr(lstMultimedia.SelectedItems(0).subitems(2).text, "\") Then
+            If InStr(Replace(lstMultimedia.SelectedItems(0).subitems(2).text, "/", "\"), "\") Then
                 p.Start(lstMultimedia.SelectedItems(0).subitems(2).text)
             Else
 

@@ -71,4 +71,74 @@ Public Class MultimediaTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Change photo, linked to a picture outside the family: the photo is stored by its path and
+    ''' shows again when the person is opened anew.
+    ''' </summary>
+    <Fact>
+    Public Sub ALinkedPhotoShowsAgainOnReopeningThePerson()
+        TestFamily.Open("Photo")
+        Dim id As Integer = TestFamily.AddPerson("Ada", "Lovell")
+        Dim picture As String = TempFile(".png")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            MainWindow.Click(f, "mnuData2", "mnuIndividualRecords")
+            Dim person As frmIndividualRec = MainWindow.Child(Of frmIndividualRec)(f)
+            OpenFirstPerson(person)
+            MainWindow.Respond = Function(box)
+                                     Dim photo As frmMultimediaInd = TryCast(box, frmMultimediaInd)
+                                     If photo Is Nothing Then Return False
+                                     photo.optProvideLink.Checked = True
+                                     photo.txtTitle.Text = "Portrait"
+                                     photo.txtFileName.Text = picture
+                                     photo.btnSave.PerformClick()
+                                     Return True
+                                 End Function
+            ClickLink(person, "lnkChangePhoto")
+            Assert.Equal(picture, MainWindow.Scalar("SELECT Filename FROM tbl_IndividualRecords WHERE IndividualRecordID = @id", id))
+
+            person.picPhoto.Image = Nothing
+            OpenFirstPerson(person)
+            Assert.NotNull(person.picPhoto.Image)
+            Assert.Equal(picture, person.picPhoto.Tag.ToString)
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Load Multimedia File on a person's linked file hands that file's own path on to be opened
+    ''' (the file is a script that Mono runs directly, noting the path it was started by).
+    ''' </summary>
+    <Fact>
+    Public Sub OpeningALinkedFileHandsOnItsOwnPath()
+        TestFamily.Open("Open")
+        Dim id As Integer = TestFamily.AddPerson("Ada", "Lovell")
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "evvolin-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(folder)
+        Dim script As String = Path.Combine(folder, "letter.sh")
+        File.WriteAllText(script, "#!/bin/sh" & vbLf & "echo ""$0"" > """ & folder & "/started.txt""" & vbLf)
+        Process.Start("chmod", "+x """ & script & """").WaitForExit()
+        Dim item As New businessInfo.tblMultimediaLinks With {.Title = "Letter", .File = script, .Format = ".sh", .isLink = True, .OwnerID = id, .OwnerType = OwnerType.IndRec.ToString}
+        item.MultimediaRecordID = businessDB.tblMultimediaRecords.add(item)
+        businessDB.tblMultimediaLinks.add(item)
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            MainWindow.Click(f, "mnuData2", "mnuIndividualRecords")
+            Dim person As frmIndividualRec = MainWindow.Child(Of frmIndividualRec)(f)
+            OpenFirstPerson(person)
+            person.lstMultimedia.Items(0).Selected = True
+            ClickLink(person, "lnkLoadMultimediaFile")
+
+            Dim started As String = Path.Combine(folder, "started.txt")
+            For waited As Integer = 1 To 50
+                If File.Exists(started) Then Exit For
+                Threading.Thread.Sleep(100)
+            Next
+            Assert.Equal(script, File.ReadAllText(started).Trim)
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
 End Class
