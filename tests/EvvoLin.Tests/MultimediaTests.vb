@@ -141,4 +141,98 @@ Public Class MultimediaTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Add event, then the event's Add multimedia, copying a picture: the file is copied into the
+    ''' family's images folder and linked to that event.
+    ''' </summary>
+    <Fact>
+    Public Sub EventMultimediaIsCopiedAndLinkedToTheEvent()
+        TestFamily.Open("EventMedia")
+        TestFamily.AddPerson("Ada", "Lovell")
+        Dim picture As String = TempFile(".png")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            MainWindow.Click(f, "mnuData2", "mnuIndividualRecords")
+            Dim person As frmIndividualRec = MainWindow.Child(Of frmIndividualRec)(f)
+            OpenFirstPerson(person)
+            ClickLink(person, "lnkInd_AddEvents")
+            person.frmIndividualEvent.cboEvent.SelectedIndex = 0
+            ClickLink(person, "lnkAddMultimedia")
+            person.frmMultimedia.optCopyFile.Checked = True
+            person.frmMultimedia.txtTitle.Text = "Baptism record"
+            person.frmMultimedia.txtFileName.Text = picture
+            person.frmMultimedia.btnSave.PerformClick()
+
+            Assert.True(File.Exists(Globals.glbfamily & "/images/" & Path.GetFileName(picture)))
+            Assert.Equal(Path.GetFileName(picture), MainWindow.Scalar("SELECT r.File FROM tbl_MultimediaLinks l INNER JOIN tbl_MultimediaRecords r ON l.MultimediaRecordID = r.MultimediaRecordID INNER JOIN tbl_IndividualEvents e ON l.OwnerID = e.IndividualEventID WHERE l.del = 0 AND l.OwnerType = @type", "IndEve"))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Data > Family on a couple, then the family's Add multimedia, linking a picture: the family
+    ''' record gets the link, with the picture's own path.
+    ''' </summary>
+    <Fact>
+    Public Sub FamilyMultimediaIsLinkedToTheFamily()
+        TestFamily.Open("FamilyMedia")
+        Dim husband As Integer = TestFamily.AddPerson("John", "Smith", "Male")
+        Dim wife As Integer = TestFamily.AddPerson("Mary", "Smith")
+        Dim family As Integer = businessDB.tblFamilyRecords.add()
+        businessDB.tblSpouseToFamilyLink.AddParent(husband, Tags.HUSB, family)
+        businessDB.tblSpouseToFamilyLink.AddParent(wife, Tags.WIFE, family)
+        Dim picture As String = TempFile(".png")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            f._IndividualRecordID = husband
+            MainWindow.Click(f, "mnuData2", "mnuFamily")
+            Dim families As frmFamilies = MainWindow.Child(Of frmFamilies)(f)
+            families.tabFamilies.SelectedIndex = 1
+            Dim info As frmFamilyInfo = families.frmFamilyInfo
+            info.cboPartners.SelectedIndex = 0
+            ClickLink(info.pnlFamilyInfo, "lnkInd_AddMultimedia")
+            info.frmFamilyMultimedia.optProvideLink.Checked = True
+            info.frmFamilyMultimedia.txtTitle.Text = "Wedding"
+            info.frmFamilyMultimedia.txtFileName.Text = picture
+            info.frmFamilyMultimedia.btnSave.PerformClick()
+
+            Assert.Equal(picture, MainWindow.Scalar("SELECT r.File FROM tbl_MultimediaLinks l INNER JOIN tbl_MultimediaRecords r ON l.MultimediaRecordID = r.MultimediaRecordID WHERE l.del = 0 AND l.OwnerType = @type AND l.OwnerID = @id", "FamRec", family))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Data > Master source, Add a source, then its Add multimedia, linking a document: the source
+    ''' is saved and the linked document is joined to it.
+    ''' </summary>
+    <Fact>
+    Public Sub SourceMultimediaIsLinkedToTheSource()
+        TestFamily.Open("SourceMedia")
+        Dim picture As String = TempFile(".png")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            MainWindow.Respond = Function(box)
+                                     Dim sources As frmMasterSource = TryCast(box, frmMasterSource)
+                                     If sources Is Nothing OrElse sources.Tag IsNot Nothing Then Return False
+                                     sources.Tag = "answered"
+                                     sources.btnAdd.PerformClick()
+                                     sources.frmSourceEntry.txtTitle.Text = "Parish book"
+                                     ClickLink(sources.frmSourceEntry.pnlSource, "lnkSource_AddMultimedia")
+                                     Dim media As frmMultimediaSource = sources.frmSourceEntry.frmMultimediaSource
+                                     media.optProvideLink.Checked = True
+                                     media.txtTitle.Text = "Page 12"
+                                     media.txtFileName.Text = picture
+                                     media.btnSave.PerformClick()
+                                     Return False
+                                 End Function
+            MainWindow.Click(f, "mnuData2", "mnuMasterSouce")
+
+            Assert.Equal(picture, MainWindow.Scalar("SELECT r.File FROM tbl_MultimediaLinks l INNER JOIN tbl_MultimediaRecords r ON l.MultimediaRecordID = r.MultimediaRecordID INNER JOIN tbl_SourceRecords s ON l.OwnerID = s.SourceRecordID WHERE l.del = 0 AND l.OwnerType = @type AND s.Title = @title", "SouRec", "Parish book"))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
 End Class
