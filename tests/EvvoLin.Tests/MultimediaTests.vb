@@ -11,7 +11,7 @@ Imports EvvoLin
 Public Class MultimediaTests
 
     ''' <summary>Clicks a link label as its user does (its Click, or its LinkClicked, event).</summary>
-    Private Shared Sub ClickLink(ByVal parent As Control, ByVal name As String)
+    Friend Shared Sub ClickLink(ByVal parent As Control, ByVal name As String)
         Dim link As LinkLabel = MainWindow.Find(Of LinkLabel)(parent, name)
         GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(link, {EventArgs.Empty})
         GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(link, {New LinkLabelLinkClickedEventArgs(If(link.Links.Count > 0, link.Links(0), New LinkLabel.Link()))})
@@ -19,7 +19,7 @@ Public Class MultimediaTests
     End Sub
 
     ''' <summary>Opens the first person of the person screen's list, as a double-click on it does.</summary>
-    Private Shared Sub OpenFirstPerson(ByVal person As frmIndividualRec)
+    Friend Shared Sub OpenFirstPerson(ByVal person As frmIndividualRec)
         Dim list As GlacialComponents.Controls.GlacialList = MainWindow.Find(Of GlacialComponents.Controls.GlacialList)(person, "lstSearch")
         list.Items(0).Selected = True
         GetType(Control).GetMethod("OnDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(list, {EventArgs.Empty})
