@@ -106,4 +106,129 @@ Public Class GedcomTests
         End Try
     End Sub
 
+    ''' <summary>File > Import/Export opens the GEDCOM window listing the family's people, ready to export.</summary>
+    <Fact>
+    Public Sub GedcomWindowListsTheFamilysPeople()
+        TestFamily.Open("GedWindow")
+        TestFamily.AddPerson("Eva", "Held")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            MainWindow.Click(f, "mnuFile", "mnuGedcom")
+            Dim window As frmImportExport = MainWindow.Child(Of frmImportExport)(f)
+            Assert.Contains(MainWindow.Rows(window.lstIndividual), Function(r) r.Contains("Eva|Held"))
+            Assert.True(window.btnExport.Enabled)
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Tools > Import logs copies the family's import log to the logs folder in Documents and hands
+    ''' that copy on to be opened (the log is a script that Mono runs directly, noting the path it
+    ''' was started by); with no log it says the file is not found.
+    ''' </summary>
+    <Fact>
+    Public Sub ImportLogsOpensACopyOfTheFamilysLog()
+        TestFamily.Open("GedLog")
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "evvolin-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(folder)
+        Dim started As String = Path.Combine(folder, "started.txt")
+        Dim copy As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "logs", "ImportLog.txt")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            MainWindow.Click(f, "mnuTools2", "mnuImportLogs2")
+            Assert.Contains("MessageBoxForm: Import logs.", MainWindow.Seen)
+
+            Dim log As String = Path.Combine(Globals.glbfamily, "ImportLog.txt")
+            File.WriteAllText(log, "#!/bin/sh" & vbLf & "echo ""$0"" > """ & started & """" & vbLf)
+            Process.Start("chmod", "+x """ & log & """").WaitForExit()
+            MainWindow.Click(f, "mnuTools2", "mnuImportLogs2")
+            For waited As Integer = 1 To 50
+                If File.Exists(started) Then Exit For
+                Threading.Thread.Sleep(100)
+            Next
+            Assert.Equal(File.ReadAllText(log), File.ReadAllText(copy))
+            Assert.Equal(Path.GetFullPath(copy), Path.GetFullPath(File.ReadAllText(started).Trim))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Tools > Import data (WF7) copies each family of the earlier version's folder (named by the
+    ''' setting wf7familypath) into the family folder, and the family list then offers it.
+    ''' </summary>
+    <Fact>
+    Public Sub ImportWF7BringsInTheEarlierFamily()
+        TestFamily.Open("GedWF7")
+        Dim old As String = Path.Combine(Path.GetTempPath(), "evvolin-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(Path.Combine(old, "Smith", "images"))
+        File.Copy(Globals.WFAppPath & "/ralnoria.ge7", Path.Combine(old, "Smith", "Smith" & Globals.Extension))
+        File.WriteAllText(Path.Combine(old, "Smith", "images", "a.jpg"), "photo")
+        BusinessRules.RegistryWrite("", "familypath", Globals.WFFamilyPath)
+        BusinessRules.RegistryWrite("", "wf7familypath", old)
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            MainWindow.Click(f, "mnuTools2", "mnu_ImportWF7")
+
+            Assert.True(File.Exists(Globals.WFFamilyPath & "Smith/Smith" & Globals.Extension))
+            Assert.True(File.Exists(Globals.WFFamilyPath & "Smith/images/a.jpg"))
+            Assert.Contains(f.rbddfamily.Items.Cast(Of Object)(), Function(i) i.Text = "Smith")
+        Finally
+            MainWindow.Close(f)
+            Using settings As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\RalnoRia\2009", True)
+                settings.DeleteValue("familypath", False)
+                settings.DeleteValue("wf7familypath", False)
+            End Using
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The first start of the program (no NewInstall setting yet) copies the earlier version's
+    ''' families into the family folder before the licence check: the program is started in a
+    ''' home of its own, whose settings name an earlier family folder, and stopped once it is in.
+    ''' </summary>
+    <Fact>
+    Public Sub FirstStartBringsInTheEarlierFamilies()
+        Dim home As String = Path.Combine(Path.GetTempPath(), "evvolin-" & Guid.NewGuid.ToString("N"))
+        Dim old As String = Path.Combine(home, "wf7")
+        Directory.CreateDirectory(Path.Combine(old, "Smith"))
+        File.WriteAllText(Path.Combine(old, "Smith", "Smith.ge7"), "smith")
+        ' the setting as the registry of Mono keeps it, in that home
+        Dim settings As String = Path.Combine(home, ".mono", "registry", "CurrentUser", "software", "ralnoria", "2009")
+        Directory.CreateDirectory(settings)
+        File.WriteAllText(Path.Combine(settings, "values.xml"), "<values><value name=""wf7familypath"" type=""string"">" & old & "</value></values>")
+        Dim start As New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "EvvoLin.exe") & """") With {.UseShellExecute = False}
+        start.EnvironmentVariables("HOME") = home
+        Dim copied As String = Path.Combine(home, "RalnoRia", "family", "Smith", "Smith.ge7")
+        Using program As Process = Process.Start(start)
+            Try
+                For waited As Integer = 1 To 300
+                    If File.Exists(copied) OrElse program.HasExited Then Exit For
+                    Threading.Thread.Sleep(100)
+                Next
+                Threading.Thread.Sleep(300)
+            Finally
+                If Not program.HasExited Then program.Kill()
+            End Try
+        End Using
+        Assert.Equal("smith", File.ReadAllText(copied))
+    End Sub
+
+    ''' <summary>File > Send log and db to dev packs the open family's folder into a zip in the store folder.</summary>
+    <Fact>
+    Public Sub SendLogAndDbPacksTheFamily()
+        TestFamily.Open("GedSend")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            MainWindow.Click(f, "mnuFile", "mnuSendLogAndDbToDevToolStripMenuItem")
+
+            Dim zip As String = Directory.GetFiles(Globals.WFStorePath, "GedSend_*.zip").Single()
+            Dim names As String = System.Text.Encoding.GetEncoding(28591).GetString(File.ReadAllBytes(zip))
+            Assert.Contains("GedSend/GedSend" & Globals.Extension, names)
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
 End Class
