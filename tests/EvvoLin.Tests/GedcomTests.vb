@@ -68,6 +68,7 @@ Public Class GedcomTests
             MainWindow.Respond = Function(box) Answer(box, ged, "")
             MainWindow.Find(Of Button)(window, "btnImport").PerformClick()
 
+            Assert.Contains(MainWindow.Seen, Function(s) s.Contains("Successfully imported"))
             Assert.Equal(1, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_PersonalName WHERE GivenName = @given AND Surname = @surname", "José", "Ortega"))
             Assert.Equal(4, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_IndividualRecords WHERE del = 0"))
             Assert.Equal(1, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_ChildToFamilyLink"))
@@ -226,6 +227,27 @@ Public Class GedcomTests
             Dim zip As String = Directory.GetFiles(Globals.WFStorePath, "GedSend_*.zip").Single()
             Dim names As String = System.Text.Encoding.GetEncoding(28591).GetString(File.ReadAllBytes(zip))
             Assert.Contains("GedSend/GedSend" & Globals.Extension, names)
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+    ''' <summary>A file with no TRLR line is taken as cut short: the import says so and brings in nothing.</summary>
+    <Fact>
+    Public Sub ImportRefusesAFileWithoutItsTrailer()
+        TestFamily.Open("GedCut")
+        Dim ged As String = WriteGedcom("UTF-8", "Jose", New System.Text.UTF8Encoding(False), False)
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            MainWindow.Click(f, "mnuFile", "mnuGedcom")
+            Dim window As frmImportExport = MainWindow.Child(Of frmImportExport)(f)
+            window.optAddToFamily.Checked = True
+            MainWindow.Respond = Function(box) Answer(box, ged, "")
+            MainWindow.Find(Of Button)(window, "btnImport").PerformClick()
+
+            Assert.Contains("MessageBoxForm: Gedcom incomplete.", MainWindow.Seen)
+            Assert.Equal(0, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_IndividualRecords"))
+            Assert.True(TakesInput(f))
         Finally
             MainWindow.Close(f)
         End Try

@@ -235,4 +235,35 @@ Public Class MultimediaTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Person multimedia rules: with no title nothing is saved; a file copied in a second time is
+    ''' not copied again, and its one record and link are updated rather than doubled.
+    ''' </summary>
+    <Fact>
+    Public Sub MultimediaNeedsATitleAndKeepsOneRecordPerCopiedFile()
+        TestFamily.Open("MediaRules")
+        TestFamily.AddPerson("Ada", "Lovell")
+        Dim picture As String = TempFile(".png")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            MainWindow.Click(f, "mnuData2", "mnuIndividualRecords")
+            Dim person As frmIndividualRec = MainWindow.Child(Of frmIndividualRec)(f)
+            OpenFirstPerson(person)
+            For Each title As String In {"", "Portrait", "Portrait, 1850"}
+                If person.frmMultimedia Is Nothing Then ClickLink(person, "lnkInd_AddMultimedia")
+                person.frmMultimedia.optCopyFile.Checked = True
+                person.frmMultimedia.txtTitle.Text = title
+                person.frmMultimedia.txtFileName.Text = picture
+                person.frmMultimedia.btnSave.PerformClick()
+                If title = "" Then Assert.Equal(0, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_MultimediaRecords"))
+            Next
+
+            Assert.Equal("Portrait, 1850", MainWindow.Scalar("SELECT Title FROM tbl_MultimediaRecords WHERE del = 0"))
+            Assert.Equal(1, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_MultimediaRecords"))
+            Assert.Equal(1, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_MultimediaLinks"))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
 End Class
