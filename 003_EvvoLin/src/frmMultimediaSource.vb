@@ -91,6 +91,8 @@ Public Class frmMultimediaSource
                 oMultimediaLink = businessDB.tblMultimediaLinks.sel(_MultimediaLinkID)
                 .txtTitle.Text = oMultimediaLink.Title
                 .txtDesc.Text = oMultimediaLink.MultimediaDesc
+                .optCopyFile.Checked = CBool(IIf(oMultimediaLink.isLink, False, True))
+                .optProvideLink.Checked = oMultimediaLink.isLink
                 Dim Ext As String = IO.Path.GetExtension(oMultimediaLink.File)
 
                 Dim FileName As String

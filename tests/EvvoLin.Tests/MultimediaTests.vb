@@ -171,8 +171,8 @@ Public Class MultimediaTests
     End Sub
 
     ''' <summary>
-    ''' Data > Family on a couple, then the family's Add multimedia, linking a picture: the family
-    ''' record gets the link, with the picture's own path.
+    ''' Data > Family on a couple, then the family's Add multimedia, linking a picture, and Edit:
+    ''' the family record gets the link, with the picture's own path, and the edit keeps its one record.
     ''' </summary>
     <Fact>
     Public Sub FamilyMultimediaIsLinkedToTheFamily()
@@ -196,6 +196,12 @@ Public Class MultimediaTests
             info.frmFamilyMultimedia.txtTitle.Text = "Wedding"
             info.frmFamilyMultimedia.txtFileName.Text = picture
             info.frmFamilyMultimedia.btnSave.PerformClick()
+            info.lstMultimedia.Items(0).Selected = True
+            ClickLink(info.pnlFamilyInfo, "lnkInd_EditMultimedia")
+            info.frmFamilyMultimedia.txtTitle.Text = "Wedding, 1850"
+            info.frmFamilyMultimedia.btnSave.PerformClick()
+            Assert.Equal("Wedding, 1850", MainWindow.Scalar("SELECT Title FROM tbl_MultimediaRecords WHERE del = 0"))
+            Assert.Equal(1, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_MultimediaRecords"))
 
             Assert.Equal(picture, MainWindow.Scalar("SELECT r.File FROM tbl_MultimediaLinks l INNER JOIN tbl_MultimediaRecords r ON l.MultimediaRecordID = r.MultimediaRecordID WHERE l.del = 0 AND l.OwnerType = @type AND l.OwnerID = @id", "FamRec", family))
         Finally
@@ -204,8 +210,8 @@ Public Class MultimediaTests
     End Sub
 
     ''' <summary>
-    ''' Data > Master source, Add a source, then its Add multimedia, linking a document: the source
-    ''' is saved and the linked document is joined to it.
+    ''' Data > Master source, Add a source, then its Add multimedia, linking a document, and Edit:
+    ''' the source is saved, the linked document is joined to it, and the edit keeps its one record.
     ''' </summary>
     <Fact>
     Public Sub SourceMultimediaIsLinkedToTheSource()
@@ -225,11 +231,17 @@ Public Class MultimediaTests
                                      media.txtTitle.Text = "Page 12"
                                      media.txtFileName.Text = picture
                                      media.btnSave.PerformClick()
+                                     sources.frmSourceEntry.lstMultimedia.Items(0).Selected = True
+                                     ClickLink(sources.frmSourceEntry.pnlSource, "lnkSource_EditMultimedia")
+                                     sources.frmSourceEntry.frmMultimediaSource.txtTitle.Text = "Page 12, margin"
+                                     sources.frmSourceEntry.frmMultimediaSource.btnSave.PerformClick()
                                      Return False
                                  End Function
             MainWindow.Click(f, "mnuData2", "mnuMasterSouce")
 
             Assert.Equal(picture, MainWindow.Scalar("SELECT r.File FROM tbl_MultimediaLinks l INNER JOIN tbl_MultimediaRecords r ON l.MultimediaRecordID = r.MultimediaRecordID INNER JOIN tbl_SourceRecords s ON l.OwnerID = s.SourceRecordID WHERE l.del = 0 AND l.OwnerType = @type AND s.Title = @title", "SouRec", "Parish book"))
+            Assert.Equal("Page 12, margin", MainWindow.Scalar("SELECT Title FROM tbl_MultimediaRecords WHERE del = 0"))
+            Assert.Equal(1, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_MultimediaRecords"))
         Finally
             MainWindow.Close(f)
         End Try
