@@ -240,8 +240,8 @@ Public Class frmFamilyMultimedia
                     End If
                     ID = businessDB.tblMultimediaRecords.add(tbl)
                 Else
-                    ' The existing record is found by its stored file name (a link: the full path); an ID of 0 means none was
-                    ' found, so a new record is added.
+                    ' The existing record is found by its stored file name (a link's full path); an ID
+                    ' of 0 means none was found, so a new record is added.
                     ID = businessDB.tblMultimediaRecords.sel(FN)
                     tbl.MultimediaRecordID = ID
                     If (ID = 0) Then

@@ -189,8 +189,8 @@ Public Class frmMultimediaSource
                     MultimediaRecordID = businessDB.tblMultimediaRecords.add(oMultimediaLink)
                 Else
 
-                    ' The lookup is by the stored file name (a link: the full path), and a result of 0 means no record exists,
-                    ' so one is added.
+                    ' The lookup is by the stored file name (a link's full path), and a result of 0
+                    ' means no record exists, so one is added.
                     MultimediaRecordID = businessDB.tblMultimediaRecords.sel(MultimediaFileName)
                     oMultimediaLink.MultimediaRecordID = MultimediaRecordID
                     If MultimediaRecordID = 0 Then
