@@ -21,15 +21,15 @@ Partial Public Class frmFamilyInfo
 
             Dim ProcessProperty As New Process
 
-            ' A backslash in the file name column means it already holds a full path and is
+            ' A backslash or slash in the file name column means it already holds a full path and is
             ' started as is. Otherwise the name is joined to the multimedia directory for the type
             ' column and the current family. InStr returns the position found or 0, and 0 counts
             ' as False.
-            If InStr(lstMultimedia.SelectedItems(0).subitems(2).text, "\") Then
-                ProcessProperty.Start(lstMultimedia.SelectedItems(0).subitems(2).text)
+            If InStr(Replace(lstMultimedia.SelectedItems(0).subitems(2).text, "/", "\"), "\") Then
+                ProcessProperty.Start("xdg-open", """" & lstMultimedia.SelectedItems(0).subitems(2).text & """")
             Else
-                ProcessProperty.Start(getMultimediaDirectory(lstMultimedia.SelectedItems(0).subitems(1).text, appSettings.f("family")) & _
-               lstMultimedia.SelectedItems(0).subitems(2).text)
+                ProcessProperty.Start("xdg-open", """" & getMultimediaDirectory(lstMultimedia.SelectedItems(0).subitems(1).text, appSettings.f("family")) & _
+               lstMultimedia.SelectedItems(0).subitems(2).text & """")
             End If
 
         Catch ex As Exception

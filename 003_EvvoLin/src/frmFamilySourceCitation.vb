@@ -486,14 +486,14 @@ Public Class frmFamilySourceCitation
             End If
 
             Dim proc As New System.Diagnostics.Process()
-            ' Subitem 2 is the Filename column. A value containing "\" is opened as a full path.
+            ' Subitem 2 is the Filename column. A value containing "\" or "/" is opened as a full path.
             ' Otherwise it is joined to the multimedia folder worked out from the Type column
             ' (subitem 1) and the family setting.
-            If InStr(CStr(Me.lstMultimedia.SelectedItems(0).subitems(2).text), "\") Then
+            If InStr(Replace(CStr(Me.lstMultimedia.SelectedItems(0).subitems(2).text), "/", "\"), "\") Then
                 ' Process.Start opens the file with the program associated with its type.
-                proc.Start(Me.lstMultimedia.SelectedItems(0).subitems(2).text)
+                proc.Start("xdg-open", """" & Me.lstMultimedia.SelectedItems(0).subitems(2).text & """")
             Else
-                proc.Start(BusinessRules.getMultimediaDirectory(CStr(Me.lstMultimedia.SelectedItems(0).subitems(1).text), appSettings.f("family")) & Me.lstMultimedia.SelectedItems(0).subitems(2).text)
+                proc.Start("xdg-open", """" & BusinessRules.getMultimediaDirectory(CStr(Me.lstMultimedia.SelectedItems(0).subitems(1).text), appSettings.f("family")) & Me.lstMultimedia.SelectedItems(0).subitems(2).text & """")
             End If
         Catch ex As Exception
             ErrorLog.Log(ex)

@@ -768,12 +768,12 @@ Public Class frmIndividualEvent
                 Exit Sub
             End If
             Dim p As New Process
-            ' A file name containing a backslash is opened as a full path. Otherwise the family's
+            ' A file name containing a backslash or slash is opened as a full path. Otherwise the family's
             ' multimedia directory for the type in column 1 is prefixed.
-            If InStr(lstMultimedia.SelectedItems(0).subitems(2).text, "\") Then
-                p.Start(lstMultimedia.SelectedItems(0).subitems(2).text)
+            If InStr(Replace(lstMultimedia.SelectedItems(0).subitems(2).text, "/", "\"), "\") Then
+                p.Start("xdg-open", """" & lstMultimedia.SelectedItems(0).subitems(2).text & """")
             Else
-                p.Start(getMultimediaDirectory(lstMultimedia.SelectedItems(0).subitems(1).text, appSettings.f("family")) & lstMultimedia.SelectedItems(0).subitems(2).text)
+                p.Start("xdg-open", """" & getMultimediaDirectory(lstMultimedia.SelectedItems(0).subitems(1).text, appSettings.f("family")) & lstMultimedia.SelectedItems(0).subitems(2).text & """")
             End If
         Catch ex As Exception
             ErrorLog.Log(ex)

@@ -389,11 +389,11 @@ Public Class frmSourceEntry
             End If
             Dim p As New Process
             'subitems(2) = filename
-            If InStr(lstMultimedia.SelectedItems(0).subitems(2).text, "\") Then
-                p.Start(lstMultimedia.SelectedItems(0).subitems(2).text)
+            If InStr(Replace(lstMultimedia.SelectedItems(0).subitems(2).text, "/", "\"), "\") Then
+                p.Start("xdg-open", """" & lstMultimedia.SelectedItems(0).subitems(2).text & """")
             Else
 
-                p.Start(getMultimediaDirectory(lstMultimedia.SelectedItems(0).subitems(1).text, appSettings.f("family")) & lstMultimedia.SelectedItems(0).subitems(2).text)
+                p.Start("xdg-open", """" & getMultimediaDirectory(lstMultimedia.SelectedItems(0).subitems(1).text, appSettings.f("family")) & lstMultimedia.SelectedItems(0).subitems(2).text & """")
             End If
         Catch ex As Exception
             ErrorLog.Log(ex)

@@ -49,23 +49,10 @@ Public Class HelpTests
     <Fact>
     Public Sub PurchaseOpensTheShopAddress()
         TestFamily.Open("Shop")
-        Dim bin As String = Path.Combine(Path.GetTempPath(), "evvolin-" & Guid.NewGuid.ToString("N"))
-        Directory.CreateDirectory(bin)
-        File.WriteAllText(bin & "/xdg-open", "#!/bin/sh" & vbLf & "printf '%s' ""$*"" > """ & bin & "/opened.tmp"" && mv """ & bin & "/opened.tmp"" """ & bin & "/opened""" & vbLf)
-        Process.Start("chmod", "+x " & bin & "/xdg-open").WaitForExit()
-        Dim searchPath As String = Environment.GetEnvironmentVariable("PATH")
-        Environment.SetEnvironmentVariable("PATH", bin & ":" & searchPath)
         Dim f As frmMain = MainWindow.Open()
         Try
-            MainWindow.Click(f, "mnuHelp2", "mnuPurchase2")
-            Dim waited As Integer = 0
-            Do Until File.Exists(bin & "/opened") OrElse waited > 50
-                Threading.Thread.Sleep(100)
-                waited += 1
-            Loop
-            Assert.Equal("http://shop.example/order/", File.ReadAllText(bin & "/opened"))
+            Assert.Equal("http://shop.example/order/", MainWindow.Opened(Sub() MainWindow.Click(f, "mnuHelp2", "mnuPurchase2")))
         Finally
-            Environment.SetEnvironmentVariable("PATH", searchPath)
             MainWindow.Close(f)
         End Try
     End Sub

@@ -106,6 +106,29 @@ Module MainWindow
     End Function
 
     ''' <summary>
+    ''' What a job hands to the desktop's opener: runs the job with a recording xdg-open first on the
+    ''' PATH and returns the address or file it was started on ("" when none came within 5 s).
+    ''' </summary>
+    Public Function Opened(ByVal job As Action) As String
+        Dim bin As String = IO.Path.Combine(IO.Path.GetTempPath(), "evvolin-" & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(bin)
+        IO.File.WriteAllText(bin & "/xdg-open", "#!/bin/sh" & vbLf & "printf '%s' ""$*"" > """ & bin & "/opened.tmp"" && mv """ & bin & "/opened.tmp"" """ & bin & "/opened""" & vbLf)
+        Diagnostics.Process.Start("chmod", "+x " & bin & "/xdg-open").WaitForExit()
+        Dim searchPath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", bin & ":" & searchPath)
+        Try
+            job()
+            For waited As Integer = 1 To 50
+                If IO.File.Exists(bin & "/opened") Then Return IO.File.ReadAllText(bin & "/opened")
+                Threading.Thread.Sleep(100)
+            Next
+            Return ""
+        Finally
+            Environment.SetEnvironmentVariable("PATH", searchPath)
+        End Try
+    End Function
+
+    ''' <summary>
     ''' The rows the report viewer shows: runs a job that opens frmReportPreview modally, reads each
     ''' row of the viewer's grid as its cells' texts joined by "|", and closes the preview.
     ''' </summary>
