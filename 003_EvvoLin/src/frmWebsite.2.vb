@@ -122,11 +122,11 @@ Partial Public Class frmWebsite
             If Not System.IO.File.Exists(filename) Then
                 Return False
             End If
-            orig = New System.Drawing.Bitmap(filename)
-            ' Mid is 1-based and LastIndexOf is 0-based, so +2 starts just past the last
-            ' backslash: "C:\pics\a.jpg" has it at 7 and Mid from 9 yields "a.jpg". With no
-            ' backslash, -1 + 2 = 1 keeps the whole name.
-            Dim strsrc As String = Mid(filename, filename.LastIndexOf("\") + 2, filename.Length)
+            orig = New System.Drawing.Bitmap(filename.Replace("\", "/"))
+            ' Mid is 1-based and LastIndexOfAny is 0-based, so +2 starts just past the last
+            ' "\" or "/": "C:\pics\a.jpg" has it at 7 and Mid from 9 yields "a.jpg". With no
+            ' separator, -1 + 2 = 1 keeps the whole name.
+            Dim strsrc As String = Mid(filename, filename.LastIndexOfAny("\/".ToCharArray) + 2, filename.Length)
 
             If boxWidth > 0 Then
 
@@ -174,7 +174,7 @@ Partial Public Class frmWebsite
                 If strsrc.EndsWith("gif") Then MFormat = System.Drawing.Imaging.ImageFormat.Gif
                 If strsrc.EndsWith("tga") Then MFormat = System.Drawing.Imaging.ImageFormat.Tiff
 
-                img.Save(strDirectory & "\" & strsrc, MFormat)
+                img.Save((strDirectory & "\" & strsrc).Replace("\", "/"), MFormat)
 
             Else
                 ' The unscaled picture keeps its original bytes, and any existing target was

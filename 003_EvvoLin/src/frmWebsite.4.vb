@@ -121,8 +121,8 @@ Partial Public Class frmWebsite
 #Region "createcss"
 
     ''' <summary>
-    ''' This only appends, with one newline per call. Nothing in these methods resets strCSS, so
-    ''' output builds up across runs.
+    ''' This only appends, with one newline per call. createCss empties strCSS first, and the build
+    ''' dialog's initialize empties strCSS and strFooter, so each run writes its files afresh.
     ''' </summary>
     Public Sub addCss(ByVal a As String, Optional ByVal b As String = "", Optional ByVal c As String = "")
         strCSS = strCSS & a & b & c & Environment.NewLine
@@ -157,6 +157,7 @@ Partial Public Class frmWebsite
 
             ' Sections are appended in this order. Later rules win when selectors have equal
             ' weight, so reordering can change the result.
+            strCSS = ""
             createCssBody()
             createCssLinks()
             createCssTitleFooter()

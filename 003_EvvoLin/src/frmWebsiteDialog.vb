@@ -41,7 +41,7 @@ Public Class frmWebsiteDialog
 
     Public strSQL As String
     Public strPath As String
-    Public strCSS, strHeader, strHeaderPersonIndex, strHeaderPlaceIndex, strFrame, strFooter As String
+    Public strHeader, strHeaderPersonIndex, strHeaderPlaceIndex, strFrame As String
     Public strPlaceIndex As String
     Public strPersonIndex As String
     Public strIndividual As String
@@ -1831,10 +1831,10 @@ Public Class frmWebsiteDialog
         Try
             strSQL = ""
             strPath = ""
-            strCSS = ""
+            frmWebsite.strCSS = ""
             strHeader = ""
             strFrame = ""
-            strFooter = ""
+            frmWebsite.strFooter = ""
             strPlaceIndex = ""
             strPersonIndex = ""
             strIndividual = ""
