@@ -121,7 +121,7 @@ Public Class GregToJulianConvertion
 
 
             Dim frac As Double = (juliandate - Convert.ToInt32(juliandate)) + 0.5
-            Dim secs As Double = (juliandate - Math.Floor(juliandate)) * 86400 + 0.5
+            Dim secs As Double = (juliandate + 0.5 - Math.Floor(juliandate + 0.5)) * 86400 + 0.5
             Dim hr As Integer = CType(Math.Floor(secs / 3600), Integer)
             Dim min As Integer = CType(Math.Floor((secs / 60) Mod 60), Integer)
             'Multiply fractional part of seconds to

@@ -19,11 +19,13 @@ Partial Class frmCalendar
     Friend WithEvents MonthCalendar1 As System.Windows.Forms.MonthCalendar
     Friend WithEvents lblDate As System.Windows.Forms.Label
     Friend WithEvents btnClose As System.Windows.Forms.Button
+    Friend WithEvents lstEvents As System.Windows.Forms.ListBox
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.MonthCalendar1 = New System.Windows.Forms.MonthCalendar()
         Me.lblDate = New System.Windows.Forms.Label()
         Me.btnClose = New System.Windows.Forms.Button()
+        Me.lstEvents = New System.Windows.Forms.ListBox()
         Me.SuspendLayout()
         '
         'MonthCalendar1
@@ -41,10 +43,17 @@ Partial Class frmCalendar
         Me.lblDate.Size = New System.Drawing.Size(0, 13)
         Me.lblDate.TabIndex = 1
         '
+        'lstEvents
+        '
+        Me.lstEvents.Location = New System.Drawing.Point(12, 204)
+        Me.lstEvents.Name = "lstEvents"
+        Me.lstEvents.Size = New System.Drawing.Size(300, 95)
+        Me.lstEvents.TabIndex = 3
+        '
         'btnClose
         '
         Me.btnClose.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.btnClose.Location = New System.Drawing.Point(150, 204)
+        Me.btnClose.Location = New System.Drawing.Point(232, 306)
         Me.btnClose.Name = "btnClose"
         Me.btnClose.Size = New System.Drawing.Size(80, 23)
         Me.btnClose.TabIndex = 2
@@ -54,7 +63,8 @@ Partial Class frmCalendar
         '
         Me.CancelButton = Me.btnClose
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
-        Me.ClientSize = New System.Drawing.Size(244, 236)
+        Me.ClientSize = New System.Drawing.Size(324, 338)
+        Me.Controls.Add(Me.lstEvents)
         Me.Controls.Add(Me.btnClose)
         Me.Controls.Add(Me.lblDate)
         Me.Controls.Add(Me.MonthCalendar1)
