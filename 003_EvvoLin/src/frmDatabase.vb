@@ -14,6 +14,8 @@ Partial Public Class frmDatabase
         tskBackup.IsExpanded = False
         tskMerge.IsExpanded = False
         tskCompact.IsExpanded = False
+        ' Linux has no drive c:, so there the fixed backup folder stands under the home folder.
+        If Path.DirectorySeparatorChar = "/"c Then lblpath.Text = lblpath.Text.Replace("c:", Environment.GetFolderPath(Environment.SpecialFolder.UserProfile))
         populateDBInfo()
         PopulateRestoreDB()
         PopulateDBList()

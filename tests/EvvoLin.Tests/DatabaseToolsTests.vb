@@ -14,6 +14,132 @@ Public Class DatabaseToolsTests
         businessDB.tblIndividualEvents.add(New businessInfo.tblIndividualEvents With {.EventDescription = "BIRT", .IndividualRecordID = personID, .EventDetailID = detailID})
     End Sub
 
+    ''' <summary>File > Database: frmDatabase opened from the main menu.</summary>
+    Private Shared Function OpenDatabase(ByVal f As frmMain) As frmDatabase
+        MainWindow.Click(f, "mnuFile", "mnuDatabase2")
+        Return MainWindow.Child(Of frmDatabase)(f)
+    End Function
+
+    ''' <summary>Shows a control as its user reaches it: each folded task box above it opened, each tab above it picked.</summary>
+    Private Shared Sub Reveal(ByVal c As Control)
+        While c IsNot Nothing
+            If TypeOf c Is TabPage Then CType(c.Parent, TabControl).SelectedTab = CType(c, TabPage)
+            If TypeOf c Is SteepValley.Windows.Forms.ThemedControls.XPTaskBoxSpecial Then CType(c, SteepValley.Windows.Forms.ThemedControls.XPTaskBoxSpecial).IsExpanded = True
+            c = c.Parent
+        End While
+    End Sub
+
+    ''' <summary>A click on a row of a GlacialList (its private Select, as a mouse click calls it).</summary>
+    Private Shared Sub PickRow(ByVal list As GlacialComponents.Controls.GlacialList, ByVal row As Integer)
+        list.GetType().GetMethod("Select", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, {GetType(Integer), GetType(Integer), GetType(Keys)}, Nothing).Invoke(list, New Object() {row, 0, Keys.None})
+    End Sub
+
+    ''' <summary>D1: File > Database shows the family's counts and file; Close saves owner and information to dbinfo.txt.</summary>
+    <Fact>
+    Public Sub DatabaseInformationShowsTheCountsAndCloseSavesTheOwner()
+        TestFamily.Open("Info")
+        TestFamily.AddPerson("John", "Miller", "Male")
+        TestFamily.AddPerson("Mary", "Baker")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            Dim db As frmDatabase = OpenDatabase(f)
+            Dim values As List(Of String) = MainWindow.Rows(db.lstDBInfo).Select(Function(r) r.Split("|"c)(1)).ToList()
+            Assert.Equal("2", values(0))
+            Assert.Contains("Info.ge7", values)
+            db.txtOwner.Text = "Ann Miller"
+            db.txtInformation.Text = "Miller line"
+            MainWindow.ToolItem(db, "btnClose").PerformClick()
+            Assert.Equal("Ann Miller|Miller line", File.ReadAllText(Globals.glbfamily & "/dbinfo.txt").Trim)
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' D2 and D3: Backup zips the family file and its files folder into the backup folder and lists
+    ''' the backup; Restore of that row brings back a file deleted since.
+    ''' </summary>
+    <Fact>
+    Public Sub BackupZipsTheFamilyAndRestoreBringsItBack()
+        TestFamily.Open("Saved" & Guid.NewGuid.ToString("N").Substring(0, 8))
+        TestFamily.AddPerson("John", "Miller", "Male")
+        File.WriteAllText(Globals.glbfamily & "/files/letter.txt", "Dear John")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            Dim db As frmDatabase = OpenDatabase(f)
+            db.chkDatabase.Checked = True
+            db.chkFiles.Checked = True
+            db.chkPictures.Checked = False
+            db.chkSoundsVideo.Checked = False
+            Reveal(db.btnBackup)
+            db.btnBackup.PerformClick()
+            Dim zips As String() = Directory.GetFiles(db.lblpath.Text.Replace("\", "/") & Globals.familyname, "*.zip", IO.SearchOption.AllDirectories)
+            Assert.Equal(2, zips.Length)
+            Assert.Equal(1, MainWindow.Rows(db.lstrestore).Count)
+
+            File.Delete(Globals.glbfamily & "/files/letter.txt")
+            Reveal(db.btnRestore)
+            PickRow(db.lstrestore, 0)
+            db.btnRestore.PerformClick()
+            Assert.Equal("Dear John", File.ReadAllText(Globals.glbfamily & "/files/letter.txt"))
+            Directory.Delete(db.lblpath.Text.Replace("\", "/") & Globals.familyname, True)
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+    ''' <summary>D4: Compact and repair writes the family file anew without the space of deleted rows, and keeps its people.</summary>
+    <Fact>
+    Public Sub CompactShrinksTheFamilyFileAndKeepsItsPeople()
+        Dim familyFile As String = TestFamily.Open("Compact")
+        TestFamily.AddPerson("John", "Miller", "Male")
+        For i As Integer = 1 To 300
+            businessDB.tblNotes.addNote(New businessInfo.tblNotes With {.SubmitterText = New String("x"c, 1000)})
+        Next
+        OleDbProvider.ExecuteOleDbCommand("DELETE FROM tbl_Notes", New Object() {})
+        Dim before As Long = New FileInfo(familyFile).Length
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            Dim db As frmDatabase = OpenDatabase(f)
+            Reveal(db.btnCompact)
+            db.btnCompact.PerformClick()
+            Assert.True(New FileInfo(familyFile).Length < before)
+            Assert.Equal(1L, CLng(MainWindow.Scalar("SELECT COUNT(*) FROM tbl_IndividualRecords")))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+    ''' <summary>D5: Start merge of another family of the list (answered Yes) adds its people to the open family.</summary>
+    <Fact>
+    Public Sub MergeAddsThePeopleOfTheOtherFamily()
+        TestFamily.Open("Other")
+        TestFamily.AddPerson("Ann", "Other")
+        OleDbProvider.disposeConnection()
+        Dim other As String = Globals.glbfamily
+        TestFamily.Open("Main")
+        TestFamily.AddPerson("John", "Miller", "Male")
+        My.Computer.FileSystem.CopyDirectory(other, Globals.WFFamilyPath & "Other")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            Dim db As frmDatabase = OpenDatabase(f)
+            Dim started As Boolean = False
+            MainWindow.Respond = Function(box)
+                                     If Not TypeOf box Is frmMergeDBDetails Then Return False
+                                     If Not started Then box.BeginInvoke(Sub() CType(box, frmMergeDBDetails).btnYes.PerformClick())
+                                     started = True
+                                     Return True
+                                 End Function
+            Reveal(db.btnStartMerge)
+            PickRow(db.lstDatabaselist, MainWindow.Rows(db.lstDatabaselist).IndexOf("Other"))
+            db.btnStartMerge.PerformClick()
+            Assert.True(businessDB.tblPersonalName.found("Ann", "Other"))
+            Assert.True(businessDB.tblPersonalName.found("John", "Miller"))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' D7: Tools > Calendar lists the family's events of the picked day and month (any year), in
     ''' the date format of the options, and marks the days that have events.
