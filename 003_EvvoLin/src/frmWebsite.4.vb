@@ -155,9 +155,9 @@ Partial Public Class frmWebsite
                 IO.Directory.CreateDirectory(strPath)
             End If
 
+            strCSS = ""
             ' Sections are appended in this order. Later rules win when selectors have equal
             ' weight, so reordering can change the result.
-            strCSS = ""
             createCssBody()
             createCssLinks()
             createCssTitleFooter()

@@ -21,7 +21,7 @@ Public Class DatabaseToolsTests
     End Function
 
     ''' <summary>Shows a control as its user reaches it: each folded task box above it opened, each tab above it picked.</summary>
-    Private Shared Sub Reveal(ByVal c As Control)
+    Friend Shared Sub Reveal(ByVal c As Control)
         While c IsNot Nothing
             If TypeOf c Is TabPage Then CType(c.Parent, TabControl).SelectedTab = CType(c, TabPage)
             If TypeOf c Is SteepValley.Windows.Forms.ThemedControls.XPTaskBoxSpecial Then CType(c, SteepValley.Windows.Forms.ThemedControls.XPTaskBoxSpecial).IsExpanded = True

@@ -7,13 +7,14 @@ Imports Xunit
 ''' </summary>
 Public Class WebsiteTests
 
-    ''' <summary>frmMain on a family with John Miller; the web-page designer opened from View > Web-Pages.</summary>
+    ''' <summary>frmMain on a family with John Miller, born 12 Mar 1870.</summary>
     Private Shared Function OpenMain() As frmMain
         TestFamily.Open("Web")
         DatabaseToolsTests.AddBirth(TestFamily.AddPerson("John", "Miller", "Male"), "12 MAR 1870")
         Return MainWindow.Open()
     End Function
 
+    ''' <summary>The web-page designer opened from View > Web-Pages, with the required fields and a new output folder.</summary>
     Private Shared Function OpenDesigner(ByVal f As frmMain) As frmWebsite
         MainWindow.Click(f, "mnuView2", "mnuWebPages3")
         Dim web As frmWebsite = MainWindow.Child(Of frmWebsite)(f)
@@ -124,11 +125,7 @@ Public Class WebsiteTests
                                      name.Text = picture
                                      Return MainWindow.ClickButton(box, "Open")
                                  End Function
-            Dim page As Control = web.btnPageBackground
-            While page IsNot Nothing
-                If TypeOf page Is TabPage Then CType(page.Parent, TabControl).SelectedTab = CType(page, TabPage)
-                page = page.Parent
-            End While
+            DatabaseToolsTests.Reveal(web.btnPageBackground)
             web.btnPageBackground.PerformClick()
             MainWindow.Respond = Nothing
             Assert.Equal(picture, web.txtPageBackground.Text)
