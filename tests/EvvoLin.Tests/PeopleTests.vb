@@ -283,16 +283,17 @@ End Class
 
 ''' <summary>
 ''' Works a modal dialog that a job opens: the work runs in the dialog's own message loop (so
-''' MainWindow's answerer can close the boxes it shows), then the dialog is closed.
+''' MainWindow's answerer deals with the boxes it shows: answer, when given, else closed), then
+''' the dialog is closed.
 ''' </summary>
 Friend Module ModalDialog
 
-    Public Sub Use(Of T As Form)(ByVal open As Action, ByVal work As Action(Of T))
+    Public Sub Use(Of T As Form)(ByVal open As Action, ByVal work As Action(Of T), Optional ByVal answer As Func(Of Form, Boolean) = Nothing)
         Dim started As Boolean = False
         Dim failure As Exception = Nothing
         MainWindow.Respond = Function(box)
                                  Dim dialog As T = TryCast(box, T)
-                                 If dialog Is Nothing Then Return False
+                                 If dialog Is Nothing Then Return answer IsNot Nothing AndAlso answer(box)
                                  If Not started Then
                                      started = True
                                      dialog.BeginInvoke(New Action(Sub()
