@@ -385,7 +385,8 @@ Partial Public Class frmMain : Inherits System.Windows.Forms.Form
     End Sub
 
     Private Sub mnuCommonAncestor_Activate(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuCommonAncestors.Click
-        If Not frmCommonAncestor Is Nothing Then
+        ' A closed window is disposed but still referenced here, so it is opened anew.
+        If Not frmCommonAncestor Is Nothing AndAlso Not frmCommonAncestor.IsDisposed Then
             Exit Sub
         End If
         If isRecordChange() = True Then Exit Sub

@@ -227,7 +227,8 @@ Public Class PeopleTests
 
     ''' <summary>
     ''' Data > Common ancestors: the same person twice asks for another; two people with no shared
-    ''' forebear, or a parent with a child, give no ancestor (P13's rules).
+    ''' forebear, or the two parents, give no ancestor; two siblings searched after these still find
+    ''' their father; the window closed opens again (P13's rules).
     ''' </summary>
     <Fact>
     Public Sub CommonAncestorNeedsTwoRelatedPeople()
@@ -246,6 +247,15 @@ Public Class PeopleTests
                 Assert.Equal("", search.cboCommonAnc.Text)
                 Assert.Contains(If(pair(0) = pair(1), "MessageBoxForm: Select different record.", "MessageBoxForm: No common ancestor."), MainWindow.Seen)
             Next
+            SelectRow(search.lstIndividual1, ids(2))
+            SelectRow(search.lstIndividual2, ids(3))
+            search.btnSearch.PerformClick()
+            Assert.Equal("Hans Roth (" & ids(0) & ")", search.cboCommonAnc.Text)
+
+            MainWindow.ToolItem(search, "btnmnuClose").PerformClick()
+            Application.DoEvents()
+            MainWindow.Click(f, "mnuData2", "mnuCommonAncestors")
+            Assert.NotSame(search, MainWindow.Child(Of frmCommonAncestor)(f))
         Finally
             MainWindow.Close(f)
         End Try
