@@ -241,6 +241,7 @@ Partial Public Class frmReports
 
             ' The working tables are rebuilt on every click, so the report reflects the current
             ' records.
+            DTIndividual = Nothing : DTFam = Nothing : DTEvent = Nothing : DTFamEvent = Nothing : DTAttributes = Nothing : DTNotes = Nothing : DTAltNames = Nothing
             CreateDTIndividual(False)
             CreateDTFam()
             CreateDTEvent()

@@ -294,6 +294,7 @@ Partial Public Class frmReports
                 dri("Givenname") = drType("HusbandGivenname") & " " & drType("HusbandSurname") & " / "
                 dri("Surname") = drType("WifeGivenname") & " " & drType("WifeSurname")
                 dri("Title") = drType("Title")
+                dri("filename") = drType("File")
                 If drType("isLink") = False Then
                     img = GetImageData(imagepath & drType("File"))
                     If Not IsNothing(img) Then dri("Pic") = img
@@ -311,6 +312,7 @@ Partial Public Class frmReports
                 dri("Givenname") = drType("HusbandGivenname") & " " & drType("HusbandSurname") & " / "
                 dri("Surname") = drType("WifeGivenname") & " " & drType("WifeSurname")
                 dri("Title") = drType("Title")
+                dri("filename") = drType("File")
                 If drType("isLink") = False Then
                     img = GetImageData(imagepath & drType("File"))
                     If Not IsNothing(img) Then dri("Pic") = img

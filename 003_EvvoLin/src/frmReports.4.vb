@@ -151,6 +151,7 @@ Partial Public Class frmReports
     ''' </summary>
     Private Sub OverviewNames(ByVal iValue As Integer)
         'Overview of names
+        DTIndividual = Nothing
         CreateDTIndividual(True)
 
         If Not DTOverviewname Is Nothing Then
@@ -344,14 +345,13 @@ Partial Public Class frmReports
 
             End If
             ds = businessDB.tmpAddress.sel(strSQL)
-            Dim iNum As Integer
+            Dim iNum As Integer = 1
 
             ' Rows arrive ordered by place name, so all rows for one place are adjacent. Each run
             ' of equal names is merged into one row. Without that ordering, a place would appear
             ' more than once.
             For Each drrow As DataRow In ds.Tables(0).Rows
 
-                iNum = 1
                 If reportAddress.Address = String.Empty Then
                     reportAddress.ID = iNum
                     reportAddress.IndividualID = drrow.Item("IndividualRecordID")
@@ -362,11 +362,11 @@ Partial Public Class frmReports
                     reportAddress.IndividualID = reportAddress.IndividualID & "   " & drrow.Item("IndividualRecordID")
                 ElseIf reportAddress.Address <> drrow.Item("placename") Then
                     DTAddress.Rows.Add(reportAddress.ID, reportAddress.IndividualID, reportAddress.Address)
+                    iNum = iNum + 1
                     reportAddress.ID = iNum
                     reportAddress.IndividualID = drrow.Item("IndividualRecordID")
                     reportAddress.Address = drrow.Item("placename")
                 End If
-                iNum = iNum + 1
             Next
             ' The last group is still held in reportAddress after the loop and is written here. It
             ' is skipped when the query returned no rows.

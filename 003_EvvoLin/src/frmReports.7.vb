@@ -34,7 +34,7 @@ Partial Public Class frmReports
 					If lstIndividual.SelectedItems.Count = 0 Then Exit Sub
 					
 					sTitle = LangConvert("missing_data")
-					PopulateMissingData(lstIndividual.SelectedItems(0).tag)
+					PopulateMissingData(lstIndividual.SelectedItems(0).tag, 1)
 					
 				Case 2
 					
@@ -46,31 +46,31 @@ Partial Public Class frmReports
 					If lstIndividual.SelectedItems.Count = 0 Then Exit Sub
 					
 					sTitle = LangConvert("missing_data") & " " & LangConvert("ancestor_of")
-					PopulateMissingData(lstIndividual.SelectedItems(0).tag)
+					PopulateMissingData(lstIndividual.SelectedItems(0).tag, 1)
 					GetAncestor("MissingData", lstIndividual.SelectedItems(0).tag, False, 2)
 					
 				Case 4
 					If lstIndividual.SelectedItems.Count = 0 Then Exit Sub
 					sTitle = LangConvert("missing_data") & " " & LangConvert("anc_desc_person")
-					PopulateMissingData(lstIndividual.SelectedItems(0).tag)
+					PopulateMissingData(lstIndividual.SelectedItems(0).tag, 1)
 					GetAncestor("MissingData", lstIndividual.SelectedItems(0).tag, True, 2)
 					
 				Case 5
 					If lstIndividual.SelectedItems.Count = 0 Then Exit Sub
 					sTitle = LangConvert("missing_data") & " " & LangConvert("descendant_of")
-					PopulateMissingData(lstIndividual.SelectedItems(0).tag)
+					PopulateMissingData(lstIndividual.SelectedItems(0).tag, 1)
 					GetDescendant("MissingData", lstIndividual.SelectedItems(0).Tag, False, False, 1)
 					
 				Case 6
 					If lstIndividual.SelectedItems.Count = 0 Then Exit Sub
 					sTitle = LangConvert("missing_data") & " " & LangConvert("desc_w_spouse")
-					PopulateMissingData(lstIndividual.SelectedItems(0).tag)
+					PopulateMissingData(lstIndividual.SelectedItems(0).tag, 1)
 					GetDescendant("MissingData", lstIndividual.SelectedItems(0).Tag, True, False, 1)
 					
 				Case 7
 					If lstIndividual.SelectedItems.Count = 0 Then Exit Sub
 					sTitle = LangConvert("missing_data") & " " & LangConvert("desc_spouse_parent")
-					PopulateMissingData(lstIndividual.SelectedItems(0).tag)
+					PopulateMissingData(lstIndividual.SelectedItems(0).tag, 1)
 					GetDescendant("MissingData", lstIndividual.SelectedItems(0).Tag, True, True, 1)
 					
 				Case 8
@@ -146,8 +146,7 @@ Partial Public Class frmReports
 			For Each dRow In dRows
 				iIndividualID = dRow.Item("IndividualRecordID")
 				sFullName = dRow("Givenname") & " " & dRow("Surname")
-				' Only a LevelID 1 call sets the name shown in the title. Calls made here use the
-				' default 0.
+				' Only a LevelID 1 call sets the name shown in the title.
 				If LevelID = 1 Then
 					sPersonName = sFullName
 				End If

@@ -455,7 +455,7 @@ Partial Public Class frmReports
                         drDTImageData = DTImgData.NewRow
 
                         ImgiCount = 1
-                    Else
+                    ElseIf ImgiCount = 1 Then
                         drDTImageData = DTImgData.NewRow
                     End If
 

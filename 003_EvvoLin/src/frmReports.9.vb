@@ -96,6 +96,8 @@ Partial Public Class frmReports
                     GetFamily("ImageReport", lstIndividual.SelectedItems(0).tag)
 
             End Select
+            ' The last row, when only partly filled, is still waiting to be added.
+            If ImgiCount > 1 Then DTImgData.Rows.Add(drDTImageData)
 
             Dim frmRPT As New frmReportPreview
             ' rpt is typed as Object so that any of the four layouts fits, which makes the calls
@@ -146,8 +148,10 @@ Partial Public Class frmReports
                         GeneratePlaceSharedData()
                     Case "Source"
                         GenerateSourceSharedData()
+                    Case "Notes"
+                        GenerateSourceSharedData(businessDB.ReportQuery.selSharedNotes("Shared1"))
                     Case "Overview"
-                        DTSharedData.Columns.Item("Description").Dispose()
+                        DTSharedData.Columns.Remove("Description")
                 End Select
             Next
             Dim frmRPT As New frmReportPreview
@@ -201,10 +205,9 @@ Partial Public Class frmReports
         End Try
     End Sub
 
-    Private Sub GenerateSourceSharedData()
-        Dim DSSourceData = New DataSet
+    Private Sub GenerateSourceSharedData(Optional ByVal DSSourceData As DataSet = Nothing)
         Try
-            DSSourceData = businessDB.ReportQuery.selSourceShared
+            If DSSourceData Is Nothing Then DSSourceData = businessDB.ReportQuery.selSourceShared
 
             Dim DRSourceData As DataRow
 

@@ -204,8 +204,8 @@ Public Class frmStatisticsPreview
                 l = New Microsoft.Tools.Graphs.Legends.Legend(lblLegend.Size)
 
                 lec = New Microsoft.Tools.Graphs.Legends.LegendEntryCollection
-                lec.Add(New Microsoft.Tools.Graphs.Legends.LegendEntry(Color.Red, language.d(lang, langType.app, "Female", False)))
-                lec.Add(New Microsoft.Tools.Graphs.Legends.LegendEntry(Color.Blue, language.d(lang, langType.app, "Male", False)))
+                lec.Add(New Microsoft.Tools.Graphs.Legends.LegendEntry(Color.Red, language.d(lang, langType.app, "Male", False)))
+                lec.Add(New Microsoft.Tools.Graphs.Legends.LegendEntry(Color.Blue, language.d(lang, langType.app, "Female", False)))
 
                 l.LegendEntryCollection = lec
 
@@ -272,13 +272,13 @@ Public Class frmStatisticsPreview
             ' create a row and fill it with data
             Dim drNew As DataRow = dtReport.NewRow
             ' First save the picture and legend graph to the store directory
-            lblGraph.Image.Save(WFStorePath & "\stat.jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
+            lblGraph.Image.Save(IO.Path.Combine(WFStorePath, "stat.jpg"), System.Drawing.Imaging.ImageFormat.Jpeg)
             ' The legend file and column are written only when a legend exists. Otherwise Legend
             ' stays DBNull. Each preview overwrites the same files in WFStorePath.
-            If lblLegend.Image IsNot Nothing Then lblLegend.Image.Save(WFStorePath & "\statLegend.jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
+            If lblLegend.Image IsNot Nothing Then lblLegend.Image.Save(IO.Path.Combine(WFStorePath, "statLegend.jpg"), System.Drawing.Imaging.ImageFormat.Jpeg)
             ' Now read the picture and legend image into the datarow
-            drNew.Item("Picture") = GetImageData(WFStorePath & "\stat.jpg")
-            If lblLegend.Image IsNot Nothing Then drNew.Item("Legend") = GetImageData(WFStorePath & "\statLegend.jpg")
+            drNew.Item("Picture") = GetImageData(IO.Path.Combine(WFStorePath, "stat.jpg"))
+            If lblLegend.Image IsNot Nothing Then drNew.Item("Legend") = GetImageData(IO.Path.Combine(WFStorePath, "statLegend.jpg"))
             ' add the newly filled row to the datatable
             dtReport.Rows.Add(drNew)
 

@@ -48,7 +48,7 @@ Public Class frmSharedOption
     ''' One click raises this on both the newly checked and the previously checked button, so two
     ''' rows are written, one True and one False.
     ''' </summary>
-    Private Sub rdbDetail_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdbDetail.CheckedChanged, rdbNotes.CheckedChanged, rdbPlace.CheckedChanged, rdbSource.CheckedChanged
+    Private Sub rdbDetail_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdbDetail.CheckedChanged, rdbNotes.CheckedChanged, rdbPlace.CheckedChanged, rdbSource.CheckedChanged, rdbOverview.CheckedChanged
         If bol = False Then Exit Sub
         ' Tag holds the row ID set in PopulateData; a button with no matching row has Tag Nothing,
         ' which CInt turns into 0.

@@ -37,9 +37,9 @@ Public Class frmStatistics
                 count += 1
             Else
                 ' A row is written each time the sorted value changes, and once more after the
-                ' loop for the last value.
-                temp.Rows.Add(count, prev)
-                count = 0
+                ' loop for the last value; nothing is counted before the first value.
+                If count > 0 Then temp.Rows.Add(count, prev)
+                count = 1
             End If
             prev = dr("count")
         Next
@@ -64,8 +64,8 @@ Public Class frmStatistics
             If dr("Count") >= lowerLimit And dr("Count") <= prev Then
                 count += 1
             Else
-                temp.Rows.Add(count, (lowerLimit & "-" & prev))
-                count = 0
+                If count > 0 Then temp.Rows.Add(count, (lowerLimit & "-" & prev))
+                count = 1
                 lowerLimit = dr("count")
                 prev = dr("Count") + 30
             End If

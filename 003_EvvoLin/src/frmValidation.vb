@@ -487,9 +487,7 @@ Public Class frmValidation
             '#-------------Not married before the age-------------------------------------------------------#
             If chkPersonNotMarried.Checked = True Then
 
-                ' The age compared is worked out from the birth date and the death or burial date,
-                ' the same inputs as the age check. The marriage date only decides which persons
-                ' are listed.
+                ' The age compared is worked out from the birth date and the marriage date.
                 iYears = Val(txtPersonNotMarried.Text)
 
 
@@ -498,7 +496,7 @@ Public Class frmValidation
                     ' DISTINCT collapses repeated rows when a person is a spouse in several
                     ' families with the same output values.
                     stQuery = "SELECT DISTINCT IR.BIRTDATE AS Description, PN.Surname+', '+PN.GivenName+' ( '+Trim(PN.IndividualRecordID)+')' AS Name, " & _
-                              "IIf(DeatDate<>'',DeatDate,IIf(BURIDATE<>'',BURIDATE,'')) AS EventDate " & _
+                              "IIf([MARRDATE]<>'',[MARRDATE],IIf([LVINDATE]<>'',[LVINDATE],IIf([FRNDDATE]<>'',[FRNDDATE],IIf([OTRMDATE]<>'',[OTRMDATE],IIf([UNKMDATE]<>'',[UNKMDATE],IIf([REGPDATE]<>'',[REGPDATE],'')))))) AS EventDate " & _
                               "FROM tbl_IndividualRecords AS IR " & _
                               "INNER JOIN ((tbl_FamilyRecords AS FR INNER JOIN tbl_SpouseToFamilyLink AS STFL ON FR.FamilyRecordID = STFL.FamilyRecordID) " & _
                               "INNER JOIN tbl_PersonalName AS PN ON STFL.IndividualRecordID = PN.IndividualRecordID) ON IR.IndividualRecordID = PN.IndividualRecordID " & _
@@ -557,7 +555,7 @@ Public Class frmValidation
 
 
                     stQuery = "SELECT DISTINCT IR.BIRTDATE AS Description, PN.Surname+', '+PN.GivenName+' ( '+Trim(PN.IndividualRecordID)+')' AS Name, " & _
-                              "IIf(DeatDate<>'',DeatDate,IIf(BURIDATE<>'',BURIDATE,'')) AS EventDate " & _
+                              "IIf([MARRDATE]<>'',[MARRDATE],IIf([LVINDATE]<>'',[LVINDATE],IIf([FRNDDATE]<>'',[FRNDDATE],IIf([OTRMDATE]<>'',[OTRMDATE],IIf([UNKMDATE]<>'',[UNKMDATE],IIf([REGPDATE]<>'',[REGPDATE],'')))))) AS EventDate " & _
                               "FROM tbl_IndividualRecords AS IR " & _
                               "INNER JOIN ((tbl_FamilyRecords AS FR INNER JOIN tbl_SpouseToFamilyLink AS STFL ON FR.FamilyRecordID = STFL.FamilyRecordID) " & _
                               "INNER JOIN tbl_PersonalName AS PN ON STFL.IndividualRecordID = PN.IndividualRecordID) ON IR.IndividualRecordID = PN.IndividualRecordID " & _
