@@ -1,0 +1,159 @@
+Imports System.Drawing
+Imports System.IO
+Imports System.Reflection
+Imports Xunit
+Imports Microsoft.Tools.Graphs.Bars
+Imports Microsoft.Tools.Graphs.Legends
+
+''' <summary>
+''' View > Statistics (frmStatistics): a graph chosen by its option and drawn with
+''' btnGenerateGraph on families made here; the assertions read the graph's bars and legend, or
+''' the rows the report viewer shows.
+''' </summary>
+Public Class StatisticsTests
+
+    ''' <summary>A statement of the family file, its @name placeholders taking the values in order; an INSERT gives the new ID.</summary>
+    Private Shared Function Exec(ByVal sql As String, ParamArray values() As Object) As Integer
+        Dim parameterType As Type = GetType(frmMain).Assembly.GetType("System.Data.OleDb.OleDbParameter")
+        Dim params() As Object = values.Select(Function(v) Activator.CreateInstance(parameterType, "?", v)).ToArray()
+        Return OleDbProvider.ExecuteOleDbCommand(sql, params, True)
+    End Function
+
+    ''' <summary>A person born on a date.</summary>
+    Private Shared Function Born(ByVal given As String, ByVal surname As String, ByVal sex As String, ByVal birth As String) As Integer
+        Dim id As Integer = TestFamily.AddPerson(given, surname, sex)
+        Exec("UPDATE tbl_IndividualRecords SET BIRTDATE = @d WHERE IndividualRecordID = @id", birth, id)
+        Return id
+    End Function
+
+    ''' <summary>A couple married on a date, with the given number of children.</summary>
+    Private Shared Function Couple(ByVal husband As Integer, ByVal wife As Integer, ByVal married As String, ByVal children As Integer) As Integer
+        Dim family As Integer = Exec("INSERT INTO tbl_FamilyRecords (HUSBID, WIFEID, MARRDATE) VALUES (@h, @w, @d)", husband, wife, married)
+        Exec("INSERT INTO tbl_SpouseToFamilyLink (IndividualRecordID, FamilyRecordID, Description, [LineNo]) VALUES (@i, @f, 'HUSB', 1)", husband, family)
+        Exec("INSERT INTO tbl_SpouseToFamilyLink (IndividualRecordID, FamilyRecordID, Description, [LineNo]) VALUES (@i, @f, 'WIFE', 1)", wife, family)
+        For n As Integer = 1 To children
+            Dim child As Integer = Born("Child" & n, "Of" & family, "Male", "01 Jan " & (Year(CDate(married)) + n))
+            Exec("INSERT INTO tbl_ChildToFamilyLink (IndividualRecordID, FamilyRecordID, LinkageType, [LineNo], isFamilyDefault) VALUES (@i, @f, 'Birth', @n, 1)", child, family, n)
+        Next
+        Return family
+    End Function
+
+    ''' <summary>
+    ''' Three marriages: Carl (born 1948) and Mary (born 1950) in 1970 with one child, Paul and Anna
+    ''' in 1975 with two, Jim and Eve in 2010 with two. Carl died in 2000.
+    ''' </summary>
+    Private Shared Sub MakeFamilies()
+        TestFamily.Open("Statistics")
+        Dim carl As Integer = Born("Carl", "Adams", "Male", "01 Mar 1948")
+        Couple(carl, Born("Mary", "Baker", "Female", "05 May 1950"), "10 Jun 1970", 1)
+        Couple(Born("Paul", "Clark", "Male", "01 Apr 1950"), Born("Anna", "Dale", "Female", "01 Apr 1952"), "01 Jul 1975", 2)
+        Couple(Born("Jim", "Ford", "Male", "01 Apr 1980"), Born("Eve", "Gray", "Female", "01 Apr 1982"), "01 Jul 2010", 2)
+        Exec("UPDATE tbl_IndividualRecords SET DEATDATE = @d WHERE IndividualRecordID = @id", "01 Jan 2000", carl)
+        main.loadIndividualRecord()
+    End Sub
+
+    ''' <summary>View > Statistics: the statistics window the menu opens.</summary>
+    Private Shared Function OpenStatistics(ByVal f As frmMain) As frmStatistics
+        MainWindow.Click(f, "mnuView2", "mnuStatistics2")
+        Return MainWindow.Child(Of frmStatistics)(f)
+    End Function
+
+    ''' <summary>The bars (colour name, value and label) and legend (colour name and text) of the graph preview btnGenerateGraph opens.</summary>
+    Private Shared Function Graph(ByVal statistics As frmStatistics, ByVal legend As List(Of String)) As List(Of String)
+        Dim bars As New List(Of String)
+        MainWindow.Respond = Function(box)
+                                 Dim preview As frmStatisticsPreview = TryCast(box, frmStatisticsPreview)
+                                 If preview Is Nothing Then Return False
+                                 Dim current As BarGraph = CType(GetType(frmStatisticsPreview).GetField("currentGraph", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(preview), BarGraph)
+                                 bars.AddRange(current.BarSliceCollection.Cast(Of BarSlice)().Select(Function(s) s.Color.Name & "|" & s.Value & "|" & s.Text))
+                                 Dim entries As LegendEntryCollection = CType(GetType(frmStatisticsPreview).GetField("lec", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(preview), LegendEntryCollection)
+                                 If entries IsNot Nothing Then legend.AddRange(entries.Select(Function(e) e.Color.Name & "|" & e.Text))
+                                 Return False
+                             End Function
+        MainWindow.ToolItem(statistics, "btnGenerateGraph").PerformClick()
+        Return bars
+    End Function
+
+    ''' <summary>
+    ''' G1 and G2: View > Statistics opens the window; children per marriage counts each marriage
+    ''' once (one with 1 child, two with 2); age at first marriage by year of birth counts the
+    ''' marriages in 30-year bands; in the age graph the red bars count the men (Carl alone at
+    ''' 20-24), the blue the women (Mary and Anna), as the legend says.
+    ''' </summary>
+    <Fact>
+    Public Sub BarGraphsCountTheFamilysMarriages()
+        MakeFamilies()
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            Dim statistics As frmStatistics = OpenStatistics(f)
+            Dim legend As New List(Of String)
+            statistics.optChildrenPerMarriage.Checked = True
+            Assert.Equal({"Red|1|1", "Red|2|2"}, Graph(statistics, legend))
+
+            statistics.optAgeAtFirstMarriage.Checked = True
+            statistics.chkDistributedByYearOfBirth.Checked = True
+            Assert.Equal({"Red|4|1970-2000", "Red|2|2010"}, Graph(statistics, legend))
+
+            statistics.chkDistributedByYearOfBirth.Checked = False
+            Dim ages As List(Of String) = Graph(statistics, legend)
+            Assert.Equal({"Red|1|", "Blue|2|20-24"}, ages.Skip(8).Take(2))
+            Assert.Equal({"Red|Male", "Blue|Female"}, legend)
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+    ''' <summary>G3: the graph's print preview shows the graph's picture and its legend.</summary>
+    <Fact>
+    Public Sub GraphPrintPreviewShowsThePictureAndLegend()
+        MakeFamilies()
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            Dim statistics As frmStatistics = OpenStatistics(f)
+            statistics.optAgeAtFirstMarriage.Checked = True
+            Dim shown As DataRowView = Nothing
+            Dim printed As Boolean = False
+            MainWindow.Respond = Function(box)
+                                     If TypeOf box Is frmReportPreview Then
+                                         shown = CType(MainWindow.AllControls(box).OfType(Of DataGridView)().First().DataSource, DataView)(0)
+                                         Return False
+                                     End If
+                                     Dim preview As frmStatisticsPreview = TryCast(box, frmStatisticsPreview)
+                                     If preview Is Nothing OrElse printed Then Return preview IsNot Nothing AndAlso shown Is Nothing
+                                     printed = True
+                                     ' Clicked from the preview's own loop, so that the report viewer it opens is answered too.
+                                     preview.BeginInvoke(New Action(AddressOf MainWindow.ToolItem(preview, "btnPrintPreview").PerformClick))
+                                     Return True
+                                 End Function
+            MainWindow.ToolItem(statistics, "btnGenerateGraph").PerformClick()
+
+            Assert.NotNull(shown)
+            For Each column As String In {"Picture", "Legend"}
+                Using picture As Image = Image.FromStream(New MemoryStream(CType(shown(column), Byte())))
+                    Assert.True(picture.Width > 0)
+                End Using
+            Next
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+    ''' <summary>G4: the time lines list every person with the years of birth and death.</summary>
+    <Fact>
+    Public Sub TimeLinesListEachPersonsYears()
+        MakeFamilies()
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            Dim statistics As frmStatistics = OpenStatistics(f)
+            statistics.optTimeLines.Checked = True
+            MainWindow.Respond = Function(box) TypeOf box Is frmReportPreview
+            Dim rows As List(Of String) = MainWindow.ReportRows(Sub() MainWindow.ToolItem(statistics, "btnGenerateGraph").PerformClick())
+            Assert.Equal(11, rows.Count)
+            Assert.Contains(rows, Function(r) r.StartsWith("1|Carl Adams|1948|2000|"))
+            Assert.Contains(rows, Function(r) r.StartsWith("2|Mary Baker|1950||"))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+End Class
