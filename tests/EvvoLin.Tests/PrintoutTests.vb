@@ -116,6 +116,23 @@ Public Class PrintoutTests
         End Try
     End Sub
 
+    ''' <summary>R14: the sort chosen on the Page setup tab is saved and orders the index of persons by given name.</summary>
+    <Fact>
+    Public Sub PageSetupSortOrdersTheReport()
+        MakeFamily()
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            Dim reports As frmReports = OpenPrintouts(f)
+            reports.rdbIndex.Checked = True
+            reports.TabControlPerson.SelectedTab = reports.tabPage
+            MainWindow.Find(Of RadioButton)(reports.pnlPage, "rdbFirstname").Checked = True
+            Dim index As List(Of String) = Show(reports, reports.rdbIndex, 1)
+            Assert.Equal({"Carl", "Mary", "Tom"}, index.Select(Function(r) r.Split("|"c)(1)))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
     ''' <summary>R6: each place once, numbered, with the IDs of the persons living there.</summary>
     <Fact>
     Public Sub PlacesListNumbersEachPlaceWithItsPersons()

@@ -129,6 +129,7 @@ Public Class StatisticsTests
 
             Assert.NotNull(shown)
             For Each column As String In {"Picture", "Legend"}
+                Assert.IsType(Of Byte())(shown(column))
                 Using picture As Image = Image.FromStream(New MemoryStream(CType(shown(column), Byte())))
                     Assert.True(picture.Width > 0)
                 End Using
