@@ -481,7 +481,7 @@ Public Class frmFamilyEvent
         lnkAddMultimedia_Click(sender, e)
     End Sub
 
-    Private Sub lnkShared1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Friend Sub lnkShared1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
         If Not isRequiredFieldIsNull() Then Exit Sub
         Dim fr As New frmSharedNotes(OwnerType.FamEve)
         fr.frmFamilyEvent = Me

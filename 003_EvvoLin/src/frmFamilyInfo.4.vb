@@ -203,7 +203,7 @@ Partial Public Class frmFamilyInfo
     ''' A partner must be chosen before shared notes open; the error icon and message both use the
     ''' partner label text.
     ''' </summary>
-    Private Sub lnkShared1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Friend Sub lnkShared1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
 
         ' Clears an earlier error so a valid choice removes the icon.
         errProvider.SetError(cboPartners, Nothing)

@@ -355,7 +355,7 @@ Public Class frmFamilySourceCitation
     Private Sub cboSource_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboSource.TextChanged, opt1.TextChanged, opt2.TextChanged, opt3.TextChanged, opt4.TextChanged, txtEventType.TextChanged, txtPage.TextChanged, txtEventDate.TextChanged, txtEventRole.TextChanged, txtTextfromSource.TextChanged
         _isChange = True
     End Sub
-    Private Sub lnkShared1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Friend Sub lnkShared1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
         Dim passDate As String
         If Not isRequiredFieldIsNull() Then Exit Sub
         passDate = DateFormater.parsedate(_DateFormat, txtEventDate.Text)

@@ -191,6 +191,43 @@ Partial Public Class frmIndividualRec
                        txtIndSurname.Text, _
                        False, cboInd_Sex.Text _
                        )
+
+                    ' A person added from the family view, with "add to family" ticked, is linked
+                    ' to HusbWifeId as frmMain's Add flag says, as the family view's drops link one.
+                    If cbaddtofamily.Checked Then
+                        Dim iFam As Integer, iChild As Integer = HusbWifeId
+                        If frmMain.AddPartner Then
+                            iFam = businessDB.tblFamilyRecords.add(False)
+                            businessDB.tblSpouseToFamilyLink.AddParent(HusbWifeId, MaritalDesc(GetSex(HusbWifeId)), iFam)
+                            businessDB.tblSpouseToFamilyLink.AddParent(_IndividualRecordID, MaritalDesc(.Sex), iFam)
+                        ElseIf frmMain.AddChildren Then
+                            iSpouseID = 0 : boCancel = False
+                            If frmMain.lstpartner > 0 Then ShowPartners(New TextBox With {.Tag = HusbWifeId, .Text = frmMain.currentindi})
+                            If Not boCancel Then
+                                iFam = iFamID
+                                If iSpouseID = 0 Then
+                                    iFam = businessDB.tblFamilyRecords.add(False)
+                                    businessDB.tblSpouseToFamilyLink.AddParent(HusbWifeId, MaritalDesc(GetSex(HusbWifeId)), iFam)
+                                End If
+                                businessDB.tblChildToFamilyLink.AddChild(_IndividualRecordID, iFam, If(stLinkageType = "", "Birth", stLinkageType))
+                                businessDB.tblFamilyRecords.updateDefault(True, iFam, _IndividualRecordID)
+                            End If
+                        Else
+                            ' A parent joins the child's default parents' family, made when there is none.
+                            If frmMain.AddFatherfather Or frmMain.AddFathermother Then iChild = frmMain.fathersid
+                            If frmMain.AddMothersFather Or frmMain.AddMothersmothers Then iChild = frmMain.mothersid
+                            Dim dsParents As DataSet = businessDB.tblSpouseToFamilyLink.GetParent(CStr(iChild), True, True)
+                            If dsParents.Tables(0).Rows.Count <> 0 Then
+                                iFam = CInt(dsParents.Tables(0).Rows(0).Item("FamilyRecordID"))
+                            Else
+                                iFam = businessDB.tblFamilyRecords.add(False)
+                                businessDB.tblChildToFamilyLink.AddChild(iChild, iFam, "Birth")
+                                businessDB.tblFamilyRecords.updateDefault(True, iFam, iChild)
+                            End If
+                            businessDB.tblSpouseToFamilyLink.AddParent(_IndividualRecordID, If(frmMain.AddFather Or frmMain.AddFatherfather Or frmMain.AddMothersFather, HUSB, WIFE), iFam)
+                        End If
+                        frmMain.ClearAddRelationeFamily() : setAddToFamilyLink()
+                    End If
                 Else
                     ' The edit path relies on txtIndFName.Tag holding the default name id, set
                     ' either by PopulateNames(ID, isDefault) or by the add path above.
@@ -281,7 +318,7 @@ Partial Public Class frmIndividualRec
     End Function
 
     ''' <summary>
-    ''' The comparison ignores case, so "male" gives HUSB and "Female" gives WIFE.
+    ''' The comparison ignores case, so "male" gives HUSB and "Female" gives WIFE; any other sex gives UNKM, as in the family view.
     ''' </summary>
     Private Function MaritalDesc(ByVal stSex As String) As Tags
         If UCase(stSex) = "MALE" Then
@@ -289,7 +326,7 @@ Partial Public Class frmIndividualRec
         ElseIf UCase(stSex) = "FEMALE" Then
             Return Tags.WIFE
         Else
-            Return ""
+            Return Tags.UNKM
         End If
     End Function
 

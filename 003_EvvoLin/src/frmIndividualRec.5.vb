@@ -385,7 +385,7 @@ Partial Public Class frmIndividualRec
     Private Sub NotesCategory_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub lnkShared1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Friend Sub lnkShared1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
         ' This continues only when isRequiredFieldIsNull returns True.
         If Not isRequiredFieldIsNull() Then Exit Sub
 

@@ -37,6 +37,7 @@ Public Class frmNotesEditor
         lblTitle.Enabled = isSharedNotes
         txtTitle.Enabled = isSharedNotes
         lnkSharedNotes.Enabled = isSharedNotes
+        _isSharedNotes = isSharedNotes
         ' Only notes on an individual record can be marked private; the flag is not written for
         ' source citation notes.
         If OwnerType = OwnerType.IndRec Then
@@ -139,6 +140,19 @@ Public Class frmNotesEditor
         End If
         saveSharedNotes()
         Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Opens frmSharedNotes for the note's owner, through the owner form's own shared notes link.
+    ''' </summary>
+    Private Sub lnkSharedNotes_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles lnkSharedNotes.LinkClicked
+        Select Case _OwnerType
+            Case OwnerType.IndRec : frmIndividualRec.lnkShared1_LinkClicked(sender, e)
+            Case OwnerType.FamRec : frmFamilyInfo.lnkShared1_LinkClicked(sender, e)
+            Case OwnerType.FamEve : frmFamilyEvent.lnkShared1_LinkClicked(sender, e)
+            Case OwnerType.IndSource : frmIndividualSourceCitation.lnkShared1_LinkClicked(sender, e)
+            Case OwnerType.FamSource : frmFamilySourceCitation.lnkShared1_LinkClicked(sender, e)
+        End Select
     End Sub
 
     Private Sub btnOpen_Activate(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuOpen.Click, btnOpen.Click

@@ -48,10 +48,14 @@ Public Class frmSharedNotes
 
             Select Case _OwnerType
                 Case OwnerType.FamRec
+                    frmFamilyInfo._SharedSourceID = _SharedSourceID
                 Case OwnerType.FamSource
                 Case OwnerType.FamEve
+                    frmFamilyEvent._SharedSourceID = _SharedSourceID
                 Case OwnerType.IndRec
+                    frmIndividualRec._SharedSourceID = _SharedSourceID
                 Case OwnerType.IndEve
+                    frmIndividualEvent._SharedSourceID = _SharedSourceID
                 Case OwnerType.IndAtt
                 Case OwnerType.SouCit
                 Case OwnerType.EveDet

@@ -497,7 +497,7 @@ Public Class frmSourceCitation
 
 #Region "Notes"
 
-  Private Sub lnkShared1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+  Friend Sub lnkShared1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
     If isRequiredFieldIsNull() = False Then Exit Sub
     Dim frm As New frmSharedNotes(OwnerType.SouCit)
     frm.frmSourceCitation = Me
