@@ -82,6 +82,40 @@ Public Class FamilyViewTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' F3's other flags: a child of a person with a partner is linked to the couple picked in the
+    ''' partner chooser (frmPartnersAdd), as Adopted; a father joins the family of the person's
+    ''' mother.
+    ''' </summary>
+    <Fact>
+    Public Sub AChildAndAFatherAddedFromTheFamilyViewAreLinked()
+        TestFamily.Open("AddChild")
+        Dim ada As Integer = TestFamily.AddPerson("Ada", "Lovell")
+        Dim couple0 As Integer = Couple(TestFamily.AddPerson("Carl", "Berg", "Male"), ada)
+        Dim parents As Integer = Couple(0, TestFamily.AddPerson("Mary", "Hope"), ada)
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            MainWindow.Respond = Function(box)
+                                     Dim chooser As frmPartnersAdd = TryCast(box, frmPartnersAdd)
+                                     If chooser Is Nothing Then Return MainWindow.ClickButton(box, "No")
+                                     chooser.cboPartners.SelectedItem = chooser.cboPartners.Items.Cast(Of Object)().Single(Function(i) CStr(i.col1).Contains("Carl"))
+                                     chooser.cboLinkageType.SelectedIndex = 1
+                                     chooser.btnOk.PerformClick()
+                                     Return True
+                                 End Function
+            AddRelative(f, ada, "btnAdChildren", "Tom", "Berg", 0)
+            Dim tom As Integer = CInt(MainWindow.Scalar("SELECT IndividualRecordID FROM tbl_PersonalName WHERE GivenName = 'Tom'"))
+            Assert.Contains(MainWindow.Seen, Function(s) s.StartsWith("frmPartnersAdd"))
+            Assert.Equal("Adopted", MainWindow.Scalar("SELECT LinkageType FROM tbl_ChildToFamilyLink WHERE IndividualRecordID = @tom AND FamilyRecordID = @f", tom, couple0))
+
+            AddRelative(f, ada, "btnAddF", "John", "Lovell", 0)
+            Dim john As Integer = CInt(MainWindow.Scalar("SELECT IndividualRecordID FROM tbl_PersonalName WHERE GivenName = 'John'"))
+            Assert.Equal("HUSB", MainWindow.Scalar("SELECT Description FROM tbl_SpouseToFamilyLink WHERE IndividualRecordID = @john AND FamilyRecordID = @f", john, parents))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
     ''' <summary>F4: the partner's Edit button opens the person screen on the partner.</summary>
     <Fact>
     Public Sub EditPartnerOpensThePersonScreenOnThePartner()
@@ -204,10 +238,10 @@ Public Class FamilyViewTests
         End Try
     End Sub
 
-    ''' <summary>A couple linked as the family view links one (a family record, each partner by AddParent), with its children.</summary>
+    ''' <summary>A couple linked as the family view links one (a family record, each partner by AddParent; no husband for 0), with its children.</summary>
     Private Function Couple(ByVal husband As Integer, ByVal wife As Integer, ParamArray children() As Integer) As Integer
         Dim family As Integer = businessDB.tblFamilyRecords.add(False)
-        businessDB.tblSpouseToFamilyLink.AddParent(husband, EvvoLin.Tags.HUSB, family)
+        If husband <> 0 Then businessDB.tblSpouseToFamilyLink.AddParent(husband, EvvoLin.Tags.HUSB, family)
         businessDB.tblSpouseToFamilyLink.AddParent(wife, EvvoLin.Tags.WIFE, family)
         For Each child As Integer In children
             businessDB.tblChildToFamilyLink.AddChild(child, family)
@@ -215,6 +249,16 @@ Public Class FamilyViewTests
         Next
         Return family
     End Function
+
+    ''' <summary>The family view's Add button for a relative of the person, then the new person's name and sex (its index) on the person screen, and Save Record.</summary>
+    Private Sub AddRelative(ByVal f As frmMain, ByVal id As Integer, ByVal button As String, ByVal given As String, ByVal surname As String, ByVal sex As Integer)
+        MainWindow.Find(Of Button)(FamilyView(f, id), button).PerformClick()
+        Dim person As frmIndividualRec = MainWindow.Child(Of frmIndividualRec)(f)
+        person.txtIndFName.Text = given
+        person.txtIndSurname.Text = surname
+        person.cboInd_Sex.SelectedIndex = sex
+        MainWindow.Find(Of Button)(person, "btnSave").PerformClick()
+    End Sub
 
     ''' <summary>Data > Family Records, then a double-click on the person in the register, as its user picks one.</summary>
     Private Function FamilyView(ByVal f As frmMain, ByVal id As Integer) As frmFamilies
