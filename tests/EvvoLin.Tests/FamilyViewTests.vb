@@ -47,7 +47,7 @@ Public Class FamilyViewTests
 
             Drop(family, family.lstPartner, carl)
             Assert.Equal(2L, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_SpouseToFamilyLink WHERE Del = 0"))
-            Assert.Contains(MainWindow.Seen, Function(s) s.StartsWith("MessageBoxForm"))
+            Assert.Contains("MessageBoxForm: This already exists.", MainWindow.Seen)
         Finally
             MainWindow.Close(f)
         End Try
