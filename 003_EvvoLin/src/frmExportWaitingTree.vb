@@ -10,6 +10,10 @@ Imports EvvoLin.businessInfo
 ''' </summary>
 Public Class frmExportWaitingTree
 
+    ''' <summary>
+    ''' Set by the GEDCOM window's Export; when set, Button1_Click reads the scope, the person and
+    ''' the character set from it instead of frmfamilyTree.
+    ''' </summary>
     Public frmImportExport As frmImportExport
     ''' <summary>
     ''' Must be set before Continue is clicked; Button1_Click reads the mode options and the
@@ -134,7 +138,7 @@ Public Class frmExportWaitingTree
         Try
             boGetSiblings = boSiblings
 
-            wOutput.Write(ExportIndividualTreeAncestor("SELECT * FROM tbl_IndividualRecords WHERE Del=0 AND IndividualRecordID=" & iIndividualRecordID, 0))
+            wOutput.Write(ExportIndividualTree("SELECT * FROM tbl_IndividualRecords WHERE Del=0 AND IndividualRecordID=" & iIndividualRecordID, 0))
 
             dtsSpouseToFamilyLink = businessDB.tblSpouseToFamilyLink.GetParent(iIndividualRecordID, True, False)
             For iRow = 0 To dtsSpouseToFamilyLink.Tables(0).Rows.Count - 1
@@ -287,9 +291,11 @@ Public Class frmExportWaitingTree
                     dtsSpouseToFamilyLink = businessDB.tblSpouseToFamilyLink.SpouseToFamily_Sel(CInt(dtsChildToFamilyLink.Tables(0).Rows(iRow).Item("FamilyRecordID")), iIndividualRecordID)
                     ' Not binds tighter than And, and And is bitwise here. Not (Count - 1) is
                     ' nonzero when a row exists, and the comparison is -1 or 0, so the spouse is
-                    ' written only when a row exists and ctr1 is below 3.
-                    If Not dtsSpouseToFamilyLink.Tables(0).Rows.Count - 1 And ctr1 < 3 Then
+                    ' written only when a row exists and ctr1 is below 3 (from the GEDCOM window, whenever
+                    ' a row exists, followed there by the spouse's parents with boSpouseParents).
+                    If Not dtsSpouseToFamilyLink.Tables(0).Rows.Count - 1 And (ctr1 < 3 Or frmImportExport IsNot Nothing) Then
                         wOutput.Write(ExportIndividualTree("SELECT * FROM tbl_IndividualRecords WHERE Del=0 AND IndividualRecordID=" & dtsSpouseToFamilyLink.Tables(0).Rows(0).Item("IndividualRecordID"), 0))
+                        If boGetSpouseParents And frmImportExport IsNot Nothing Then GetParentsTree(CInt(dtsSpouseToFamilyLink.Tables(0).Rows(0).Item("IndividualRecordID")))
                     End If
                 End If
 
@@ -868,7 +874,7 @@ Public Class frmExportWaitingTree
 
     ''' <summary>
     ''' Writes FAMC links. Me.ctr starts at 0 and is never reset. A row is written only when ctr is
-    ''' already at least 1, and after each row ctr becomes iRow + 1.
+    ''' already at least 1 (from the GEDCOM window, always), and after each row ctr becomes iRow + 1.
     ''' </summary>
     Private Function ExportChildToFamilyLinkTree(ByVal strSQL As String, ByVal stLevel As String) As String
         Dim strBuilder As New StringBuilder
@@ -882,7 +888,7 @@ Public Class frmExportWaitingTree
                 System.Windows.Forms.Application.DoEvents()
 
                 ' Both operands are Boolean, so the non-short-circuit And acts as a logical And.
-                If Val(dtsTable.Tables(0).Rows(iRow)("FamilyRecordID").ToString) <> 0 And Me.ctr >= 1 Then
+                If Val(dtsTable.Tables(0).Rows(iRow)("FamilyRecordID").ToString) <> 0 And (Me.ctr >= 1 Or frmImportExport IsNot Nothing) Then
                     strBuilder.Append(TaggingTree(stLevel, Tags.FAMC.ToString, dtsTable.Tables(0).Rows(iRow)("FamilyRecordID"), True, True))
                 End If
 
@@ -1142,7 +1148,10 @@ Public Class frmExportWaitingTree
             ' iRow moves in step with the For Each, so Rows(iRow) is the current row.
             For Each dtrRow As DataRow In dtsTable.Tables(0).Rows
                 System.Windows.Forms.Application.DoEvents()
-                strBuilder.Append(vbCrLf & Me.ParseChar(Trim(dtsTable.Tables(0).Rows(iRow)("SubmitterTextTemp").ToString), Tags.NOTE.ToString, stLevel))
+                ' From the GEDCOM window, private notes are written only when it asks for them.
+                If frmImportExport Is Nothing OrElse frmImportExport.cbexpprivatenote.Checked OrElse Not businessDB.tblNotes.isPrivateNote(CInt(dtrRow("NoteID"))) Then
+                    strBuilder.Append(vbCrLf & Me.ParseChar(Trim(dtsTable.Tables(0).Rows(iRow)("SubmitterTextTemp").ToString), Tags.NOTE.ToString, stLevel))
+                End If
                 iRow = iRow + 1
             Next
 
@@ -1415,6 +1424,7 @@ Public Class frmExportWaitingTree
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
         Dim strCharacter As String
+        Dim iID As Integer
 
         ' Added before the Try. Button1 is disabled just below, so one form instance adds the
         ' column once.
@@ -1432,10 +1442,15 @@ Public Class frmExportWaitingTree
             End If
 
             ' Encoding.UTF8 makes the writer emit a UTF-8 byte order mark first. Closing the
-            ' writer in Finally also closes fsOutput.
-            Me.wOutput = New System.IO.StreamWriter(Me.fsOutput, System.Text.Encoding.UTF8)
+            ' writer in Finally also closes fsOutput. The GEDCOM window's ASCII option writes ANSI.
+            If frmImportExport IsNot Nothing AndAlso frmImportExport.optAscii.Checked Then
+                strCharacter = "ANSI"
+                Me.wOutput = New System.IO.StreamWriter(Me.fsOutput, System.Text.Encoding.Default)
+            Else
+                Me.wOutput = New System.IO.StreamWriter(Me.fsOutput, System.Text.Encoding.UTF8)
 
-            strCharacter = "ANSEL"
+                strCharacter = "ANSEL"
+            End If
 
             businessDB.tblHeader.updateFilename(Me.stFile, strCharacter)
             ' Lines are joined by a leading CRLF rather than ended by one. HEAD goes out first
@@ -1443,8 +1458,37 @@ Public Class frmExportWaitingTree
             Me.wOutput.Write(ExportHeaderTree("SELECT * FROM tbl_Header"))
 
             ' The tree modes take the record ID from the first subitem of the first selected row
-            ' in lstSearch, so a row must be selected.
-            If frmfamilyTree.optAllPersons.Checked Then
+            ' in lstSearch, so a row must be selected. From the GEDCOM window every scope but "all
+            ' persons" takes the person selected in its lstIndividual; btnExport makes sure of one.
+            If frmImportExport IsNot Nothing Then
+                If frmImportExport.optAllPerson.Checked Then
+                    Me.wOutput.Write(ExportIndividualTree("SELECT * FROM tbl_IndividualRecords WHERE Del=0", 0))
+                    Me.wOutput.Write(ExportFamilyTree("SELECT * FROM tbl_FamilyRecords WHERE Del=0", 0))
+                Else
+                    iID = CInt(frmImportExport.lstIndividual.SelectedItems.Item(0).subitems(0).text)
+                    If frmImportExport.optAncOfPerson.Checked Then
+                        Me.GetAncestorTree(iID)
+                        Me.GetAncestorFamilyTree(iID)
+                    ElseIf frmImportExport.optAncAndDes.Checked Then
+                        ' The person comes with the ancestors, so the descendants start at the children.
+                        Me.GetAncestorTree(iID)
+                        For Each drChild As DataRow In businessDB.tblChildToFamilyLink.GetChild(iID, True, False, 0).Tables(0).Rows
+                            Me.GetDescTree(CInt(drChild("ChildID")))
+                        Next
+                        Me.GetAncestorFamilyTree(iID)
+                        Me.GetDescFamilyTree(iID)
+                    ElseIf frmImportExport.optDesSpouse.Checked Then
+                        Me.GetDescTree(iID, True)
+                        Me.GetDescFamilyTree(iID, True)
+                    ElseIf frmImportExport.optDesSpouseParents.Checked Then
+                        Me.GetDescTree(iID, True, True)
+                        Me.GetDescFamilyTree(iID, True, True)
+                    ElseIf frmImportExport.optFamily.Checked Then
+                        Me.GetPersonFamilyTree(iID)
+                    End If
+                End If
+                Me.wOutput.Write(ExportSourceRecordTree(0))
+            ElseIf frmfamilyTree.optAllPersons.Checked Then
                 Me.wOutput.Write(ExportIndividualTree("SELECT * FROM tbl_IndividualRecords WHERE Del=0", 0))
                 Me.wOutput.Write(ExportFamilyTree("SELECT * FROM tbl_FamilyRecords WHERE Del=0", 0))
                 Me.wOutput.Write(ExportSourceRecordTree(0))

@@ -183,7 +183,7 @@ Public Class frmImportExport
                     ' on after it closes.
                     ErrorLog.DoWrite = False
                     Me.Cursor = Cursors.WaitCursor
-                    Dim frmExportWaiting As New frmExportWaiting(sFileDialog.FileName)
+                    Dim frmExportWaiting As New frmExportWaitingTree(sFileDialog.FileName)
                     frmExportWaiting.frmImportExport = Me
                     frmExportWaiting.ShowDialog()
                     ErrorLog.DoWrite = True

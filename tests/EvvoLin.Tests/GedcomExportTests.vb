@@ -1,0 +1,115 @@
+Imports System.IO
+Imports Xunit
+
+''' <summary>
+''' File > Import/Export (GEDCOM): the window's Export button, behind the licence check, on a
+''' family of the test's making, answered through the save dialog and the export dialog.
+''' </summary>
+Public Class GedcomExportTests
+
+    ''' <summary>The export of all persons as ANSEL writes each person, each family and the trailer.</summary>
+    <Fact>
+    Public Sub ExportWritesThePeopleFamiliesAndTrailer()
+        Dim ids As Dictionary(Of String, Integer) = MakeFamily("GedcomAll")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            Dim text As String = Export(f, Sub(w) Return)
+            Assert.Contains("1 CHAR ANSEL", text)
+            For Each name As String In ids.Keys
+                Assert.Contains("0 @" & ids(name) & "@ INDI", text)
+                Assert.Contains(name, text)
+            Next
+            Assert.Equal(3, text.Split({"@ FAM"}, StringSplitOptions.None).Length - 1)
+            Assert.Equal(4, text.Split({"1 FAMC @"}, StringSplitOptions.None).Length - 1)
+            Assert.EndsWith("0 TRLR", text)
+            Assert.Contains(MainWindow.Seen, Function(s) s.Contains("The export is complete."))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The options the export rests on: a person scope with nothing selected says "Select
+    ''' individual." and writes nothing; Robert's ancestors as ASCII hold Robert and his parents
+    ''' with their family, not his children, in the ANSI character set.
+    ''' </summary>
+    <Fact>
+    Public Sub ExportFollowsTheWindowsScopeAndCharacterSet()
+        Dim ids As Dictionary(Of String, Integer) = MakeFamily("GedcomAnc")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            Dim nothingSelected As String = Export(f, Sub(w) w.optAncOfPerson.Checked = True)
+            Assert.Null(nothingSelected)
+            Assert.Contains(MainWindow.Seen, Function(s) s.Contains("Select individual."))
+
+            Dim text As String = Export(f, Sub(w)
+                                               w.optAncOfPerson.Checked = True
+                                               w.optAscii.Checked = True
+                                               w.lstIndividual.Items.Cast(Of GlacialComponents.Controls.GLItem)().First(Function(i) i.SubItems(0).Text = CStr(ids("Robert"))).Selected = True
+                                           End Sub)
+            Assert.Contains("1 CHAR ANSI", text)
+            For Each name As String In {"Robert", "John", "Mary"}
+                Assert.Contains("0 @" & ids(name) & "@ INDI", text)
+            Next
+            Assert.DoesNotContain("0 @" & ids("Thomas") & "@ INDI", text)
+            Assert.Equal(1, text.Split({"@ FAM"}, StringSplitOptions.None).Length - 1)
+            Assert.EndsWith("0 TRLR", text)
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Opens File > Import/Export, sets its options, clicks Export and answers the save dialog with
+    ''' a new file and the export dialog with its Continue button; the file's text, or Nothing.
+    ''' </summary>
+    Private Function Export(ByVal f As frmMain, ByVal options As Action(Of frmImportExport)) As String
+        MainWindow.Click(f, "mnuFile", "mnuGedcom")
+        Dim window As frmImportExport = MainWindow.Child(Of frmImportExport)(f)
+        options(window)
+        Dim file As String = Path.Combine(Globals.glbfamily, Guid.NewGuid.ToString("N") & ".ged")
+        MainWindow.Respond = Function(box)
+                                 ' Continue is clicked from the message loop, so the box that ends the export is answered too.
+                                 If TypeOf box Is frmExportWaitingTree Then
+                                     box.BeginInvoke(New Action(AddressOf MainWindow.Find(Of Button)(box, "Button1").PerformClick))
+                                     Return True
+                                 End If
+                                 Dim name As ComboBox = MainWindow.AllControls(box).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                                 If name Is Nothing Then Return False
+                                 name.Text = file
+                                 Return MainWindow.ClickButton(box, "Save")
+                             End Function
+        MainWindow.Find(Of Button)(window, "btnExport").PerformClick()
+        MainWindow.Find(Of Button)(window, "btnClose").PerformClick()
+        Application.DoEvents()
+        Return If(IO.File.Exists(file), IO.File.ReadAllText(file), Nothing)
+    End Function
+
+    ''' <summary>
+    ''' A demo-like family: John and Mary with their children Robert and Alice; Robert's children
+    ''' Thomas and Helen; Robert's second marriage to Emma, without children.
+    ''' </summary>
+    Private Function MakeFamily(ByVal name As String) As Dictionary(Of String, Integer)
+        TestFamily.Open(name)
+        Dim ids As New Dictionary(Of String, Integer)
+        For Each person As String() In {({"John", "Miller", "Male"}), ({"Mary", "Baker", "Female"}), ({"Robert", "Miller", "Male"}),
+                                       ({"Alice", "Miller", "Female"}), ({"Thomas", "Miller", "Male"}), ({"Helen", "Miller", "Female"}), ({"Emma", "Stone", "Female"})}
+            ids(person(0)) = TestFamily.AddPerson(person(0), person(1), person(2))
+        Next
+        Family(ids("John"), ids("Mary"), ids("Robert"), ids("Alice"))
+        Family(ids("Robert"), 0, ids("Thomas"), ids("Helen"))
+        Family(ids("Robert"), ids("Emma"))
+        Return ids
+    End Function
+
+    Private Sub Family(ByVal husband As Integer, ByVal wife As Integer, ByVal ParamArray children() As Integer)
+        Dim id As Integer = businessDB.tblFamilyRecords.addfam(New businessInfo.tblFamilyRecords With {.HUSBID = husband, .WIFEID = wife})
+        For Each spouse As Integer In {husband, wife}.Where(Function(s) s <> 0)
+            businessDB.tblSpouseToFamilyLink.add(New businessInfo.tblSpouseToFamilyLink With {.IndividualRecordID = spouse, .FamilyRecordID = id, .Description = If(spouse = husband, "HUSB", "WIFE"), .LineNo = id})
+        Next
+        For i As Integer = 0 To children.Length - 1
+            businessDB.tblChildToFamilyLink.add(New businessInfo.tblChildToFamilyLink With {.IndividualRecordID = children(i), .FamilyRecordID = id, .LinkageType = "Birth", .LineNo = i + 1})
+        Next
+    End Sub
+
+End Class
