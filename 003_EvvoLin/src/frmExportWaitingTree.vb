@@ -1448,7 +1448,6 @@ Public Class frmExportWaitingTree
                 Me.wOutput = New System.IO.StreamWriter(Me.fsOutput, System.Text.Encoding.Default)
             Else
                 Me.wOutput = New System.IO.StreamWriter(Me.fsOutput, System.Text.Encoding.UTF8)
-
                 strCharacter = "ANSEL"
             End If
 

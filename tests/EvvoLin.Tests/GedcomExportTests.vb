@@ -31,7 +31,8 @@ Public Class GedcomExportTests
     ''' <summary>
     ''' The options the export rests on: a person scope with nothing selected says "Select
     ''' individual." and writes nothing; Robert's ancestors as ASCII hold Robert and his parents
-    ''' with their family, not his children, in the ANSI character set.
+    ''' with their family, not his children, in the ANSI character set, and John's note but not his
+    ''' private one.
     ''' </summary>
     <Fact>
     Public Sub ExportFollowsTheWindowsScopeAndCharacterSet()
@@ -48,6 +49,8 @@ Public Class GedcomExportTests
                                                w.lstIndividual.Items.Cast(Of GlacialComponents.Controls.GLItem)().First(Function(i) i.SubItems(0).Text = CStr(ids("Robert"))).Selected = True
                                            End Sub)
             Assert.Contains("1 CHAR ANSI", text)
+            Assert.Contains("1 NOTE John worked as a carpenter.", text)
+            Assert.DoesNotContain("owed", text)
             For Each name As String In {"Robert", "John", "Mary"}
                 Assert.Contains("0 @" & ids(name) & "@ INDI", text)
             Next
@@ -87,7 +90,8 @@ Public Class GedcomExportTests
 
     ''' <summary>
     ''' A demo-like family: John and Mary with their children Robert and Alice; Robert's children
-    ''' Thomas and Helen; Robert's second marriage to Emma, without children.
+    ''' Thomas and Helen; Robert's second marriage to Emma, without children; a note and a private
+    ''' note on John.
     ''' </summary>
     Private Function MakeFamily(ByVal name As String) As Dictionary(Of String, Integer)
         TestFamily.Open(name)
@@ -99,6 +103,9 @@ Public Class GedcomExportTests
         Family(ids("John"), ids("Mary"), ids("Robert"), ids("Alice"))
         Family(ids("Robert"), 0, ids("Thomas"), ids("Helen"))
         Family(ids("Robert"), ids("Emma"))
+        For Each note As String In {"John worked as a carpenter.", "John owed the baker money."}
+            businessDB.tblNotes.addNote(New businessInfo.tblNotes With {.SubmitterText = note, .SubmitterTextTemp = note, .OwnerID = ids("John"), .OwnerType = OwnerType.IndRec.ToString, .isPrivate = note.Contains("owed")})
+        Next
         Return ids
     End Function
 
