@@ -3,7 +3,11 @@
 set -eo pipefail
 cd "$(dirname "$0")"
 dotnet build EvvoLin.slnx -v:q -nologo
-runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48)/xunit.console.exe
+# The runner is copied so that its config can keep the run going past an exception on the finalizer thread:
+# Mono's Form finalizer takes a dialog off its owner, whose font may be finalized already (.NET's never does).
+runner=$(mktemp -d)/xunit.console.exe
+cp ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/* "$(dirname "$runner")"
+sed -i 's|<runtime>|<runtime><legacyUnhandledExceptionPolicy enabled="1" />|' "$runner.config"
 export MONO_IOMAP=all
 if [ -z "$DISPLAY" ]; then
   n=99
@@ -22,5 +26,5 @@ for dll in tests/SmallParts.Tests/bin/Debug/net48/SmallParts.Tests.dll tests/Evv
 done
 # One closing line for all the runs: "N passed, N failed".
 awk '/Total: /{for(i=1;i<=NF;i++){if($i=="Total:")t+=$(i+1);if($i=="Failed:")f+=$(i+1);if($i=="Errors:")e+=$(i+1)}} END{gsub(",","",t);print t-f-e " passed, " f+e " failed"}' /tmp/xunit-summary.$$
-rm -rf /tmp/xunit-summary.$$ "$testhome"
+rm -rf /tmp/xunit-summary.$$ "$testhome" "$(dirname "$runner")"
 exit $status

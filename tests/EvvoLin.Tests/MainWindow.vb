@@ -13,9 +13,12 @@ Module MainWindow
     ''' <summary>A test's own answer to a modal form; True when it has dealt with it.</summary>
     Public Respond As Func(Of Form, Boolean)
     Private WithEvents answerer As New Timer With {.Interval = 250}
+    ' while ReportRows runs a job, the report preview is left for it to read
+    Private readingReport As Boolean
 
     Private Sub answerer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles answerer.Tick
         For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal AndAlso x.Visible).ToList()
+            If readingReport AndAlso TypeOf box Is frmReportPreview Then Continue For
             Seen.Add(box.GetType().Name & ": " & MessageText(box))
             If Respond Is Nothing OrElse Not Respond(box) Then box.Close()
         Next
@@ -145,9 +148,11 @@ Module MainWindow
                                    Next
                                End Sub
         timer.Start()
+        readingReport = True
         Try
             job()
         Finally
+            readingReport = False
             timer.Stop()
         End Try
         Return shown
