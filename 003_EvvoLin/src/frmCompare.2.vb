@@ -321,7 +321,7 @@ Partial Public Class frmCompare
             ' from the title and text, and a blank title leaves the box unchanged.
             Select Case _NotesCategory
                 Case NotesCategory.public_notes, NotesCategory.private_notes
-                    txtSNotes.Rtf = typNotes.SubmitterText
+                    txtSNotes.Rtf = If(typNotes.SubmitterText, "")
                 Case NotesCategory.shared1_notes, NotesCategory.shared2_notes, NotesCategory.shared3_notes
                     If typNotes.Title.Trim <> "" Then
                         txtSNotes.Text = tblNotes.getSharedNotes(typNotes.Title, typNotes.Text)
@@ -351,7 +351,7 @@ Partial Public Class frmCompare
             txtDNotes.Tag = typNotes.NoteID
             Select Case _NotesCategory
                 Case NotesCategory.public_notes, NotesCategory.private_notes
-                    txtDNotes.Rtf = typNotes.SubmitterText
+                    txtDNotes.Rtf = If(typNotes.SubmitterText, "")
                 Case NotesCategory.shared1_notes, NotesCategory.shared2_notes, NotesCategory.shared3_notes
                     If typNotes.Title.Trim <> "" Then
                         txtDNotes.Text = tblNotes.getSharedNotes(typNotes.Title, typNotes.Text)

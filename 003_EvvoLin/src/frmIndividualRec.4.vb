@@ -232,12 +232,11 @@ Partial Public Class frmIndividualRec
         businessDB.tblPersonalName.setDefaultName(_IndividualRecordID, _PersonalNameID)
         PopulateNames(_IndividualRecordID, True)
         ' Updates the previously selected search row in place so it shows the new default name
-        ' without a reload. Sub-item order is 0 ID, 1 surname, 2 first name, 3 nickname.
+        ' without a reload. Sub-item order is 0 name ID, 1 person ID, 2 given name, 3 surname.
         If _LastSelectedIndex IsNot Nothing Then
             Me.lstSearch.Items(_LastSelectedIndex).SubItems(0).Text = _PersonalNameID
-            Me.lstSearch.Items(_LastSelectedIndex).SubItems(1).Text = txtIndSurname.Text
+            Me.lstSearch.Items(_LastSelectedIndex).SubItems(3).Text = txtIndSurname.Text
             Me.lstSearch.Items(_LastSelectedIndex).SubItems(2).Text = txtIndFName.Text
-            Me.lstSearch.Items(_LastSelectedIndex).SubItems(3).Text = txtIndNickName.Text
             lstSearch.Refresh()
         End If
         _LastSelectedIndex = Nothing

@@ -53,7 +53,7 @@ Namespace Global.System.Data.OleDb
         End Function
 
         Public Function ExecuteScalar() As Object
-            Return Build().ExecuteScalar()
+            Return OleDbDataReader.JetValue(Build().ExecuteScalar())
         End Function
 
         Public Sub Dispose() Implements IDisposable.Dispose

@@ -19,15 +19,21 @@ Namespace Global.System.Data.OleDb
         ''' <summary>The value of the named column (name without case), DBNull when null.</summary>
         Default Public ReadOnly Property Item(ByVal name As String) As Object
             Get
-                Return _rd(name)
+                Return JetValue(_rd(name))
             End Get
         End Property
 
         Default Public ReadOnly Property Item(ByVal ordinal As Integer) As Object
             Get
-                Return _rd(ordinal)
+                Return JetValue(_rd(ordinal))
             End Get
         End Property
+
+        ''' <summary>Jet has no 64-bit integer: an AutoNumber, a Long and an integer computed (COUNT, @@IDENTITY) are Int32.</summary>
+        Friend Shared Function JetValue(ByVal value As Object) As Object
+            If TypeOf value Is Long Then Return CInt(value)
+            Return value
+        End Function
 
         Public Function GetInt32(ByVal ordinal As Integer) As Integer
             Return Convert.ToInt32(_rd.GetValue(ordinal))
@@ -76,8 +82,19 @@ Namespace Global.System.Data.OleDb
         ''' when no other column has the plain name. Jet types a computed column (names joined with + or
         ''' &amp;) as text even when no row comes back; SQLite then leaves it Object, and merging such a
         ''' table into one with a String column fails. An empty result gets String for its untyped columns.
+        ''' SQLite's 64-bit integers (INTEGER keys, COUNT …) become Int32 columns, as Jet types them.
         ''' </summary>
         Private Shared Sub PlainNames(ByVal table As DataTable)
+            For Each wide As DataColumn In table.Columns.Cast(Of DataColumn)().Where(Function(c) c.DataType Is GetType(Long)).ToList()
+                Dim narrow As DataColumn = table.Columns.Add(Guid.NewGuid.ToString, GetType(Integer))
+                For Each r As DataRow In table.Rows
+                    r(narrow) = r(wide)
+                    If r.RowState = DataRowState.Modified Then r.AcceptChanges()
+                Next
+                narrow.SetOrdinal(wide.Ordinal)
+                table.Columns.Remove(wide)
+                narrow.ColumnName = wide.ColumnName
+            Next
             For Each c As DataColumn In table.Columns
                 Dim i As Integer = c.ColumnName.LastIndexOf(":"c)
                 If i > 0 AndAlso IsNumeric(c.ColumnName.Substring(i + 1)) AndAlso Not table.Columns.Contains(c.ColumnName.Substring(0, i)) Then
