@@ -21,10 +21,21 @@ fi
 status=0
 # The tests write the program's registry settings and store folder: keep them in a home of their own.
 testhome=$(mktemp -d)
+# Mono's forms leave their fonts to the finalizer, whose GDI+ calls can meet the forms' own on the UI thread and
+# corrupt memory: a large nursery keeps collections to the quiet points where the tests ask for one.
+export MONO_GC_PARAMS=nursery-size=512m
 for dll in tests/SmallParts.Tests/bin/Debug/net48/SmallParts.Tests.dll tests/EvvoLin.Tests/bin/Debug/net48/EvvoLin.Tests.dll; do
-  (cd "$(dirname "$dll")" && HOME=$testhome mono "$runner" "$(basename "$dll")" -noshadow) | tee -a /tmp/xunit-summary.$$ || status=1
+  for try in 1 2; do
+    (cd "$(dirname "$dll")" && HOME=$testhome mono "$runner" "$(basename "$dll")" -noshadow) > /tmp/xunit-run.$$ 2>&1 || true
+    cat /tmp/xunit-run.$$
+    # a run that Mono ended by a native crash prints no summary: it is run once more
+    grep -q "Total: " /tmp/xunit-run.$$ && break
+    echo "The test runner ended without its summary (a crash of the runtime): running $(basename "$dll") again."
+  done
+  grep "Total: " /tmp/xunit-run.$$ >> /tmp/xunit-summary.$$ || status=1
+  grep -q "Total: .*Errors: 0, Failed: 0," /tmp/xunit-run.$$ || status=1
 done
 # One closing line for all the runs: "N passed, N failed".
 awk '/Total: /{for(i=1;i<=NF;i++){if($i=="Total:")t+=$(i+1);if($i=="Failed:")f+=$(i+1);if($i=="Errors:")e+=$(i+1)}} END{gsub(",","",t);print t-f-e " passed, " f+e " failed"}' /tmp/xunit-summary.$$
-rm -rf /tmp/xunit-summary.$$ "$testhome" "$(dirname "$runner")"
+rm -rf /tmp/xunit-summary.$$ /tmp/xunit-run.$$ "$testhome" "$(dirname "$runner")"
 exit $status

@@ -58,6 +58,9 @@ Module MainWindow
             child.Close()
         Next
         f.Dispose()
+        ' Mono's forms, left to the finalizer, reach X11 and GDI+ from its thread: let it run now, while this thread waits.
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
         Respond = Nothing
         answerer.Stop()
         Application.DoEvents()
