@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports GlacialComponents.Controls
 
 ''' <summary>
@@ -15,15 +14,10 @@ Public Class EventsTests
         For Each item As GLItem In register.Items
             item.Selected = CInt(item.Tag) = id
         Next
-        Raise(register, "OnDoubleClick", EventArgs.Empty)
+        MainWindow.Raise(register, "OnDoubleClick", EventArgs.Empty)
         Return person
     End Function
 
-    ''' <summary>Raises a control's event as the user's mouse does (OnDoubleClick, OnLinkClicked …).</summary>
-    Private Shared Sub Raise(ByVal target As Control, ByVal method As String, ByVal args As EventArgs)
-        target.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {args})
-        Application.DoEvents()
-    End Sub
 
     ''' <summary>
     ''' Opens an event type list from the Data menu, adds a type named there with Add and Save, and
@@ -97,7 +91,7 @@ Public Class EventsTests
         Try
             Dim person As frmIndividualRec = OpenPerson(f, id)
             Dim link As LinkLabel = MainWindow.Find(Of LinkLabel)(person, "lnkInd_AddEvents")
-            Raise(link, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(link.Links(0)))
+            MainWindow.Raise(link, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(link.Links(0)))
             Dim events As frmIndividualEvent = person.frmIndividualEvent
             For i As Integer = 0 To events.cboEvent.Items.Count - 1
                 If events.cboEvent.Items(i).col3 = "GRAD" Then events.cboEvent.SelectedIndex = i
@@ -136,7 +130,7 @@ Public Class EventsTests
                                              For Each item As GLItem In types.lstEvent.Items
                                                  item.Selected = item.SubItems(1).Text = "Journeyman"
                                              Next
-                                             Raise(types.lstEvent, "OnClick", EventArgs.Empty)
+                                             MainWindow.Raise(types.lstEvent, "OnClick", EventArgs.Empty)
                                              types.btnEdit.PerformClick()
                                              types.txtEvent.Text = "Apprenticeship"
                                              types.btnSave.PerformClick()
@@ -161,7 +155,7 @@ Public Class EventsTests
         Try
             Dim person As frmIndividualRec = OpenPerson(f, id)
             Dim link As LinkLabel = MainWindow.Find(Of LinkLabel)(person, "lnkInd_AddEvents")
-            Raise(link, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(link.Links(0)))
+            MainWindow.Raise(link, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(link.Links(0)))
             Dim events As frmIndividualEvent = person.frmIndividualEvent
             Dim count = Function() CInt(MainWindow.Scalar("SELECT COUNT(*) FROM tbl_IndividualEvents WHERE IndividualRecordID = @id", id))
             events.txtDate.Text = "12 Mar 1921"

@@ -104,12 +104,26 @@ Module MainWindow
 
     ''' <summary>One value of the family file, by a query whose @name placeholders take the values in order.</summary>
     Public Function Scalar(ByVal sql As String, ParamArray values() As Object) As Object
-        ' the program's own OleDbParameter (stubs/OleDb, compiled into 003), as its callers pass them
-        Dim parameterType As Type = GetType(frmMain).Assembly.GetType("System.Data.OleDb.OleDbParameter")
-        Dim params() As Object = values.Select(Function(v) Activator.CreateInstance(parameterType, "?", v)).ToArray()
-        Dim table As DataTable = OleDbProvider.ExecuteDataset(sql, params).Tables(0)
+        Dim table As DataTable = OleDbProvider.ExecuteDataset(sql, Parameters(values)).Tables(0)
         Return If(table.Rows.Count = 0, Nothing, table.Rows(0)(0))
     End Function
+
+    ''' <summary>A statement of the family file, its @name placeholders taking the values in order; an INSERT gives the new ID.</summary>
+    Public Function Exec(ByVal sql As String, ParamArray values() As Object) As Integer
+        Return OleDbProvider.ExecuteOleDbCommand(sql, Parameters(values), True)
+    End Function
+
+    ''' <summary>The values as the program's own OleDbParameter (stubs/OleDb, compiled into 003), as its callers pass them.</summary>
+    Private Function Parameters(ByVal values() As Object) As Object()
+        Dim parameterType As Type = GetType(frmMain).Assembly.GetType("System.Data.OleDb.OleDbParameter")
+        Return values.Select(Function(v) Activator.CreateInstance(parameterType, "?", v)).ToArray()
+    End Function
+
+    ''' <summary>Raises a control's event as Windows Forms does, through its protected On… method (OnDoubleClick, OnLinkClicked …).</summary>
+    Public Sub Raise(ByVal target As Object, ByVal method As String, ByVal args As EventArgs)
+        target.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public, Nothing, {args.GetType()}, Nothing).Invoke(target, {args})
+        Application.DoEvents()
+    End Sub
 
     ''' <summary>
     ''' What a job hands to the desktop's opener: runs the job with a recording xdg-open first on the

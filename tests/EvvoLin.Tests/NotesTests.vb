@@ -41,7 +41,7 @@ Public Class NotesTests
                                      opened = True
                                      Return Not done
                                  End Function
-            Raise(person.lnkInd_AddNote, "OnClick", EventArgs.Empty)
+            MainWindow.Raise(person.lnkInd_AddNote, "OnClick", EventArgs.Empty)
             Assert.True(opened)
             Assert.Equal("Born in the mill house.", MainWindow.Scalar("SELECT SubmitterTextTemp FROM tbl_Notes WHERE OwnerID = @ada AND OwnerType = 'IndRec'", ada))
         Finally
@@ -68,10 +68,10 @@ Public Class NotesTests
                                      If picker Is Nothing Then Return False
                                      listed.AddRange(MainWindow.Rows(picker.lstEvent))
                                      picker.lstEvent.Items.Cast(Of GLItem)().Single(Function(i) CInt(i.Tag) = census).Selected = True
-                                     Raise(picker.lstEvent, "OnDoubleClick", EventArgs.Empty)
+                                     MainWindow.Raise(picker.lstEvent, "OnDoubleClick", EventArgs.Empty)
                                      Return True
                                  End Function
-            Raise(editor.lnkSharedNotes, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(editor.lnkSharedNotes.Links(0)))
+            MainWindow.Raise(editor.lnkSharedNotes, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(editor.lnkSharedNotes.Links(0)))
             Assert.Contains(MainWindow.Seen, Function(s) s.StartsWith("frmSharedNotes"))
             Assert.Contains(listed, Function(r) r.Contains("Mill census"))
             Assert.Equal(census, person._SharedSourceID)
@@ -86,14 +86,9 @@ Public Class NotesTests
         MainWindow.Click(f, "mnuData2", "mnuIndividualRecords")
         Dim person As frmIndividualRec = MainWindow.Child(Of frmIndividualRec)(f)
         person.lstSearch.Items.Cast(Of GLItem)().Single(Function(i) CInt(i.Tag) = id).Selected = True
-        Raise(person.lstSearch, "OnDoubleClick", EventArgs.Empty)
+        MainWindow.Raise(person.lstSearch, "OnDoubleClick", EventArgs.Empty)
         Return person
     End Function
 
-    ''' <summary>Raises a control's event as Windows Forms does, through its protected On… method.</summary>
-    Private Shared Sub Raise(ByVal target As Object, ByVal method As String, ByVal args As EventArgs)
-        target.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public, Nothing, {args.GetType()}, Nothing).Invoke(target, {args})
-        Application.DoEvents()
-    End Sub
 
 End Class

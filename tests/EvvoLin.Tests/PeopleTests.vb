@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports GlacialComponents.Controls
 
 ''' <summary>
@@ -29,11 +28,6 @@ Public Class PeopleTests
         Next
     End Sub
 
-    ''' <summary>Raises a control's event as the user's mouse does (OnDoubleClick, OnLinkClicked …).</summary>
-    Private Shared Sub Raise(ByVal target As Control, ByVal method As String, ByVal args As EventArgs)
-        target.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {args})
-        Application.DoEvents()
-    End Sub
 
     ''' <summary>Data > Individual records, then a double-click on the person's row of the register.</summary>
     Private Shared Function OpenPerson(ByVal f As frmMain, ByVal id As Integer) As frmIndividualRec
@@ -42,7 +36,7 @@ Public Class PeopleTests
         If id <> 0 Then
             Dim register As GlacialList = MainWindow.Find(Of GlacialList)(person, "lstSearch")
             SelectRow(register, id)
-            Raise(register, "OnDoubleClick", EventArgs.Empty)
+            MainWindow.Raise(register, "OnDoubleClick", EventArgs.Empty)
         End If
         Return person
     End Function

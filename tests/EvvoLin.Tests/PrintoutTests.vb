@@ -9,12 +9,6 @@ Imports Xunit
 ''' </summary>
 Public Class PrintoutTests
 
-    ''' <summary>A statement of the family file, its @name placeholders taking the values in order; an INSERT gives the new ID.</summary>
-    Private Shared Function Exec(ByVal sql As String, ParamArray values() As Object) As Integer
-        Dim parameterType As Type = GetType(frmMain).Assembly.GetType("System.Data.OleDb.OleDbParameter")
-        Dim params() As Object = values.Select(Function(v) Activator.CreateInstance(parameterType, "?", v)).ToArray()
-        Return OleDbProvider.ExecuteOleDbCommand(sql, params, True)
-    End Function
 
     ''' <summary>
     ''' Carl Adams (born 1948) and Mary Baker (born 5 May 1950) married on 10 Jun 1970; their son
@@ -25,13 +19,13 @@ Public Class PrintoutTests
         Dim carl As Integer = TestFamily.AddPerson("Carl", "Adams", "Male")
         Dim mary As Integer = TestFamily.AddPerson("Mary", "Baker")
         Dim tom As Integer = TestFamily.AddPerson("Tom", "Adams", "Male")
-        Exec("UPDATE tbl_IndividualRecords SET BIRTDATE = @d WHERE IndividualRecordID = @id", "01 Mar 1948", carl)
-        Exec("UPDATE tbl_IndividualRecords SET BIRTDATE = @d WHERE IndividualRecordID = @id", "05 May 1950", mary)
-        Exec("UPDATE tbl_IndividualRecords SET BIRTDATE = @d WHERE IndividualRecordID = @id", "02 Feb 1975", tom)
-        Dim family As Integer = Exec("INSERT INTO tbl_FamilyRecords (HUSBID, WIFEID, MARRDATE) VALUES (@h, @w, @d)", carl, mary, "10 Jun 1970")
-        Exec("INSERT INTO tbl_SpouseToFamilyLink (IndividualRecordID, FamilyRecordID, Description, [LineNo]) VALUES (@i, @f, 'HUSB', 1)", carl, family)
-        Exec("INSERT INTO tbl_SpouseToFamilyLink (IndividualRecordID, FamilyRecordID, Description, [LineNo]) VALUES (@i, @f, 'WIFE', 1)", mary, family)
-        Exec("INSERT INTO tbl_ChildToFamilyLink (IndividualRecordID, FamilyRecordID, LinkageType, [LineNo], isFamilyDefault) VALUES (@i, @f, 'Birth', 1, 1)", tom, family)
+        MainWindow.Exec("UPDATE tbl_IndividualRecords SET BIRTDATE = @d WHERE IndividualRecordID = @id", "01 Mar 1948", carl)
+        MainWindow.Exec("UPDATE tbl_IndividualRecords SET BIRTDATE = @d WHERE IndividualRecordID = @id", "05 May 1950", mary)
+        MainWindow.Exec("UPDATE tbl_IndividualRecords SET BIRTDATE = @d WHERE IndividualRecordID = @id", "02 Feb 1975", tom)
+        Dim family As Integer = MainWindow.Exec("INSERT INTO tbl_FamilyRecords (HUSBID, WIFEID, MARRDATE) VALUES (@h, @w, @d)", carl, mary, "10 Jun 1970")
+        MainWindow.Exec("INSERT INTO tbl_SpouseToFamilyLink (IndividualRecordID, FamilyRecordID, Description, [LineNo]) VALUES (@i, @f, 'HUSB', 1)", carl, family)
+        MainWindow.Exec("INSERT INTO tbl_SpouseToFamilyLink (IndividualRecordID, FamilyRecordID, Description, [LineNo]) VALUES (@i, @f, 'WIFE', 1)", mary, family)
+        MainWindow.Exec("INSERT INTO tbl_ChildToFamilyLink (IndividualRecordID, FamilyRecordID, LinkageType, [LineNo], isFamilyDefault) VALUES (@i, @f, 'Birth', 1, 1)", tom, family)
         main.loadIndividualRecord()
         Return {carl, mary, tom, family}
     End Function
@@ -82,8 +76,8 @@ Public Class PrintoutTests
         Using picture As New Bitmap(8, 8)
             picture.Save(Path.Combine(Globals.glbfamily, "images", file), Imaging.ImageFormat.Jpeg)
         End Using
-        Dim record As Integer = Exec("INSERT INTO tbl_MultimediaRecords (Format, Title, File, MultimediaDesc, isLink) VALUES ('jpg', @t, @f, @d, 0)", file, file, file)
-        Exec("INSERT INTO tbl_MultimediaLinks (OwnerID, OwnerType, MultimediaRecordID) VALUES (@o, @t, @r)", ownerID, ownerType, record)
+        Dim record As Integer = MainWindow.Exec("INSERT INTO tbl_MultimediaRecords (Format, Title, File, MultimediaDesc, isLink) VALUES ('jpg', @t, @f, @d, 0)", file, file, file)
+        MainWindow.Exec("INSERT INTO tbl_MultimediaLinks (OwnerID, OwnerType, MultimediaRecordID) VALUES (@o, @t, @r)", ownerID, ownerType, record)
     End Sub
 
     ''' <summary>
@@ -137,10 +131,10 @@ Public Class PrintoutTests
     <Fact>
     Public Sub PlacesListNumbersEachPlaceWithItsPersons()
         Dim ids() As Integer = MakeFamily()
-        Dim boston As Integer = Exec("INSERT INTO tbl_Places (PlaceName) VALUES (@p)", "Boston")
-        Dim leeds As Integer = Exec("INSERT INTO tbl_Places (PlaceName) VALUES (@p)", "Leeds")
-        Exec("UPDATE tbl_IndividualRecords SET AddressID = @a WHERE IndividualRecordID IN (@c, @m)", boston, ids(0), ids(1))
-        Exec("UPDATE tbl_IndividualRecords SET AddressID = @a WHERE IndividualRecordID = @t", leeds, ids(2))
+        Dim boston As Integer = MainWindow.Exec("INSERT INTO tbl_Places (PlaceName) VALUES (@p)", "Boston")
+        Dim leeds As Integer = MainWindow.Exec("INSERT INTO tbl_Places (PlaceName) VALUES (@p)", "Leeds")
+        MainWindow.Exec("UPDATE tbl_IndividualRecords SET AddressID = @a WHERE IndividualRecordID IN (@c, @m)", boston, ids(0), ids(1))
+        MainWindow.Exec("UPDATE tbl_IndividualRecords SET AddressID = @a WHERE IndividualRecordID = @t", leeds, ids(2))
         Dim f As frmMain = MainWindow.Open()
         Try
             Dim reports As frmReports = OpenPrintouts(f)
@@ -224,9 +218,9 @@ Public Class PrintoutTests
     <Fact>
     Public Sub SharedDataListsPlacesAndSharedNotes()
         Dim ids() As Integer = MakeFamily()
-        Dim address As Integer = Exec("INSERT INTO tbl_Addresses (Address, City) VALUES (@a, @c)", "1 Main St", "Boston")
-        Dim source As Integer = Exec("INSERT INTO tbl_SourceRecords (Title, Text) VALUES (@t, @x)", "Parish register", "Baptisms 1948")
-        Exec("INSERT INTO tbl_Notes (Shared1SourceID, OwnerID, OwnerType) VALUES (@s, @o, 'IndRec')", source, ids(0))
+        Dim address As Integer = MainWindow.Exec("INSERT INTO tbl_Addresses (Address, City) VALUES (@a, @c)", "1 Main St", "Boston")
+        Dim source As Integer = MainWindow.Exec("INSERT INTO tbl_SourceRecords (Title, Text) VALUES (@t, @x)", "Parish register", "Baptisms 1948")
+        MainWindow.Exec("INSERT INTO tbl_Notes (Shared1SourceID, OwnerID, OwnerType) VALUES (@s, @o, 'IndRec')", source, ids(0))
         Dim f As frmMain = MainWindow.Open()
         Try
             Dim reports As frmReports = OpenPrintouts(f)

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports GlacialComponents.Controls
 
 ''' <summary>
@@ -21,9 +20,9 @@ Public Class SourcesTests
         For Each item As GLItem In register.Items
             item.Selected = CInt(item.Tag) = id
         Next
-        Raise(register, "OnDoubleClick", EventArgs.Empty)
+        MainWindow.Raise(register, "OnDoubleClick", EventArgs.Empty)
         Dim link As LinkLabel = MainWindow.Find(Of LinkLabel)(person, "lnkInd_AddSource")
-        Raise(link, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(link.Links(0)))
+        MainWindow.Raise(link, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(link.Links(0)))
         Return person
     End Function
 
@@ -34,11 +33,6 @@ Public Class SourcesTests
         Next
     End Sub
 
-    ''' <summary>Raises a control's event as the user's mouse does (OnDoubleClick, OnLinkClicked …).</summary>
-    Private Shared Sub Raise(ByVal target As Control, ByVal method As String, ByVal args As EventArgs)
-        target.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {args})
-        Application.DoEvents()
-    End Sub
 
     ''' <summary>Data > Master source: Add, a title and agency, Save, twice, gives two sources listed (SR1).</summary>
     <Fact>

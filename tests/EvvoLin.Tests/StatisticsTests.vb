@@ -12,28 +12,22 @@ Imports Microsoft.Tools.Graphs.Legends
 ''' </summary>
 Public Class StatisticsTests
 
-    ''' <summary>A statement of the family file, its @name placeholders taking the values in order; an INSERT gives the new ID.</summary>
-    Private Shared Function Exec(ByVal sql As String, ParamArray values() As Object) As Integer
-        Dim parameterType As Type = GetType(frmMain).Assembly.GetType("System.Data.OleDb.OleDbParameter")
-        Dim params() As Object = values.Select(Function(v) Activator.CreateInstance(parameterType, "?", v)).ToArray()
-        Return OleDbProvider.ExecuteOleDbCommand(sql, params, True)
-    End Function
 
     ''' <summary>A person born on a date.</summary>
     Private Shared Function Born(ByVal given As String, ByVal surname As String, ByVal sex As String, ByVal birth As String) As Integer
         Dim id As Integer = TestFamily.AddPerson(given, surname, sex)
-        Exec("UPDATE tbl_IndividualRecords SET BIRTDATE = @d WHERE IndividualRecordID = @id", birth, id)
+        MainWindow.Exec("UPDATE tbl_IndividualRecords SET BIRTDATE = @d WHERE IndividualRecordID = @id", birth, id)
         Return id
     End Function
 
     ''' <summary>A couple married on a date, with the given number of children.</summary>
     Private Shared Function Couple(ByVal husband As Integer, ByVal wife As Integer, ByVal married As String, ByVal children As Integer) As Integer
-        Dim family As Integer = Exec("INSERT INTO tbl_FamilyRecords (HUSBID, WIFEID, MARRDATE) VALUES (@h, @w, @d)", husband, wife, married)
-        Exec("INSERT INTO tbl_SpouseToFamilyLink (IndividualRecordID, FamilyRecordID, Description, [LineNo]) VALUES (@i, @f, 'HUSB', 1)", husband, family)
-        Exec("INSERT INTO tbl_SpouseToFamilyLink (IndividualRecordID, FamilyRecordID, Description, [LineNo]) VALUES (@i, @f, 'WIFE', 1)", wife, family)
+        Dim family As Integer = MainWindow.Exec("INSERT INTO tbl_FamilyRecords (HUSBID, WIFEID, MARRDATE) VALUES (@h, @w, @d)", husband, wife, married)
+        MainWindow.Exec("INSERT INTO tbl_SpouseToFamilyLink (IndividualRecordID, FamilyRecordID, Description, [LineNo]) VALUES (@i, @f, 'HUSB', 1)", husband, family)
+        MainWindow.Exec("INSERT INTO tbl_SpouseToFamilyLink (IndividualRecordID, FamilyRecordID, Description, [LineNo]) VALUES (@i, @f, 'WIFE', 1)", wife, family)
         For n As Integer = 1 To children
             Dim child As Integer = Born("Child" & n, "Of" & family, "Male", "01 Jan " & (Year(CDate(married)) + n))
-            Exec("INSERT INTO tbl_ChildToFamilyLink (IndividualRecordID, FamilyRecordID, LinkageType, [LineNo], isFamilyDefault) VALUES (@i, @f, 'Birth', @n, 1)", child, family, n)
+            MainWindow.Exec("INSERT INTO tbl_ChildToFamilyLink (IndividualRecordID, FamilyRecordID, LinkageType, [LineNo], isFamilyDefault) VALUES (@i, @f, 'Birth', @n, 1)", child, family, n)
         Next
         Return family
     End Function
@@ -48,7 +42,7 @@ Public Class StatisticsTests
         Couple(carl, Born("Mary", "Baker", "Female", "05 May 1950"), "10 Jun 1970", 1)
         Couple(Born("Paul", "Clark", "Male", "01 Apr 1950"), Born("Anna", "Dale", "Female", "01 Apr 1952"), "01 Jul 1975", 2)
         Couple(Born("Jim", "Ford", "Male", "01 Apr 1980"), Born("Eve", "Gray", "Female", "01 Apr 1982"), "01 Jul 2010", 2)
-        Exec("UPDATE tbl_IndividualRecords SET DEATDATE = @d WHERE IndividualRecordID = @id", "01 Jan 2000", carl)
+        MainWindow.Exec("UPDATE tbl_IndividualRecords SET DEATDATE = @d WHERE IndividualRecordID = @id", "01 Jan 2000", carl)
         main.loadIndividualRecord()
     End Sub
 
