@@ -41,7 +41,7 @@ Public Class frmWebsiteDialog
 
     Public strSQL As String
     Public strPath As String
-    Public strHeader, strHeaderPersonIndex, strHeaderPlaceIndex, strFrame As String
+    Public strCSS, strHeader, strHeaderPersonIndex, strHeaderPlaceIndex, strFrame, strFooter As String
     Public strPlaceIndex As String
     Public strPersonIndex As String
     Public strIndividual As String
