@@ -10,6 +10,10 @@ Imports EvvoLin
 Module TestFamily
 
     Public Function Open(ByVal name As String) As String
+        ' What the last test left to the finalizer (SQLite statements, forms and their fonts) is
+        ' finalized now, while this thread waits, not later beside its calls.
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
         OleDbProvider.disposeConnection()
         Dim root As String = Path.Combine(Path.GetTempPath(), "evvolin-" & Guid.NewGuid.ToString("N"))
         Globals.WFAppPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c)
