@@ -257,7 +257,9 @@ Namespace Global.System.Data.OleDb
             For i As Integer = 0 To vals.Count - 1
                 sql.Append(", " & vals(i) & " AS jet_v" & i)
             Next
-            sql.Append(" FROM " & Join(toks, u + 1, s))
+            ' Jet brackets a join inside a join, but SQLite hides the rowids of the tables inside brackets, so
+            ' "a INNER JOIN (b INNER JOIN c ON x) ON y" is written flat: "a INNER JOIN b INNER JOIN c ON x AND (y)"
+            sql.Append(" FROM " & Text.RegularExpressions.Regex.Replace(Join(toks, u + 1, s), "INNER JOIN\s*\((.*)\)\s*ON\b(.*)$", "INNER JOIN $1 AND ($2)", Text.RegularExpressions.RegexOptions.IgnoreCase Or Text.RegularExpressions.RegexOptions.Singleline))
             If w >= 0 Then sql.Append(" WHERE " & Join(toks, w + 1, toks.Count))
             sql.Append(") UPDATE " & table & " SET ")
             For i As Integer = 0 To cols.Count - 1

@@ -110,15 +110,19 @@ Public Class DatabaseToolsTests
         End Try
     End Sub
 
-    ''' <summary>D5: Start merge of another family of the list (answered Yes) adds its people to the open family.</summary>
+    ''' <summary>
+    ''' D5: Start merge of another family of the list (answered Yes) adds its people to the open family,
+    ''' each event of theirs on its own person with its own date, and leaves the open family's events as they were.
+    ''' </summary>
     <Fact>
     Public Sub MergeAddsThePeopleOfTheOtherFamily()
         TestFamily.Open("Other")
-        TestFamily.AddPerson("Ann", "Other")
+        AddBirth(TestFamily.AddPerson("Ann", "Other"), "21 JUN 1874")
+        AddBirth(TestFamily.AddPerson("Bob", "Other", "Male"), "17 NOV 1897")
         OleDbProvider.disposeConnection()
         Dim other As String = Globals.glbfamily
         TestFamily.Open("Main")
-        TestFamily.AddPerson("John", "Miller", "Male")
+        AddBirth(TestFamily.AddPerson("John", "Miller", "Male"), "12 MAR 1870")
         My.Computer.FileSystem.CopyDirectory(other, Globals.WFFamilyPath & "Other")
         Dim f As frmMain = MainWindow.Open()
         Try
@@ -135,6 +139,8 @@ Public Class DatabaseToolsTests
             db.btnStartMerge.PerformClick()
             Assert.True(businessDB.tblPersonalName.found("Ann", "Other"))
             Assert.True(businessDB.tblPersonalName.found("John", "Miller"))
+            Dim births = From given In {"John", "Ann", "Bob"} Select MainWindow.Scalar("SELECT group_concat(ED.EventDate) FROM (tbl_PersonalName AS PN INNER JOIN tbl_IndividualEvents AS IE ON PN.IndividualRecordID=IE.IndividualRecordID) INNER JOIN tbl_EventDetails AS ED ON IE.EventDetailID=ED.EventDetailID WHERE PN.GivenName=@given", given)
+            Assert.Equal(New Object() {"12 MAR 1870", "21 JUN 1874", "17 NOV 1897"}, births)
         Finally
             MainWindow.Close(f)
         End Try
