@@ -209,13 +209,13 @@ Public Class frmFamilySourceCitation
     'This function insert data in DB
     Private Sub UpdateRecord()
         ' The date is turned back from the display format into its stored form. Text that is not a
-        ' date is still stored as returned, so free-form dates are kept.
+        ' date is stored as typed, so free-form dates are kept.
         Dim passDate As String = DateFormater.DateformatReverse(_DateFormat, txtEventDate.Text)
         Dim GregorianDate As String
         If IsDate(passDate) Then
             GregorianDate = passDate
         Else
-            GregorianDate = passDate
+            GregorianDate = txtEventDate.Text
         End If
 
         Dim tblSourceCitation As New businessInfo.tblSourceCitation

@@ -337,6 +337,7 @@ Partial Public Class frmIndividualRec
     Private Sub ShowPartners(ByVal txtBox As TextBox, Optional ByVal stCaption As String = "Current Individual")
         Dim ofrmPartnersAdd As New frmPartnersAdd(txtBox, stCaption)
         ofrmPartnersAdd.frmIndividualRec = Me
+        ofrmPartnersAdd.spouID = txtBox.Tag
         ofrmPartnersAdd.ShowDialog()
     End Sub
 

@@ -27,7 +27,7 @@ Public Class FamilyInfoTests
         End Try
     End Sub
 
-    ''' <summary>SR3: Add source citation on the panel, a master source and a page, Save: the family's citation is stored and listed.</summary>
+    ''' <summary>SR3: Add source citation on the panel, a master source and a page, no date, Save: the family's citation is stored with its date empty and listed.</summary>
     <Fact>
     Public Sub FamilyCitationIsStoredThroughTheFamilyInformationPanel()
         Dim family As Integer = Couple("Citation")
@@ -41,7 +41,7 @@ Public Class FamilyInfoTests
             citation.txtPage.Text = "p. 12"
             citation.btnSave.PerformClick()
 
-            Assert.Equal(source, MainWindow.Scalar("SELECT SourceRecordID FROM tbl_SourceCitation WHERE OwnerID = @f AND OwnerType = 'FamRec' AND Page = 'p. 12' AND Del = 0", family))
+            Assert.Equal(source, MainWindow.Scalar("SELECT SourceRecordID FROM tbl_SourceCitation WHERE OwnerID = @f AND OwnerType = 'FamRec' AND Page = 'p. 12' AND DataDate = '' AND Del = 0", family))
             Assert.Contains(MainWindow.Rows(info.lstIndSource), Function(r) r.Contains("Parish book"))
         Finally
             MainWindow.Close(f)

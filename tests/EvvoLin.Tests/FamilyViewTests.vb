@@ -84,8 +84,8 @@ Public Class FamilyViewTests
 
     ''' <summary>
     ''' F3's other flags: a child of a person with a partner is linked to the couple picked in the
-    ''' partner chooser (frmPartnersAdd), as Adopted; a father joins the family of the person's
-    ''' mother.
+    ''' partner chooser (frmPartnersAdd), as Adopted; a child of a person whose family has one parent
+    ''' joins that family, offered as "(1) ?"; a father joins the family of the person's mother.
     ''' </summary>
     <Fact>
     Public Sub AChildAndAFatherAddedFromTheFamilyViewAreLinked()
@@ -93,12 +93,15 @@ Public Class FamilyViewTests
         Dim ada As Integer = TestFamily.AddPerson("Ada", "Lovell")
         Dim couple0 As Integer = Couple(TestFamily.AddPerson("Carl", "Berg", "Male"), ada)
         Dim parents As Integer = Couple(0, TestFamily.AddPerson("Mary", "Hope"), ada)
+        Dim robert As Integer = TestFamily.AddPerson("Robert", "Miller", "Male")
+        Dim alone As Integer = Couple(robert, 0, TestFamily.AddPerson("Thomas", "Miller", "Male"), TestFamily.AddPerson("Helen", "Miller"))
+        Dim pick As String = "Carl"
         Dim f As frmMain = MainWindow.Open()
         Try
             MainWindow.Respond = Function(box)
                                      Dim chooser As frmPartnersAdd = TryCast(box, frmPartnersAdd)
                                      If chooser Is Nothing Then Return MainWindow.ClickButton(box, "No")
-                                     chooser.cboPartners.SelectedItem = chooser.cboPartners.Items.Cast(Of Object)().Single(Function(i) CStr(i.col1).Contains("Carl"))
+                                     chooser.cboPartners.SelectedItem = chooser.cboPartners.Items.Cast(Of Object)().FirstOrDefault(Function(i) CStr(i.col1).Contains(pick))
                                      chooser.cboLinkageType.SelectedIndex = 1
                                      chooser.btnOk.PerformClick()
                                      Return True
@@ -107,6 +110,10 @@ Public Class FamilyViewTests
             Dim tom As Integer = CInt(MainWindow.Scalar("SELECT IndividualRecordID FROM tbl_PersonalName WHERE GivenName = 'Tom'"))
             Assert.Contains(MainWindow.Seen, Function(s) s.StartsWith("frmPartnersAdd"))
             Assert.Equal("Adopted", MainWindow.Scalar("SELECT LinkageType FROM tbl_ChildToFamilyLink WHERE IndividualRecordID = @tom AND FamilyRecordID = @f", tom, couple0))
+
+            pick = ") ?"
+            AddRelative(f, robert, "btnAdChildren", "Peter", "Miller", 0)
+            Assert.Equal(3L, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_ChildToFamilyLink WHERE FamilyRecordID = @f AND Del = 0", alone))
 
             AddRelative(f, ada, "btnAddF", "John", "Lovell", 0)
             Dim john As Integer = CInt(MainWindow.Scalar("SELECT IndividualRecordID FROM tbl_PersonalName WHERE GivenName = 'John'"))
@@ -238,11 +245,11 @@ Public Class FamilyViewTests
         End Try
     End Sub
 
-    ''' <summary>A couple linked as the family view links one (a family record, each partner by AddParent; no husband for 0), with its children.</summary>
+    ''' <summary>A couple linked as the family view links one (a family record, each partner by AddParent; no husband or wife for 0), with its children.</summary>
     Private Function Couple(ByVal husband As Integer, ByVal wife As Integer, ParamArray children() As Integer) As Integer
         Dim family As Integer = businessDB.tblFamilyRecords.add(False)
         If husband <> 0 Then businessDB.tblSpouseToFamilyLink.AddParent(husband, EvvoLin.Tags.HUSB, family)
-        businessDB.tblSpouseToFamilyLink.AddParent(wife, EvvoLin.Tags.WIFE, family)
+        If wife <> 0 Then businessDB.tblSpouseToFamilyLink.AddParent(wife, EvvoLin.Tags.WIFE, family)
         For Each child As Integer In children
             businessDB.tblChildToFamilyLink.AddChild(child, family)
             businessDB.tblFamilyRecords.updateDefault(True, family, child)
