@@ -215,6 +215,7 @@ Partial Public Class frmWebsite
             rbPageBackgroundImage.Checked = CBool(drTable.Item("rbPageBackgroundImage"))
             pbPageBackgroundColor.BackColor = Color.FromArgb(CInt(drTable.Item("pbPageBackgroundColor")))
             txtPageBackground.Text = CStr(drTable.Item("txtPageBackground"))
+            dlFile.FileName = txtPageBackground.Text
 
             ' textStyle holds the FontStyle flags as an integer, as written by Convert.ToInt16 in
             ' saveConfig. For example, Bold Or Italic is 3.

@@ -138,17 +138,32 @@ Public Class WebsiteTests
         End Try
     End Sub
 
-    ''' <summary>W5: the settings are saved to website.xml when the designer closes and shown when it opens again.</summary>
+    ''' <summary>
+    ''' W5: the settings are saved to website.xml when the designer closes and shown when it opens
+    ''' again; Build css then names the restored background picture and copies it.
+    ''' </summary>
     <Fact>
     Public Sub SettingsAreSavedOnCloseAndShownOnReopen()
         Dim f As frmMain = OpenMain()
         Try
             Dim web As frmWebsite = OpenDesigner(f)
+            Dim picture As String = Path.Combine(Path.GetTempPath(), "evvolin-bg-" & Guid.NewGuid.ToString("N") & ".png")
+            Using bmp As New Drawing.Bitmap(8, 8)
+                bmp.Save(picture, Drawing.Imaging.ImageFormat.Png)
+            End Using
             web.txtWebsiteName.Text = "Miller Pages"
+            web.rbPageBackgroundImage.Checked = True
+            web.txtPageBackground.Text = picture
             MainWindow.ToolItem(web, "btnClose").PerformClick()
             Assert.Contains("Miller Pages", File.ReadAllText(Globals.WFConfigPath & "/website.xml"))
             MainWindow.Click(f, "mnuView2", "mnuWebPages3")
-            Assert.Equal("Miller Pages", MainWindow.Child(Of frmWebsite)(f).txtWebsiteName.Text)
+            web = MainWindow.Child(Of frmWebsite)(f)
+            Assert.Equal("Miller Pages", web.txtWebsiteName.Text)
+
+            web.txtFolderDestination.Text = Path.Combine(Path.GetTempPath(), "evvolin-web-" & Guid.NewGuid.ToString("N"))
+            MainWindow.ToolItem(web, "btnCss").PerformClick()
+            Assert.True(File.Exists(web.txtFolderDestination.Text & "/images/" & Path.GetFileName(picture)))
+            Assert.Contains("url(../images/" & Path.GetFileName(picture) & ")", File.ReadAllText(web.txtFolderDestination.Text & "/scripts/style.css"))
         Finally
             MainWindow.Close(f)
         End Try
