@@ -357,9 +357,9 @@ Partial Public Class frmImportExportDetails
                     boRet = True
                 End If
             Loop
-            ' The counters are compared as label text with the totals shown before the import, so
-            ' any difference reports the last line reached.
-            If (Not lblImpIndividual.Text = lblTotalIndividual.Text) Or (Not lblImpFamily.Text = lblTotalFamily.Text) Or (Not lblImpSource.Text = lbltTotalSources.Text) Then
+            ' The counters are compared as numbers with the totals shown before the import (a counter
+            ' that never counted is empty), so any difference reports the last line reached.
+            If (Not Val(lblImpIndividual.Text) = Val(lblTotalIndividual.Text)) Or (Not Val(lblImpFamily.Text) = Val(lblTotalFamily.Text)) Or (Not Val(lblImpSource.Text) = Val(lbltTotalSources.Text)) Then
                 MessageBox.Show(String.Format("Error details: Last line number: {0} last line text : {1}", iLine, stCurrentLine))
             End If
         Catch ex As Exception

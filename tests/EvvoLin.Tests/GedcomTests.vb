@@ -9,16 +9,16 @@ Imports EvvoLin
 <Collection("Database")>
 Public Class GedcomTests
 
-    ''' <summary>Three people, a family with its child, a place and a source, in the given character set.</summary>
-    Private Shared Function WriteGedcom(ByVal charset As String, ByVal given As String, ByVal enc As System.Text.Encoding, Optional ByVal trailer As Boolean = True) As String
+    ''' <summary>Three people, a family with its child, a place and (unless left out) a source, in the given character set.</summary>
+    Private Shared Function WriteGedcom(ByVal charset As String, ByVal given As String, ByVal enc As System.Text.Encoding, Optional ByVal trailer As Boolean = True, Optional ByVal source As Boolean = True) As String
         Dim file As String = Path.Combine(Path.GetTempPath(), "evvolin-" & Guid.NewGuid.ToString("N") & ".ged")
         Dim lines As New List(Of String) From {
             "0 HEAD", "1 SOUR TEST", "1 GEDC", "2 VERS 5.5", "1 CHAR " & charset,
             "0 @I1@ INDI", "1 NAME " & given & " /Ortega/", "1 SEX M", "1 BIRT", "2 DATE 12 MAR 1901", "2 PLAC Sevilla", "1 FAMS @F1@",
             "0 @I2@ INDI", "1 NAME Ana /Ruiz/", "1 SEX F", "1 FAMS @F1@",
             "0 @I3@ INDI", "1 NAME Luis /Ortega/", "1 SEX M", "1 FAMC @F1@",
-            "0 @F1@ FAM", "1 HUSB @I1@", "1 WIFE @I2@", "1 CHIL @I3@",
-            "0 @S1@ SOUR", "1 TITL Parish book"}
+            "0 @F1@ FAM", "1 HUSB @I1@", "1 WIFE @I2@", "1 CHIL @I3@"}
+        If source Then lines.AddRange({"0 @S1@ SOUR", "1 TITL Parish book"})
         If trailer Then lines.Add("0 TRLR")
         IO.File.WriteAllText(file, String.Join(vbCrLf, lines) & vbCrLf, enc)
         Return file
@@ -51,15 +51,15 @@ Public Class GedcomTests
     End Function
 
     ''' <summary>
-    ''' Import with "Add to Family": the file's people, family and child link are written into the
-    ''' open family, the import returns (the success box, then the GEDCOM window lists them) and the
-    ''' window takes input again.
+    ''' Import with "Add to Family" of a file with no source record: the file's people, family and
+    ''' child link are written into the open family, the import returns (the success box and no
+    ''' error box, then the GEDCOM window lists them) and the window takes input again.
     ''' </summary>
     <Fact>
     Public Sub ImportIntoTheCurrentFamilyReturnsWithThePeople()
         TestFamily.Open("GedAdd")
         TestFamily.AddPerson("Eva", "Held")
-        Dim ged As String = WriteGedcom("UTF-8", "José", New System.Text.UTF8Encoding(False))
+        Dim ged As String = WriteGedcom("UTF-8", "José", New System.Text.UTF8Encoding(False), source:=False)
         Dim f As frmMain = MainWindow.Open()
         Try
             MainWindow.Click(f, "mnuFile", "mnuGedcom")
@@ -69,6 +69,7 @@ Public Class GedcomTests
             MainWindow.Find(Of Button)(window, "btnImport").PerformClick()
 
             Assert.Contains(MainWindow.Seen, Function(s) s.Contains("Successfully imported"))
+            Assert.DoesNotContain(MainWindow.Seen, Function(s) s.Contains("Error details"))
             Assert.Equal(1, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_PersonalName WHERE GivenName = @given AND Surname = @surname", "José", "Ortega"))
             Assert.Equal(4, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_IndividualRecords WHERE del = 0"))
             Assert.Equal(1, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_ChildToFamilyLink"))
