@@ -24,6 +24,22 @@ Public Class WebsiteTests
         Return web
     End Function
 
+    ''' <summary>A small PNG picture in the temp folder.</summary>
+    Private Shared Function NewPicture() As String
+        Dim picture As String = Path.Combine(Path.GetTempPath(), "evvolin-bg-" & Guid.NewGuid.ToString("N") & ".png")
+        Using bmp As New Drawing.Bitmap(8, 8)
+            bmp.Save(picture, Drawing.Imaging.ImageFormat.Png)
+        End Using
+        Return picture
+    End Function
+
+    ''' <summary>Build css copies the background picture under its own name and names it in the style sheet.</summary>
+    Private Shared Sub CssCopiesBackground(ByVal web As frmWebsite, ByVal picture As String)
+        MainWindow.ToolItem(web, "btnCss").PerformClick()
+        Assert.True(File.Exists(web.txtFolderDestination.Text & "/images/" & Path.GetFileName(picture)))
+        Assert.Contains("url(../images/" & Path.GetFileName(picture) & ")", File.ReadAllText(web.txtFolderDestination.Text & "/scripts/style.css"))
+    End Sub
+
     ''' <summary>Build website: the dialog's Continue is clicked once, then the dialog is closed.</summary>
     Private Shared Sub Build(ByVal web As frmWebsite)
         Dim started As Boolean = False, finished As Boolean = False
@@ -114,10 +130,7 @@ Public Class WebsiteTests
         Dim f As frmMain = OpenMain()
         Try
             Dim web As frmWebsite = OpenDesigner(f)
-            Dim picture As String = Path.Combine(Path.GetTempPath(), "evvolin-bg-" & Guid.NewGuid.ToString("N") & ".png")
-            Using bmp As New Drawing.Bitmap(8, 8)
-                bmp.Save(picture, Drawing.Imaging.ImageFormat.Png)
-            End Using
+            Dim picture As String = NewPicture()
             web.rbPageBackgroundImage.Checked = True
             MainWindow.Respond = Function(box)
                                      Dim name As Control = MainWindow.AllControls(box).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
@@ -130,9 +143,7 @@ Public Class WebsiteTests
             MainWindow.Respond = Nothing
             Assert.Equal(picture, web.txtPageBackground.Text)
 
-            MainWindow.ToolItem(web, "btnCss").PerformClick()
-            Assert.True(File.Exists(web.txtFolderDestination.Text & "/images/" & Path.GetFileName(picture)))
-            Assert.Contains("url(../images/" & Path.GetFileName(picture) & ")", File.ReadAllText(web.txtFolderDestination.Text & "/scripts/style.css"))
+            CssCopiesBackground(web, picture)
         Finally
             MainWindow.Close(f)
         End Try
@@ -147,10 +158,7 @@ Public Class WebsiteTests
         Dim f As frmMain = OpenMain()
         Try
             Dim web As frmWebsite = OpenDesigner(f)
-            Dim picture As String = Path.Combine(Path.GetTempPath(), "evvolin-bg-" & Guid.NewGuid.ToString("N") & ".png")
-            Using bmp As New Drawing.Bitmap(8, 8)
-                bmp.Save(picture, Drawing.Imaging.ImageFormat.Png)
-            End Using
+            Dim picture As String = NewPicture()
             web.txtWebsiteName.Text = "Miller Pages"
             web.rbPageBackgroundImage.Checked = True
             web.txtPageBackground.Text = picture
@@ -161,9 +169,7 @@ Public Class WebsiteTests
             Assert.Equal("Miller Pages", web.txtWebsiteName.Text)
 
             web.txtFolderDestination.Text = Path.Combine(Path.GetTempPath(), "evvolin-web-" & Guid.NewGuid.ToString("N"))
-            MainWindow.ToolItem(web, "btnCss").PerformClick()
-            Assert.True(File.Exists(web.txtFolderDestination.Text & "/images/" & Path.GetFileName(picture)))
-            Assert.Contains("url(../images/" & Path.GetFileName(picture) & ")", File.ReadAllText(web.txtFolderDestination.Text & "/scripts/style.css"))
+            CssCopiesBackground(web, picture)
         Finally
             MainWindow.Close(f)
         End Try
