@@ -29,9 +29,10 @@ Public Class Backup_dll
 
         Dim objStreamReader As System.IO.FileStream
         objStreamReader = New System.IO.FileStream(strFileToZip, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+        Dim objStreamWriter As System.IO.FileStream = Nothing
+        Try
 
         ' Create Zip File.
-        Dim objStreamWriter As System.IO.FileStream
         objStreamWriter = System.IO.File.Create(strZippedFile)
 
         ' Get compression object.
@@ -58,21 +59,22 @@ Public Class Backup_dll
         objZipStream.Write(abyBuffer, 0, nSize)
 
         ' Stream to compressed file.
-        Try
             ' The loop stops once the running total reaches the file length.
             Do While nSize < objStreamReader.Length
                 Dim nSizeRead As Integer = objStreamReader.Read(abyBuffer, 0, abyBuffer.Length)
                 objZipStream.Write(abyBuffer, 0, nSizeRead)
                 nSize += nSizeRead
             Loop
-        Catch Exception As System.Exception
-            Throw Exception
-        End Try
 
         ' Finish writes the zip central directory. Without it the archive cannot be read.
         objZipStream.Finish()
         objZipStream.Close()
         objStreamReader.Close()
+        Catch Exception As System.Exception
+            objStreamReader.Close()
+            If objStreamWriter IsNot Nothing Then objStreamWriter.Close()
+            Throw Exception
+        End Try
     End Sub
     ''' <summary>
     ''' Only files directly inside strsource are added, not subfolders, and ".zip" is appended to
@@ -88,6 +90,7 @@ Public Class Backup_dll
         Dim objFilestream As FileStream
         objZipStream.SetLevel(6)
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
+        Try
         For Each strFile In strFiles
             objFilestream = File.OpenRead(strFile)
             ' Each file is read whole into memory. Length - 1 is the upper bound, so the buffer is
@@ -110,6 +113,11 @@ Public Class Backup_dll
             objZipStream.PutNextEntry(objZipEntry)
             objZipStream.Write(bytbuffer, 0, bytbuffer.Length)
         Next
+        Catch
+            If objFilestream IsNot Nothing Then objFilestream.Close()
+            objZipStream.Close()
+            Throw
+        End Try
         objZipStream.Finish()
         objZipStream.Close()
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
@@ -128,14 +136,13 @@ Public Class Backup_dll
 
         ' Every failure is logged and swallowed, including a rejected entry. Entries extracted
         ' before the failure stay on disk, and a missing archive returns silently.
+        Dim istr As ZipInputStream = Nothing
         Try
 
 
             'Make sure the file exists
 
             If File.Exists(filename) = False Then Exit Sub
-
-            Dim istr As ZipInputStream
 
             Dim item As ZipEntry
 
@@ -228,6 +235,10 @@ Public Class Backup_dll
         Catch Ex As Exception
 
             ErrorLog.Log(Ex)
+
+        Finally
+
+            If istr IsNot Nothing Then istr.Close()
 
         End Try
 
