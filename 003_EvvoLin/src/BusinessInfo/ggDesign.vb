@@ -115,7 +115,7 @@ Namespace businessInfo
                 Return _EventDate
             End Get
             Set(ByVal value As String)
-                If value.Trim() <> "" OrElse value IsNot Nothing Then
+                If value IsNot Nothing AndAlso value.Trim() <> "" Then
                     ' Text that IsDate accepts is rewritten as day, month name from DateFormater,
                     ' and year. Day is an integer, so the 5th is written "5", not "05". Text that
                     ' is not a date is stored unchanged.
@@ -437,7 +437,7 @@ Namespace businessInfo
                 Return _DataDate
             End Get
             Set(ByVal value As String)
-                If value.Trim() <> "" OrElse value IsNot Nothing Then
+                If value IsNot Nothing AndAlso value.Trim() <> "" Then
                     ' Same rewrite as tblEventDetails.EventDate. A parsable date becomes day,
                     ' month name and year, and anything else is kept as typed.
                     If IsDate(value) Then
