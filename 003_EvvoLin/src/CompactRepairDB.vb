@@ -8,6 +8,7 @@ Public Class CompactRepairDB
         Dim filenamex As String
         filenamex = Path.GetFileNameWithoutExtension(filename)
         Dim copyfile As String
+        Dim originalDeleted As Boolean = False
         Try
             ' The shared connection is closed first so the file can be copied and deleted.
             OleDbProvider.disposeConnection()
@@ -18,10 +19,12 @@ Public Class CompactRepairDB
             ' CompactDatabase needs a destination that does not exist. Until it succeeds, the
             ' dated copy holds the only data.
             File.Delete(filename)
+            originalDeleted = True
             daoEngine.CompactDatabase(copyfile, filename, , , ";pwd=DB_PASSWORD_PLACEHOLDER")
+            originalDeleted = False
             File.Delete(copyfile)
         Catch ex As Exception
-
+            If originalDeleted Then File.Copy(copyfile, filename, True)
         End Try
     End Sub
 
