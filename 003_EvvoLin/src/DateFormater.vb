@@ -39,8 +39,8 @@ Public Class DateFormater
                                        "M" & dsep & "dd" & dsep & "yyyy", "M" & dsep & "dd" & dsep & "yyy", "M" & dsep & "dd" & dsep & "yy", "M" & dsep & "dd" & dsep & "y", _
                                        "M" & dsep & "d" & dsep & "yyyy", "M" & dsep & "d" & dsep & "yyy", "M" & dsep & "d" & dsep & "yy", "M" & dsep & "d" & dsep & "y"}
             Case "yyyy.MM.dd"
-                Return New String(16) {"yyyy" & dsep & "MM" & dsep & "dd", "yyy" & dsep & "MM" & dsep & "dd", "yy" & dsep & "MM" & dsep & "dd", "y" & dsep & "MM" & dsep & "dd", _
-                                       "dd" & dsep & "M" & dsep & "dd", "yyyy" & dsep & "M" & dsep & "dd", "yyy" & dsep & "M" & dsep & "dd", "yy" & dsep & "M" & dsep & "dd", _
+                Return New String(15) {"yyyy" & dsep & "MM" & dsep & "dd", "yyy" & dsep & "MM" & dsep & "dd", "yy" & dsep & "MM" & dsep & "dd", "y" & dsep & "MM" & dsep & "dd", _
+                                       "yyyy" & dsep & "M" & dsep & "dd", "yyy" & dsep & "M" & dsep & "dd", "yy" & dsep & "M" & dsep & "dd", _
                                        "y" & dsep & "M" & dsep & "dd", "yyyy" & dsep & "MM" & dsep & "d", "yyy" & dsep & "MM" & dsep & "d", "yy" & dsep & "MM" & dsep & "d", _
                                        "y" & dsep & "MM" & dsep & "d", "yyyy" & dsep & "M" & dsep & "d", "yyy" & dsep & "M" & dsep & "d", "yy" & dsep & "M" & dsep & "d", "y" & dsep & "M" & dsep & "d"}
             Case "ddMMyyyy"
@@ -169,9 +169,14 @@ Public Class DateFormater
                 dBirth = sBirth
                 If IsDate(sDeath) Then
                     dDeath = sDeath
+                ElseIf Not (IsDBNull(sDeath) OrElse sDeath = "") Then
+                    'look for year eg ABT 1900 etc
+                    If Not IsDate(DateFormater.getEventDate(sDeath)) Then Return 0
+                    dDeath = DateFormater.getEventDate(sDeath)
                 End If
-                ' Whole years by integer division of days, e.g. 36525 days \ 365 = 100.
-                iAge = DateDiff(DateInterval.Day, dBirth, dDeath) \ 365
+                ' Whole years from the year difference, less one when the birthday is not yet reached.
+                iAge = DateDiff(DateInterval.Year, dBirth, dDeath)
+                If dBirth.AddYears(iAge) > dDeath Then iAge -= 1
                 Return CStr(iAge)
             End If
 
@@ -207,13 +212,13 @@ Public Class DateFormater
     Public Shared Function GetAge2(ByVal sBirth, ByVal sDeath) As String
         Try
             Dim iAge As Integer = 0
-            If IsDBNull(sBirth) Or sBirth = "" Then Return 0
+            If IsDBNull(sBirth) OrElse sBirth = "" Then Return 0
 
-            If IsDBNull(sDeath) Or sDeath = "" Then
+            If IsDBNull(sDeath) OrElse sDeath = "" Then
                 sDeath = Date.Now
             End If
 
-            ' Approximate dates such as "ABT 1905" become 01/01/1905 before the day difference is
+            ' Approximate dates such as "ABT 1905" become 01/01/1905 before the age is
             ' taken.
             If Not IsDate(sBirth) Then
                 sBirth = DateFormater.getEventDate(sBirth)             'look for year eg ABT 1900 etc
@@ -226,7 +231,8 @@ Public Class DateFormater
                 If Not IsDate(sDeath) Then Return 0
             End If
 
-            iAge = DateDiff(DateInterval.Day, Convert.ToDateTime(sBirth), Convert.ToDateTime(sDeath)) \ 365
+            iAge = DateDiff(DateInterval.Year, Convert.ToDateTime(sBirth), Convert.ToDateTime(sDeath))
+            If Convert.ToDateTime(sBirth).AddYears(iAge) > Convert.ToDateTime(sDeath) Then iAge -= 1
             Return CStr(iAge)
 
         Catch ex As Exception
@@ -354,7 +360,7 @@ Public Class DateFormater
 
         'full date
         If IsDate(ddate.Trim) Then
-            Return CInt(Year(CDate(ddate.Trim)) & Month(CDate(ddate.Trim)))
+            Return Year(CDate(ddate.Trim))
         End If
 
         'numeric
@@ -388,8 +394,8 @@ Public Class DateFormater
             Try
                 If IsDate(s1) Then Return True
                 ' A bare year after the prefix must be three or four characters long.
-                If Len(s1) = 4 And Val(Right(ddate, 4)) >= 0 Then Return True 'full YYYY
-                If Len(s1) = 3 And Val(Right(ddate, 3)) >= 0 Then Return True 'full YYY
+                If Len(s1) = 4 And s1 Like "####" And Val(Right(ddate, 4)) >= 0 Then Return True 'full YYYY
+                If Len(s1) = 3 And s1 Like "###" And Val(Right(ddate, 3)) >= 0 Then Return True 'full YYY
                 Return False
 
             Catch ex As Exception
