@@ -112,7 +112,10 @@ Public Class frmOptions
         ' Assigning tbcustomdateformat.Text in Load or in the list handler fires this handler
         ' whenever the text changes. The label is then rewritten as today's date in that format,
         ' replacing the sample or raw format set just before.
-        lblDisplayDate.Text = stSelectedDate & Date.Today.ToString(tbcustomdateformat.Text)
+        Try
+            lblDisplayDate.Text = stSelectedDate & Date.Today.ToString(tbcustomdateformat.Text)
+        Catch myErr As FormatException
+        End Try
         Dim oItem As GlacialComponents.Controls.GLItem
         For Each oItem In lstDateFormat.Items
 
@@ -173,9 +176,9 @@ Public Class frmOptions
                         .Items.Add(System.IO.Path.GetFileName(mylang.Trim))
                         'adds hyperlink to second column in list box
                         .Items(Re).SubItems(1).Text = langUrl.Trim
-                        ' This needs a "|" in url.txt, as in "address|startpage". Without one it
-                        ' raises, the error is logged, and no later languages are added.
-                        .Items(Re).SubItems(2).Text = alllink(1)
+                        ' The start page follows a "|" in url.txt, as in "address|startpage".
+                        ' Without one it is left empty.
+                        If alllink.Length > 1 Then .Items(Re).SubItems(2).Text = alllink(1)
                         'Holds first directory 'C:\languages\French'
                         .Items(Re).Tag = mylang
 
@@ -418,9 +421,10 @@ Public Class frmOptions
     ''' while loading the help file shows the file-not-found message.
     ''' </summary>
     Private Sub frmMain_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        Dim frmHelp As New frmHelp
+        Dim frmHelp As frmHelp
         Try
             If e.KeyValue = Keys.F1 Then
+                frmHelp = New frmHelp
                 With frmHelp
                     frmHelp.sFilePath = WFAppPath & "\language\" & lang & "\help\tools.rtf"
                     frmHelp.rtfHelp.LoadFile(frmHelp.sFilePath)
