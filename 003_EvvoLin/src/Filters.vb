@@ -81,9 +81,9 @@ Public Class Filters
                 If (fColorValue > 255) Then fColorValue = 255
                 Marshal.WriteByte(ptr, 2, CByte(fColorValue))
 
-                ptr = New IntPtr(ptr.ToInt32 + 3)
+                ptr = New IntPtr(ptr.ToInt64 + 3)
             Next
-            ptr = New IntPtr(ptr.ToInt32 + nOffset)
+            ptr = New IntPtr(ptr.ToInt64 + nOffset)
         Next
         b.UnlockBits(bmData)
         Return b
@@ -121,9 +121,9 @@ Public Class Filters
                 If tmp > 255 Then tmp = 255
                 If tmp < 0 Then tmp = 0
                 Marshal.WriteByte(ptr, 0, CByte(tmp))
-                ptr = New IntPtr(ptr.ToInt32 + 1)
+                ptr = New IntPtr(ptr.ToInt64 + 1)
             Next
-            ptr = New IntPtr(ptr.ToInt32 + nOffset)
+            ptr = New IntPtr(ptr.ToInt64 + nOffset)
         Next
 
         b.UnlockBits(bmData)
@@ -149,9 +149,9 @@ Public Class Filters
             For x = 0 To b.Width * 3 - 1
                 ' Each byte becomes 255 minus itself, so inverting twice restores the image.
                 Marshal.WriteByte(ptr, 0, CByte(255 - Marshal.ReadByte(ptr, 0)))
-                ptr = New IntPtr(ptr.ToInt32 + 1)
+                ptr = New IntPtr(ptr.ToInt64 + 1)
             Next
-            ptr = New IntPtr(ptr.ToInt32 + nOffset)
+            ptr = New IntPtr(ptr.ToInt64 + nOffset)
         Next
 
         b.UnlockBits(bmData)
@@ -186,9 +186,9 @@ Public Class Filters
                 Marshal.WriteByte(ptr, 1, Intensity)
                 Marshal.WriteByte(ptr, 2, Intensity)
 
-                ptr = New IntPtr(ptr.ToInt32 + 3)
+                ptr = New IntPtr(ptr.ToInt64 + 3)
             Next
-            ptr = New IntPtr(ptr.ToInt32 + nOffset)
+            ptr = New IntPtr(ptr.ToInt64 + nOffset)
         Next
 
         b.UnlockBits(bmData)
@@ -235,9 +235,9 @@ Public Class Filters
                 Marshal.WriteByte(ptr, 1, CByte(Green))
                 Marshal.WriteByte(ptr, 2, CByte(Red))
 
-                ptr = New IntPtr(ptr.ToInt32 + 3)
+                ptr = New IntPtr(ptr.ToInt64 + 3)
             Next
-            ptr = New IntPtr(ptr.ToInt32 + nOffset)
+            ptr = New IntPtr(ptr.ToInt64 + nOffset)
         Next
         b.UnlockBits(bmData)
         Return b
@@ -284,9 +284,9 @@ Public Class Filters
                 Marshal.WriteByte(ptr, 1, GammaGreen(CInt(Marshal.ReadByte(ptr, 1))))
                 Marshal.WriteByte(ptr, 2, GammaRed(CInt(Marshal.ReadByte(ptr, 2))))
 
-                ptr = New IntPtr(ptr.ToInt32 + 3)
+                ptr = New IntPtr(ptr.ToInt64 + 3)
             Next
-            ptr = New IntPtr(ptr.ToInt32 + nOffset)
+            ptr = New IntPtr(ptr.ToInt64 + nOffset)
         Next
         b.UnlockBits(bmData)
         Return b
