@@ -185,7 +185,7 @@ Public Class AgeAtFirstChild
 
         dtRow = dtIndiID.Select("IndividualRecordID = " & IndiID)
         If dtRow.Length = 0 Then
-            dtIndiID.Rows.Add()
+            dtIndiID.Rows.Add(IndiID)
         Else
             GoTo Skipit
         End If
@@ -212,10 +212,12 @@ Public Class AgeAtFirstChild
         ' Father and mother are handled separately, so a child with both parents' dates is counted
         ' once under each sex.
         If Trim(dtBirthDate_Child) <> "" And Trim(dtBirthdate_Husb) <> "" Then
-            If IsDate(DateValue(dtBirthDate_Child)) And IsDate(DateValue(dtBirthdate_Husb)) Then
-                ' DateDiff by year counts calendar-year boundaries crossed, not full years: a
-                ' father born 31 Dec 1900 with a child born 1 Jan 1925 counts as 25.
+            If IsDate(dtBirthDate_Child) And IsDate(dtBirthdate_Husb) Then
+                ' DateDiff by year counts calendar-year boundaries crossed, so one is taken off
+                ' when the birthday has not come yet: a father born 31 Dec 1900 with a child born
+                ' 1 Jan 1925 counts as 24.
                 ageOfEvent = DateDiff(DateInterval.Year, DateValue(dtBirthdate_Husb), DateValue(dtBirthDate_Child), FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)
+                If DateValue(dtBirthDate_Child) < DateAdd(DateInterval.Year, CInt(ageOfEvent), DateValue(dtBirthdate_Husb)) Then ageOfEvent = CInt(ageOfEvent) - 1
                 If Not sTimeline Then
                     updateTable("M", ageOfEvent)
                 Else
@@ -227,8 +229,9 @@ Public Class AgeAtFirstChild
         End If
 
         If Trim(dtBirthDate_Child) <> "" And Trim(dtBirthdate_Wife) <> "" Then
-            If IsDate(DateValue(dtBirthDate_Child)) And IsDate(DateValue(dtBirthdate_Wife)) Then
+            If IsDate(dtBirthDate_Child) And IsDate(dtBirthdate_Wife) Then
                 ageOfEvent = DateDiff(DateInterval.Year, DateValue(dtBirthdate_Wife), DateValue(dtBirthDate_Child), FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)
+                If DateValue(dtBirthDate_Child) < DateAdd(DateInterval.Year, CInt(ageOfEvent), DateValue(dtBirthdate_Wife)) Then ageOfEvent = CInt(ageOfEvent) - 1
                 If Not sTimeline Then
                     updateTable("F", ageOfEvent)
                 Else
