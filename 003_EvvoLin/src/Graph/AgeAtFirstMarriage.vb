@@ -21,9 +21,8 @@ Public Class AgeAtFirstMarriage
     'return data table with all individual in file - used in individual events report.
     Public Shared Function allpersons() As DataTable
 
-        ' The counter is Int16, so the view can be walked only up to 32767 rows before the
-        ' increment overflows.
-        Dim iCount As Int16
+        ' The counter is Integer, so the view can be walked well past 32767 rows.
+        Dim iCount As Integer
 
         For iCount = 0 To dvIndividual.Count - 1
             ageOfEvent(dvIndividual(iCount)("IndividualRecordID"))
@@ -283,10 +282,11 @@ Public Class AgeAtFirstMarriage
                 If strSex = "M" Or strSex = "F" Then
                     If IsDate(strStartDate) And IsDate(strEndDate) Then
 
-                        ' DateDiff counts calendar-year boundaries, not full years. Born 20 Dec
-                        ' 1990 and married 10 Jan 2015 gives 25.
+                        ' DateDiff counts calendar-year boundaries, so one is taken off when the
+                        ' birthday has not come yet. Born 20 Dec 1990 and married 10 Jan 2015 gives 24.
                         ageofevent = DateDiff(DateInterval.Year, DateValue(strStartDate), _
                                                DateValue(strEndDate), FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)
+                        If DateValue(strEndDate) < DateAdd(DateInterval.Year, CInt(ageofevent), DateValue(strStartDate)) Then ageofevent = CInt(ageofevent) - 1
 
                         If sTimeline = True Then
 
