@@ -20,7 +20,7 @@ Public Class AgeAtLastChild
     'return data table with all individual in file - used in individual events report.
     Public Shared Function allpersons() As DataTable
 
-        Dim iCount As Int16
+        Dim iCount As Integer
 
         For iCount = 0 To dvIndividual.Count - 1
             ageOfEvent(dvIndividual(iCount)("IndividualRecordID"))
@@ -84,8 +84,8 @@ Public Class AgeAtLastChild
 
         If dvIndividual Is Nothing Then
             dvIndividual = businessDB.tblIndividualRecords.Individual_Sel(0, "", "", "", True).Tables(0).DefaultView
-            ' The timeline is built from FirstChild events, while createTable uses LastChild.
-            dvIndividualEvents = businessDB.tblIndividualEvents.IndividualEvents_Sel(Reference.FirstChild).Tables(0).DefaultView
+            ' The timeline is built from LastChild events, as createTable is.
+            dvIndividualEvents = businessDB.tblIndividualEvents.IndividualEvents_Sel(Reference.LastChild).Tables(0).DefaultView
         End If
 
     End Sub
@@ -223,15 +223,15 @@ Public Class AgeAtLastChild
 
         Next
 
-        ' DateValue runs before IsDate, so an unparseable date throws instead of making the test
-        ' false.
+        ' IsDate checks the text itself, so an unparseable date makes the test false.
         If Not Trim(sBirthDate) = "" And Not Trim(sFirstBirthDate) = "" _
-               AndAlso (IsDate(DateValue(sBirthDate)) _
-               And IsDate(DateValue(sFirstBirthDate))) Then
+               AndAlso (IsDate(sBirthDate) _
+               And IsDate(sFirstBirthDate)) Then
 
-            ' Gives the husband's age in calendar years. Husband born 1960 and child born 2001
-            ' gives 41, which lands in band "M8".
+            ' Gives the husband's age in whole years. Husband born 1960 and child born 2001
+            ' after his birthday gives 41, which lands in band "M8".
             sAge = DateDiff(DateInterval.Year, DateValue(sFirstBirthDate), DateValue(sBirthDate), FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)
+            If DateValue(sBirthDate) < DateAdd(DateInterval.Year, CInt(sAge), DateValue(sFirstBirthDate)) Then sAge = CInt(sAge) - 1
 
             If sTimeline = False Then
                 updateTable("M", sAge)
@@ -244,10 +244,11 @@ Public Class AgeAtLastChild
 
         ' This runs independently of the husband block, so one call can add to both M and F.
         If Not Trim(sBirthDate) = "" And Not Trim(sSecondBirthDate) = "" _
-               AndAlso (IsDate(DateValue(sBirthDate)) _
-               And IsDate(DateValue(sSecondBirthDate))) Then
+               AndAlso (IsDate(sBirthDate) _
+               And IsDate(sSecondBirthDate)) Then
 
             sAge = DateDiff(DateInterval.Year, DateValue(sSecondBirthDate), DateValue(sBirthDate), FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)
+            If DateValue(sBirthDate) < DateAdd(DateInterval.Year, CInt(sAge), DateValue(sSecondBirthDate)) Then sAge = CInt(sAge) - 1
             If sTimeline = False Then
                 updateTable("F", sAge)
             Else
