@@ -20,7 +20,7 @@ Public Class DurationOfMarriage
     ''' earlier totals.
     ''' </summary>
     Public Shared Function allpersons() As DataTable
-        Dim iCode As Short
+        Dim iCode As Integer
         For iCode = 0 To (dvIndividual.Count - 1)
             ageOfEvent(dvIndividual(iCode)("IndividualRecordID"))
         Next
@@ -191,9 +191,11 @@ Public Class DurationOfMarriage
         ' This leaves the shared view filtered to this person after the call returns. The loop
         ' below reads only this person's family rows.
         dvIndividualEvents.RowFilter = " HUSBID = " & IndiID & " or WIFEID = " & IndiID
-        ' marrdat, diedate and iFamilyid are not reset per row. They end with the last non-empty
-        ' dates and the last family ID seen across all of this person's families.
+        ' marrdat and diedate are reset for each family row, so each of this person's families
+        ' is checked and counted with its own dates.
         For i = 0 To dvIndividualEvents.Count - 1
+            marrdat = String.Empty
+            diedate = String.Empty
             iFamilyid = dvIndividualEvents(i)("FamilyRecordID")
             ' The start date comes from the first non-null column in this order. A non-null but
             ' empty MARRDATE stops the chain, so the later columns are not tried.
@@ -253,7 +255,6 @@ Public Class DurationOfMarriage
                     diedate = DateFormater.getEventDate(dvIndividualEvents(i)("ENDDATE"))
                 End If
             End If
-        Next
         dra = dtIndiID.Select("IndividualRecordID = " & iFamilyid)
         Dim iCnt As Short = 0
         ' iCnt is always 0, so this branch runs only when no row in dtIndiID holds this family ID.
@@ -265,15 +266,18 @@ Public Class DurationOfMarriage
             If Trim(marrdat) <> "" And Trim(diedate) <> "" Then
                 If IsDate(marrdat) And IsDate(diedate) Then
                     dtIndiID.Rows.Add(New Object() {iFamilyid})
-                    ' DateDiff by year counts calendar-year boundaries crossed, not full years.
-                    ' For example, 31 Dec 1950 to 1 Jan 1951 gives 1, and 1950 to 1987 gives 37,
-                    ' which updateTable tallies in band "7".
+                    ' DateDiff by year counts calendar-year boundaries crossed, so one is taken
+                    ' off when the anniversary has not come yet. For example, 31 Dec 1950 to
+                    ' 1 Jan 1951 gives 0, and 1950 to 1987 gives 37, which updateTable tallies
+                    ' in band "7".
                     icntr = DateDiff(DateInterval.Year, DateValue(marrdat), DateValue(diedate))
+                    If DateValue(diedate) < DateAdd(DateInterval.Year, icntr, DateValue(marrdat)) Then icntr = icntr - 1
                     Call updateTable(icntr)
 
                 End If
             End If
         End If
+        Next
     End Sub
 
     ''' <summary>
