@@ -62,6 +62,7 @@ Public Class ImageCls
         ' Source and destination rectangles are the same size, so pixels are copied 1:1 starting
         ' at (x, y).
         G.DrawImage(Source, Rect, x, y, width, height, GraphicsUnit.Pixel)
+        G.Dispose()
         Return O_Bitmap
     End Function
 
@@ -72,7 +73,7 @@ Public Class ImageCls
         svDialog1.ShowDialog()
 
         If svDialog1.FileName.ToString() <> "" Then
-            picbox.Image.Save(svDialog1.FileName.ToString())
+            picbox.Image.Save(svDialog1.FileName.ToString(), FormatForFile(svDialog1.FileName.ToString(), picbox.Image.RawFormat))
         End If
 
         svDialog1.Dispose()
@@ -80,6 +81,17 @@ Public Class ImageCls
         ' The picture box is disposed after saving, so the caller must not use it afterwards.
         picbox.Dispose()
 
+    End Function
+
+    Private Shared Function FormatForFile(ByVal path As String, ByVal fallback As ImageFormat) As ImageFormat
+        Select Case IO.Path.GetExtension(path).ToLower()
+            Case ".bmp" : Return ImageFormat.Bmp
+            Case ".gif" : Return ImageFormat.Gif
+            Case ".jpg", ".jpeg" : Return ImageFormat.Jpeg
+            Case ".png" : Return ImageFormat.Png
+            Case ".tif" : Return ImageFormat.Tiff
+        End Select
+        Return fallback
     End Function
 
     Public Shared Function HasImage(ByVal myimage As PictureBox) As Boolean
@@ -141,6 +153,7 @@ Public Class ImageCls
                         .Height = 140
 
                         .Image = CalculateThumbnailSize(img, PBox.Width, PBox.Height)
+                        If img IsNot Nothing Then img.Dispose()
                         .Visible = True
                         ' keep the Tag for later use
                         .Tag = file.FullName
