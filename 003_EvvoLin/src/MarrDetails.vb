@@ -13,8 +13,8 @@ Public Class MarrDetails
         Dim i As Int16
         ' No match leaves both fields empty; several matches keep the last row's values.
         For i = 0 To CShort(NodeRow.Length - 1)
-            marrInfo.MARRDATE = NodeRow(i)("MARRDATE")
-            marrInfo.MARRADDR = NodeRow(i)("MARRADDR")
+            marrInfo.MARRDATE = If(IsDBNull(NodeRow(i)("MARRDATE")), String.Empty, CStr(NodeRow(i)("MARRDATE")))
+            marrInfo.MARRADDR = If(IsDBNull(NodeRow(i)("MARRADDR")), String.Empty, CStr(NodeRow(i)("MARRADDR")))
         Next
         Return marrInfo
     End Function
