@@ -5,13 +5,13 @@ Public Class Webconnect
     Public Shared Sub Downloadhttp(ByVal strweblink As String, ByVal strDestination As String)
         Dim strReceive As Integer
         Dim arrbytData(2046) As Byte
-        Dim strOutput As Stream
+        Dim strOutput As Stream = Nothing
+        Dim strInput As Stream = Nothing
         Try
             Application.DoEvents()
 
             Dim objWebrequest As HttpWebRequest
             Dim objWebResponse As HttpWebResponse
-            Dim strInput As Stream
 
             objWebrequest = CType(WebRequest.Create(strweblink.ToString()), HttpWebRequest)
             objWebrequest.PreAuthenticate = True
@@ -35,6 +35,9 @@ Public Class Webconnect
             strOutput.Close()
         Catch ex As Exception
             ErrorLog.Log(ex)
+        Finally
+            If strInput IsNot Nothing Then strInput.Close()
+            If strOutput IsNot Nothing Then strOutput.Close()
         End Try
     End Sub
     Public Shared Function IsConnectionAvailable() As Boolean
