@@ -149,7 +149,7 @@ Public Class ReportQuery
     Public Shared Function selMultimedia() As DataSet
         ' The LEFT JOIN keeps media whose owner has no name row. An owner with several name rows
         ' repeats the media row once per name.
-        strSQL = "SELECT tbl_MultimediaLinks.OwnerID as IndividualRecordID, tbl_MultimediaRecords.Format, tbl_MultimediaRecords.Title, tbl_MultimediaRecords.File, tbl_MultimediaRecords.isLink, tbl_MultimediaRecords.MultimediaDesc, tbl_PersonalName.GivenName, tbl_PersonalName.Surname, tbl_MultimediaLinks.OwnerType FROM (tbl_MultimediaRecords INNER JOIN tbl_MultimediaLinks ON tbl_MultimediaRecords.MultimediaRecordID = tbl_MultimediaLinks.MultimediaRecordID) LEFT JOIN tbl_PersonalName ON tbl_MultimediaLinks.OwnerID = tbl_PersonalName.IndividualRecordID WHERE tbl_MultimediaLinks.OwnerType Like 'Ind*'"
+        strSQL = "SELECT tbl_MultimediaLinks.OwnerID as IndividualRecordID, tbl_MultimediaRecords.Format, tbl_MultimediaRecords.Title, tbl_MultimediaRecords.File, tbl_MultimediaRecords.isLink, tbl_MultimediaRecords.MultimediaDesc, tbl_PersonalName.GivenName, tbl_PersonalName.Surname, tbl_MultimediaLinks.OwnerType FROM (tbl_MultimediaRecords INNER JOIN tbl_MultimediaLinks ON tbl_MultimediaRecords.MultimediaRecordID = tbl_MultimediaLinks.MultimediaRecordID) LEFT JOIN tbl_PersonalName ON tbl_MultimediaLinks.OwnerID = tbl_PersonalName.IndividualRecordID WHERE tbl_MultimediaLinks.OwnerType Like 'Ind%'"
         Try
             Return (OleDbProvider.ExecuteDataset(strSQL, False))
         Catch ex As Exception
@@ -180,7 +180,7 @@ Public Class ReportQuery
         ' sShared is joined into the SQL as a column-name prefix, so "<sShared>SourceID" must
         ' exist in tbl_Notes. Otherwise the query fails, the error is logged and Nothing is
         ' returned.
-        strSQL = "SELECT tbl_Notes.Shared1SourceID as ID, tbl_SourceRecords.Title, tbl_SourceRecords.Text FROM tbl_Notes LEFT JOIN tbl_SourceRecords ON tbl_Notes." & sShared & "SourceID = tbl_SourceRecords.SourceRecordID WHERE tbl_Notes." & sShared & "SourceID<>0"
+        strSQL = "SELECT tbl_Notes." & sShared & "SourceID as ID, tbl_SourceRecords.Title, tbl_SourceRecords.Text FROM tbl_Notes LEFT JOIN tbl_SourceRecords ON tbl_Notes." & sShared & "SourceID = tbl_SourceRecords.SourceRecordID WHERE tbl_Notes." & sShared & "SourceID<>0"
         ' Zero means notes of every owner are returned.
         If IndividualID <> 0 Then
             strSQL = strSQL + " and tbl_Notes.OwnerID=" & IndividualID
@@ -194,7 +194,7 @@ Public Class ReportQuery
     Public Shared Function selImagePath(ByVal sCategory As String) As DataSet
         ' Any other value, including Nothing, selects family media.
         If sCategory = "Individual" Then
-            strSQL = "SELECT tbl_MultimediaLinks.OwnerID, tbl_MultimediaRecords.Format, tbl_MultimediaRecords.Title, tbl_MultimediaRecords.File, tbl_MultimediaRecords.isLink, tbl_MultimediaRecords.MultimediaDesc, tbl_PersonalName.GivenName, tbl_PersonalName.Surname, tbl_MultimediaLinks.OwnerType FROM (tbl_MultimediaRecords INNER JOIN tbl_MultimediaLinks ON tbl_MultimediaRecords.MultimediaRecordID = tbl_MultimediaLinks.MultimediaRecordID) LEFT JOIN tbl_PersonalName ON tbl_MultimediaLinks.OwnerID = tbl_PersonalName.IndividualRecordID WHERE (tbl_MultimediaLinks.del=FALSE and tbl_PersonalName.del=FALSE) and  (tbl_MultimediaLinks.OwnerType Like 'Ind%' or tbl_MultimediaLinks.OwnerType='None')"
+            strSQL = "SELECT tbl_MultimediaLinks.OwnerID, tbl_MultimediaRecords.Format, tbl_MultimediaRecords.Title, tbl_MultimediaRecords.File, tbl_MultimediaRecords.isLink, tbl_MultimediaRecords.MultimediaDesc, tbl_PersonalName.GivenName, tbl_PersonalName.Surname, tbl_MultimediaLinks.OwnerType FROM (tbl_MultimediaRecords INNER JOIN tbl_MultimediaLinks ON tbl_MultimediaRecords.MultimediaRecordID = tbl_MultimediaLinks.MultimediaRecordID) LEFT JOIN tbl_PersonalName ON tbl_MultimediaLinks.OwnerID = tbl_PersonalName.IndividualRecordID WHERE (tbl_MultimediaLinks.del=FALSE and (tbl_PersonalName.del=FALSE or tbl_PersonalName.del Is Null)) and  (tbl_MultimediaLinks.OwnerType Like 'Ind%' or tbl_MultimediaLinks.OwnerType='None')"
         Else
             ' Both partners' names are LEFT JOINed through HUSBID and WIFEID, so media of a family
             ' missing either partner is still returned with Null name columns.
