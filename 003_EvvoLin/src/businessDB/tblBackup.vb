@@ -23,6 +23,7 @@ Public Class tblBackup
             OleDbProvider.ExecuteOleDbCommand(strSQL, p, False)
         Catch ex As Exception
             ErrorLog.Log(ex)
+            Throw
         End Try
     End Sub
 
