@@ -28,7 +28,7 @@ Public Class tblChangeDates
         & "FROM (tbl_IndividualRecords AS IR INNER JOIN ((tbl_Events AS E INNER JOIN tbl_EventDetails AS ED ON E.EventID=ED.EventID) " _
         & "INNER JOIN tbl_IndividualEvents AS IE ON ED.EventDetailID=IE.EventDetailID) ON IR.IndividualRecordID=IE.IndividualRecordID) " _
         & "INNER JOIN tbl_PersonalName AS PN ON IR.IndividualRecordID=PN.IndividualRecordID " _
-        & "WHERE (IR.Del=0 OR E.Del=0 OR ED.Del=0 OR IE.Del=0 OR PN.Del=0) AND PN.isdefault=True "
+        & "WHERE (IR.Del=0 AND E.Del=0 AND ED.Del=0 AND IE.Del=0 AND PN.Del=0) AND PN.isdefault=True "
 
         Dim params() As System.Data.OleDb.OleDbParameter
         If stCriteria = "" Then
@@ -70,7 +70,7 @@ Public Class tblChangeDates
         & "FROM (tbl_IndividualRecords AS IR INNER JOIN ((tbl_Events AS E INNER JOIN tbl_EventDetails AS ED ON E.EventID=ED.EventID) " _
         & "INNER JOIN tbl_IndividualAttributes AS IA ON ED.EventDetailID=IA.EventDetailID) ON IR.IndividualRecordID=IA.IndividualRecordID) " _
         & "INNER JOIN tbl_PersonalName AS PN ON IR.IndividualRecordID=PN.IndividualRecordID " _
-        & "WHERE (IR.Del=0 OR E.Del=0 OR ED.Del=0 OR IA.Del=0 OR PN.Del=0) AND PN.isdefault=True "
+        & "WHERE (IR.Del=0 AND E.Del=0 AND ED.Del=0 AND IA.Del=0 AND PN.Del=0) AND PN.isdefault=True "
 
         Dim dsEvents As DataSet
         Dim params() As System.Data.OleDb.OleDbParameter
@@ -106,7 +106,7 @@ Public Class tblChangeDates
         & "INNER JOIN ((tbl_FamilyRecords AS FR INNER JOIN ((tbl_Events AS E INNER JOIN tbl_EventDetails AS ED ON E.EventID=ED.EventID) " _
         & "INNER JOIN tbl_FamilyEvents AS FE ON ED.EventDetailID=FE.EventDetailID) ON FR.FamilyRecordID=FE.FamilyRecordID) " _
         & "INNER JOIN tbl_SpouseToFamilyLink AS STFL ON FR.FamilyRecordID=STFL.FamilyRecordID) ON IR.IndividualRecordID=STFL.IndividualRecordID " _
-        & "WHERE (IR.del=0 OR PN.del=0 OR FR.Del=0 OR E.Del=0 OR ED.Del=0 OR FE.Del=0 OR STFL.Del=0) AND PN.isDefault=True "
+        & "WHERE (IR.del=0 AND PN.del=0 AND FR.Del=0 AND E.Del=0 AND ED.Del=0 AND FE.Del=0 AND STFL.Del=0) AND PN.isDefault=True "
 
         Dim params() As System.Data.OleDb.OleDbParameter
         If stCriteria = "" Then
@@ -139,7 +139,7 @@ Public Class tblChangeDates
         strSQL = "SELECT DISTINCT IR.IndividualRecordID, SC.DataDate as Description, PN.PersonalNameID , PN.Surname + ', ' + PN.GivenName AS Fullname " _
         & "FROM (tbl_IndividualRecords AS IR INNER JOIN tbl_PersonalName AS PN ON IR.IndividualRecordID=PN.IndividualRecordID) " _
         & "INNER JOIN tbl_SourceCitation AS SC ON IR.IndividualRecordID=SC.OwnerID " _
-        & "WHERE (IR.Del=0 OR PN.Del=0 OR SC.Del=0) AND PN.isDefault=True AND SC.OwnerType= '" & eOwnerType.ToString & "' "
+        & "WHERE (IR.Del=0 AND PN.Del=0 AND SC.Del=0) AND PN.isDefault=True AND SC.OwnerType= '" & eOwnerType.ToString & "' "
 
         Dim params() As System.Data.OleDb.OleDbParameter
         If stCriteria = "" Then
@@ -171,7 +171,7 @@ Public Class tblChangeDates
         & "FROM ((tbl_IndividualRecords AS IR INNER JOIN (tbl_FamilyRecords AS FR INNER JOIN tbl_SpouseToFamilyLink AS STFL " _
         & "ON FR.FamilyRecordID=STFL.FamilyRecordID) ON IR.IndividualRecordID=STFL.IndividualRecordID) INNER JOIN tbl_PersonalName AS PN " _
         & "ON IR.IndividualRecordID=PN.IndividualRecordID) INNER JOIN tbl_SourceCitation AS SC ON FR.FamilyRecordID=SC.OwnerID " _
-        & "WHERE (IR.Del=0 OR FR.Del=0 OR STFL.Del=0 OR PN.Del=0 OR SC.Del=0) AND PN.isDefault=True AND SC.OwnerType= '" & eOwnerType.ToString & "' "
+        & "WHERE (IR.Del=0 AND FR.Del=0 AND STFL.Del=0 AND PN.Del=0 AND SC.Del=0) AND PN.isDefault=True AND SC.OwnerType= '" & eOwnerType.ToString & "' "
 
         Dim params() As System.Data.OleDb.OleDbParameter
         If stCriteria = "" Then
