@@ -84,7 +84,7 @@ Public Class tblChildToFamilyLink
         Catch ex As Exception
             ErrorLog.Log(ex)
         Finally
-            oDataReader.Close()
+            If oDataReader IsNot Nothing Then oDataReader.Close()
         End Try
     End Function
 
@@ -288,9 +288,10 @@ Public Class tblChildToFamilyLink
         oChildToFamily.FamilyRecordID = iFamRecID
         oChildToFamily.LinkageType = stLinkType
         oChildToFamily.LineNo = GetChildLineNo(iFamRecID) + 1
-        tblChildToFamilyLink.add(oChildToFamily)
-        ' This runs even if add failed, because add logs its exceptions instead of throwing them.
-        businessDB.tblIndividualRecords.updateConnection(iID, True)
+        ' add logs its exceptions instead of throwing them and returns 0, so check the result.
+        If tblChildToFamilyLink.add(oChildToFamily) <> 0 Then
+            businessDB.tblIndividualRecords.updateConnection(iID, True)
+        End If
     End Sub
 
     Public Shared Function GetChildLineNo(ByVal iFamilyRecordID As Integer) As Integer
@@ -312,7 +313,7 @@ Public Class tblChildToFamilyLink
         Catch ex As Exception
             ErrorLog.Log(ex)
         Finally
-            oDataReader.Close()
+            If oDataReader IsNot Nothing Then oDataReader.Close()
         End Try
     End Function
     ''' <summary>
