@@ -123,7 +123,7 @@ Public Class tblEventDetails
         Catch ex As Exception
             ErrorLog.Log(ex)
         Finally
-            objReader.Close()
+            If objReader IsNot Nothing Then objReader.Close()
         End Try
     End Function
 
@@ -136,7 +136,7 @@ Public Class tblEventDetails
                  " INNER JOIN tbl_IndividualEvents AS IE ON ED.EventDetailID=IE.EventDetailID)" & _
                  " ON IR.IndividualRecordID=IE.IndividualRecordID) INNER JOIN tbl_PersonalName AS PN" & _
                  " ON IR.IndividualRecordID=PN.IndividualRecordID) ON E.EventID=ED.EventID" & _
-                 " WHERE (E.Del=0 OR IR.Del=0 OR ED.Del=0 OR IE.Del=0 OR PN.Del=0) AND PN.isdefault=True " & _
+                 " WHERE (E.Del=0 AND IR.Del=0 AND ED.Del=0 AND IE.Del=0 AND PN.Del=0) AND PN.isdefault=True " & _
             " "
         Dim objData As DataSet
         Dim params() As OleDb.OleDbParameter
@@ -175,7 +175,7 @@ Public Class tblEventDetails
                  " INNER JOIN tbl_FamilyEvents AS FE ON ED.EventDetailID=FE.EventDetailID)" & _
                  " ON FR.FamilyRecordID=FE.FamilyRecordID) INNER JOIN tbl_SpouseToFamilyLink AS STFL" & _
                  " ON FR.FamilyRecordID=STFL.FamilyRecordID) ON IR.IndividualRecordID=STFL.IndividualRecordID" & _
-                 " WHERE (IR.Del=0 OR PN.Del=0 OR FR.Del=0 OR E.Del=0 OR ED.Del=0 OR FE.Del=0 OR STFL.Del=0) AND PN.isDefault=True "
+                 " WHERE (IR.Del=0 AND PN.Del=0 AND FR.Del=0 AND E.Del=0 AND ED.Del=0 AND FE.Del=0 AND STFL.Del=0) AND PN.isDefault=True "
         Dim objData As DataSet
         Dim params() As OleDb.OleDbParameter
         If stCriteria = "" Then
