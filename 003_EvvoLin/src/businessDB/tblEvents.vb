@@ -121,7 +121,7 @@ Public Class tblEvents
         Catch ex As Exception
             ErrorLog.Log(ex)
         Finally
-            objReader.Close()
+            If objReader IsNot Nothing Then objReader.Close()
             ' Return has already captured e before Finally runs, so clearing it here does not
             ' affect what the caller receives.
             e = Nothing
@@ -185,7 +185,7 @@ Public Class tblEvents
         Catch ex As Exception
             ErrorLog.Log(ex)
         Finally
-            objReader.Close()
+            If objReader IsNot Nothing Then objReader.Close()
             objReader = Nothing
         End Try
     End Function
@@ -241,7 +241,7 @@ Public Class tblEvents
     ''' </summary>
     ''' <returns>DataSet</returns>
     Public Shared Function ListEvents() As DataSet
-        strSQL = "SELECT EventID,Description,Tag FROM tbl_Events WHERE del=0 order by 'EventID' "
+        strSQL = "SELECT EventID,Description,Tag FROM tbl_Events WHERE del=0 order by EventID "
         Try
             Return OleDbProvider.ExecuteDataset(strSQL, False)
         Catch ex As Exception
@@ -319,7 +319,7 @@ Public Class tblEvents
         Catch ex As Exception
             ErrorLog.Log(ex)
         Finally
-            objReader.Close()
+            If objReader IsNot Nothing Then objReader.Close()
         End Try
 
         Return SymbolList
