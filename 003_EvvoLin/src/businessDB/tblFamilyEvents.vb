@@ -86,10 +86,10 @@ Public Class tblFamilyEvents
                 e.Description = IIf(IsDBNull(reader("Description")), "", reader("Description"))
                 e.EventDescription = IIf(IsDBNull(reader("Tag")), "", reader("Tag"))
                 e.Tag = reader("Tag")
-                e.EventDate = reader("EventDate")
+                e.EventDate = IIf(IsDBNull(reader("EventDate")), "", reader("EventDate"))
                 e.EventDetailDesc = IIf(IsDBNull(reader("EventDetailDesc")), "", reader("EventDetailDesc"))
                 e.DateFormat = reader("DateFormat")
-                e.CauseOfEvent = reader("CauseOfEvent")
+                e.CauseOfEvent = IIf(IsDBNull(reader("CauseOfEvent")), "", reader("CauseOfEvent"))
                 e.EventType = IIf(IsDBNull(reader("EventType")), "", reader("EventType"))
                 ' PlaceID and Address are null when the event has no place, so they fall back to 0
                 ' and "".
@@ -106,7 +106,7 @@ Public Class tblFamilyEvents
             ' The return value is taken before Finally runs, so clearing e does not change what
             ' the caller gets.
             e = Nothing
-            reader.Close()
+            If reader IsNot Nothing Then reader.Close()
         End Try
     End Function
 
@@ -130,7 +130,7 @@ Public Class tblFamilyEvents
         Catch ex As Exception
             ErrorLog.Log(ex)
         Finally
-            reader.Close()
+            If reader IsNot Nothing Then reader.Close()
         End Try
     End Function
 
@@ -185,9 +185,9 @@ Public Class tblFamilyEvents
             Case EvvoLin.MarriageEvent.annulment_divorce
                 strSQL = " SELECT EventID, Tag, Description FROM tbl_Events WHERE Del=0 AND tag in ('ANUL', 'DIV','CANC','ONPD','SEPD','OTRD','UNKD','ENDD')"
             Case EvvoLin.MarriageEvent.other_event
-                ' Requires isFamily and excludes MARR, LVIN and the annulment or divorce tags
-                ' only.
-                strSQL = "SELECT EventID, Tag, Description FROM tbl_Events WHERE Del=0 AND isFamily = True AND (NOT tag in ('MARR', 'ANUL', 'DIV', 'CANC', 'ONPD', 'SEPD', 'OTRD', 'UNKD', 'ENDD','LVIN' ))"
+                ' Requires isFamily and excludes every marriage and every annulment or divorce
+                ' tag.
+                strSQL = "SELECT EventID, Tag, Description FROM tbl_Events WHERE Del=0 AND isFamily = True AND (NOT tag in ('MARR', 'ANUL', 'DIV', 'CANC', 'ONPD', 'SEPD', 'OTRD', 'UNKD', 'ENDD','LVIN','FRND','OTRM','UNKM','REGP' ))"
             Case EvvoLin.MarriageEvent.all_events
                 strSQL = "SELECT EventID, Tag, Description FROM tbl_Events WHERE Del=0 AND isFamily = True "
         End Select
