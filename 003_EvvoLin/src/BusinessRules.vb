@@ -177,8 +177,8 @@ Partial Public Module BusinessRules
     End Sub
 
     ''' <summary>
-    ''' Brings an older family file up to the columns this version writes: the ending of a
-    ''' partnership (tag ENDD) is kept on tbl_FamilyRecords as ENDDID, ENDDDATE and ENDDADDR.
+    ''' Brings an older family file up to the columns of the new-family template: ENDDID,
+    ''' ENDDDATE and ENDDADDR on tbl_FamilyRecords.
     ''' </summary>
     Public Sub DbUpgradeCheck()
         Dim columns() As String = {"ENDDID LONG DEFAULT 0", "ENDDDATE TEXT(255)", "ENDDADDR TEXT(255)"}

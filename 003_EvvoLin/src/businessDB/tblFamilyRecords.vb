@@ -180,7 +180,7 @@ Public Class tblFamilyRecords
                             "ON FR.FamilyRecordID = CTFL.FamilyRecordID) " & _
                             "ON PN.IndividualRecordID = FR.HUSBID) " & _
                         "ON PN1.IndividualRecordID = FR.WIFEID " & _
-                    "WHERE CTFL.IndividualRecordID=" & Val(IndividualID)
+                    "WHERE FR.Del=0 AND CTFL.Del=0 AND CTFL.IndividualRecordID=" & Val(IndividualID)
 
         If isNameDefault Then
             strSQL &= " AND PN.isDefault=True AND PN1.isDefault=True"
@@ -202,7 +202,8 @@ Public Class tblFamilyRecords
         ' The LEFT JOIN keeps childless families. Count skips the Null link IDs, so those families
         ' report 0.
         strSQL = "SELECT tbl_FamilyRecords.FamilyRecordID, Count(tbl_ChildToFamilyLink.ChildToFamilyLinkID) AS CountOfChildToFamily " & _
-                " FROM tbl_FamilyRecords LEFT JOIN tbl_ChildToFamilyLink ON tbl_FamilyRecords.FamilyRecordID = tbl_ChildToFamilyLink.FamilyRecordID " & _
+                " FROM tbl_FamilyRecords LEFT JOIN (SELECT ChildToFamilyLinkID, FamilyRecordID FROM tbl_ChildToFamilyLink WHERE Del=0) AS tbl_ChildToFamilyLink ON tbl_FamilyRecords.FamilyRecordID = tbl_ChildToFamilyLink.FamilyRecordID " & _
+                " WHERE tbl_FamilyRecords.Del=0 " & _
                 " GROUP BY tbl_FamilyRecords.FamilyRecordID "
 
         Try
@@ -322,12 +323,14 @@ Public Class tblFamilyRecords
 
             ' Column names come from the tag, so DIV writes DIVID, DIVDATE and DIVADDR. Only tags
             ' equal to a listed enum name reach this point. The tag is compared untrimmed above,
-            ' so padded text never gets here.
+            ' so padded text never gets here. ENDD uses the END column prefix.
+            Dim stPrefix As String = _Tags.Trim
+            If _Tags = Tags.ENDD.ToString Then stPrefix = "END"
             strSQL = " Update tbl_FamilyRecords " & _
                         "Set " & _
-                        _Tags.Trim & "ID=@EventDetailsID, " & _
-                        _Tags.Trim & "DATE=@EventDate, " & _
-                        _Tags.Trim & "ADDR=@EventPlace " & _
+                        stPrefix & "ID=@EventDetailsID, " & _
+                        stPrefix & "DATE=@EventDate, " & _
+                        stPrefix & "ADDR=@EventPlace " & _
                     "WHERE FamilyRecordID = " & id
 
 
