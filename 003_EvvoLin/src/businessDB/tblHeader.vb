@@ -196,7 +196,7 @@ Public Class tblHeader
             ErrorLog.Log(ex)
         Finally
             ' Closing in Finally releases the reader whether the copy succeeds or fails.
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
         End Try
     End Function
 
