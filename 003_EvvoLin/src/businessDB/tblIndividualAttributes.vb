@@ -104,7 +104,7 @@ Public Class tblIndividualAttributes
             ErrorLog.Log(ex)
 
         Finally
-            rdy.Close()
+            If rdy IsNot Nothing Then rdy.Close()
             tbl = Nothing
         End Try
     End Function
@@ -171,7 +171,7 @@ Public Class tblIndividualAttributes
             ErrorLog.Log(ex)
 
         Finally
-            rdy.Close()
+            If rdy IsNot Nothing Then rdy.Close()
         End Try
     End Function
 
