@@ -69,8 +69,8 @@ Public Class tblIndividualEvents
 
             ' If no live row matches, the returned object keeps its default field values.
             If oRead.Read Then
-                ' Only EventType, EventDetailDesc, PlaceID and Address are checked for DBNull. The
-                ' other columns are assigned as read.
+                ' Only CauseOfEvent, EventType, EventDetailDesc, PlaceID and Address are checked for
+                ' DBNull. The other columns are assigned as read.
                 obj.EventID = oRead.Item("EventID")
                 obj.Description = oRead.Item("Description")
                 ' EventDescription is filled from the Tag column of tbl_Events, not from the
@@ -78,7 +78,7 @@ Public Class tblIndividualEvents
                 obj.EventDescription = oRead.Item("Tag")
                 obj.EventDate = oRead.Item("EventDate")
                 obj.DateFormat = oRead.Item("DateFormat")
-                obj.CauseOfEvent = oRead.Item("CauseOfEvent")
+                obj.CauseOfEvent = IIf(IsDBNull(oRead.Item("CauseOfEvent")), "", oRead.Item("CauseOfEvent"))
                 obj.EventType = IIf(IsDBNull(oRead.Item("EventType")), "", oRead.Item("EventType"))
                 obj.EventDetailDesc = IIf(IsDBNull(oRead.Item("EventDetailDesc")), "", oRead.Item("EventDetailDesc"))
                 obj.PlaceID = IIf(IsDBNull(oRead.Item("PlaceID")), 0, oRead.Item("PlaceID"))
@@ -91,7 +91,7 @@ Public Class tblIndividualEvents
         Catch ex As Exception
             ErrorLog.Log(ex)
         Finally
-            oRead.Close()
+            If oRead IsNot Nothing Then oRead.Close()
             ' Clearing obj here does not affect the object already handed back by Return.
             obj = Nothing
         End Try
@@ -141,7 +141,7 @@ Public Class tblIndividualEvents
         Catch ex As Exception
             ErrorLog.Log(ex)
         Finally
-            oRead.Close()
+            If oRead IsNot Nothing Then oRead.Close()
         End Try
     End Function
     Public Shared Function MonthOfBirth() As DataSet
