@@ -173,12 +173,12 @@ Public Class tblIndividualRecords
             ' query is built for one filter per call.
             If stGivenName <> "" Then
                 params(0) = New OleDb.OleDbParameter("@GivenName", stGivenName)
-                strSQL = strSQL & " AND PN.GivenName LIKE  '*' + @GivenName  + '*' ORDER BY PN.GivenName"
+                strSQL = strSQL & " AND PN.GivenName LIKE  '%' + @GivenName  + '%' ORDER BY PN.GivenName"
             End If
 
             If stSurname <> "" Then
                 params(0) = New OleDb.OleDbParameter("@Surname", stSurname)
-                strSQL = strSQL & " AND PN.Surname LIKE  '*' + @Surname  + '*' ORDER BY PN.Surname"
+                strSQL = strSQL & " AND PN.Surname LIKE  '%' + @Surname  + '%' ORDER BY PN.Surname"
             End If
 
             If stSex <> "" Then
@@ -270,6 +270,7 @@ Public Class tblIndividualRecords
                 End If
 
                 If stName2 <> "" Then
+                    params(0) = New OleDb.OleDbParameter("@Name2", stName2)
                     strSQL = strSQL & " AND PN.Givenname +' '+ PN.Surname LIKE '%' + @Name2 + '%'"
                 End If
 
@@ -306,7 +307,7 @@ Public Class tblIndividualRecords
         Catch ex As Exception
             ErrorLog.Log(ex)
         Finally
-            ds.Dispose()
+            If ds IsNot Nothing Then ds.Dispose()
         End Try
     End Function
 
@@ -384,9 +385,10 @@ Public Class tblIndividualRecords
                             End If
                         Next
                         If _bdate.Trim <> "" And _ddate.Trim <> "" Then
-                            ' DateDiff counts calendar-year boundaries, not whole years lived.
-                            ' Born 31 Dec 1950 and died 1 Jan 2000 gives 50, not 49.
+                            ' DateDiff counts calendar-year boundaries, so one year is taken off when
+                            ' the birthday had not yet come in the year of death.
                             _dtdiff = DateDiff(DateInterval.Year, DateValue(_bdate), DateValue(_ddate))
+                            If DateValue(_ddate) < DateValue(_bdate).AddYears(_dtdiff) Then _dtdiff = _dtdiff - 1
                             ' The event columns are written again together with Age, using the
                             ' same values as the first update.
                             strSQL = " Update tbl_IndividualRecords Set Age=@Age, " & _Tags.Trim & "ID=@EventDetailsID, " & _Tags.Trim & "DATE=@EventDate, " & _Tags.Trim & "ADDR=@EventPlace WHERE IndividualRecordID = " & id
@@ -399,6 +401,7 @@ Public Class tblIndividualRecords
                         ElseIf _bdate.Trim <> "" And _ddate.Trim = "" Then
                             ' With no death or burial date, the age is counted up to today.
                             _dtdiff = DateDiff(DateInterval.Year, DateValue(_bdate), Date.Now)
+                            If Date.Now < DateValue(_bdate).AddYears(_dtdiff) Then _dtdiff = _dtdiff - 1
 
 
                             strSQL = " Update tbl_IndividualRecords Set Age=@Age, " & _Tags.Trim & "ID=@EventDetailsID, " & _Tags.Trim & "DATE=@EventDate, " & _Tags.Trim & "ADDR=@EventPlace WHERE IndividualRecordID = " & id
