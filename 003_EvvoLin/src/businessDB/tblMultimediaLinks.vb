@@ -79,7 +79,7 @@ Public Class tblMultimediaLinks
         Catch ex As Exception
             ErrorLog.Log(ex)
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
         End Try
     End Function
 
@@ -100,7 +100,7 @@ Public Class tblMultimediaLinks
         Catch ex As Exception
             ErrorLog.Log(ex)
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             dr = Nothing
         End Try
     End Function
