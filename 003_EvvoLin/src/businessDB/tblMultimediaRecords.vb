@@ -76,7 +76,7 @@ Public Class tblMultimediaRecords
         Catch ex As Exception
             ErrorLog.Log(ex)
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
         End Try
     End Function
 
