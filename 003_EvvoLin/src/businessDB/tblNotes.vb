@@ -98,7 +98,7 @@ Namespace businessDB
             Dim params() As OleDbParameter
             Try
                 Select Case _NotesCategory
-                    Case EvvoLin.NotesCategory.public_notes, EvvoLin.NotesCategory.private_notes, EvvoLin.NotesCategory.shared1_notes, EvvoLin.NotesCategory.shared2_notes, EvvoLin.NotesCategory.shared3_notes
+                    Case EvvoLin.NotesCategory.public_notes, EvvoLin.NotesCategory.private_notes
                         strSQL = "INSERT INTO tbl_Notes(" & _value1 & ", " & _value2 & ", OwnerID, OwnerType) "
                         strSQL += "VALUES(@" & _value1 & ", @" & _value2 & ", @OwnerID, @OwnerType)"
                         ReDim params(3)
@@ -110,6 +110,13 @@ Namespace businessDB
                         End If
                         params(2) = New OleDbParameter("@OwnerID", e.OwnerID)
                         params(3) = New OleDbParameter("@OwnerType", e.OwnerType)
+                    Case EvvoLin.NotesCategory.shared1_notes, EvvoLin.NotesCategory.shared2_notes, EvvoLin.NotesCategory.shared3_notes
+                        strSQL = "INSERT INTO tbl_Notes(" & _value1 & ", OwnerID, OwnerType) "
+                        strSQL += "VALUES(@" & _value1 & ", @OwnerID, @OwnerType)"
+                        ReDim params(2)
+                        params(0) = New OleDbParameter("@" & _value1, e.SharedSourceID)
+                        params(1) = New OleDbParameter("@OwnerID", e.OwnerID)
+                        params(2) = New OleDbParameter("@OwnerType", e.OwnerType)
                     Case Else
                         strSQL = "INSERT INTO tbl_Notes(" & _value1 & ", OwnerID, OwnerType) "
                         strSQL += "VALUES(@" & _value1 & ", @@OwnerID, @OwnerType)"
@@ -193,7 +200,7 @@ Namespace businessDB
                 Dim _item As New businessInfo.tblNotes
                 reader = OleDbProvider.ExecuteOleDbDataReader(strSQL)
                 If reader.Read Then
-                    _item.SubmitterText = reader("SubmitterText")
+                    _item.SubmitterText = IIf(IsDBNull(reader("SubmitterText")), "", reader("SubmitterText"))
                     _item.OwnerID = reader("OwnerID")
                     _item.OwnerType =
                      reader("OwnerType")
@@ -202,7 +209,7 @@ Namespace businessDB
             Catch ex As Exception
                 ErrorLog.Log(ex)
             Finally
-                reader.Close()
+                If reader IsNot Nothing Then reader.Close()
             End Try
         End Function
 
@@ -227,7 +234,7 @@ Namespace businessDB
             Catch ex As Exception
                 ErrorLog.Log(ex)
             Finally
-                reader.Close()
+                If reader IsNot Nothing Then reader.Close()
             End Try
             Return _item
         End Function
@@ -284,7 +291,7 @@ Namespace businessDB
             Catch ex As Exception
                 ErrorLog.Log(ex)
             Finally
-                readr.Close()
+                If readr IsNot Nothing Then readr.Close()
                 ' The return value was taken before Finally runs, so clearing the local does not
                 ' reach the caller.
                 _item = Nothing
@@ -312,7 +319,7 @@ Namespace businessDB
             strSQL = "SELECT IR.IndividualRecordID, N.SubmitterTexttemp AS Description, PN.PersonalNameID ," & _
                 "PN.Surname + ', ' + PN.GivenName AS Fullname FROM (tbl_IndividualRecords AS IR INNER JOIN tbl_PersonalName AS PN ON " & _
                 "IR.IndividualRecordID=PN.IndividualRecordID) INNER JOIN tbl_Notes AS N ON IR.IndividualRecordID=N.OwnerID WHERE " & _
-                "(IR.Del=0 OR PN.Del=0 OR N.Del=0) AND PN.isDefault = True AND Ownertype = '" & Ownertype.ToString & "' "
+                "(IR.Del=0 AND PN.Del=0 AND N.Del=0) AND PN.isDefault = True AND Ownertype = '" & Ownertype.ToString & "' "
             Dim params() As OleDbParameter
             If stCriteria = "" Then
                 ReDim params(0)
@@ -349,8 +356,8 @@ Namespace businessDB
             strSQL = "SELECT IR.IndividualRecordID, N.SubmitterTextTemp AS Description, PN.PersonalNameID ,PN.Surname + ', ' + PN.GivenName AS " & _
                 "Fullname FROM ((tbl_IndividualRecords AS IR INNER JOIN tbl_PersonalName AS PN ON IR.IndividualRecordID=PN.IndividualRecordID) " & _
                 "INNER JOIN (tbl_FamilyRecords AS FR INNER JOIN tbl_SpouseToFamilyLink AS STFL ON FR.FamilyRecordID=STFL.FamilyRecordID) ON " & _
-                "IR.IndividualRecordID=STFL.IndividualRecordID) INNER JOIN tbl_Notes AS N ON FR.FamilyRecordID=N.OwnerID WHERE (IR.Del=0 OR PN.Del=0 OR FR.Del=0 " & _
-                "OR STFL.Del=0 OR N.Del=0) AND PN.isDefault = True AND Ownertype = '" & Ownertype.ToString & "' "
+                "IR.IndividualRecordID=STFL.IndividualRecordID) INNER JOIN tbl_Notes AS N ON FR.FamilyRecordID=N.OwnerID WHERE (IR.Del=0 AND PN.Del=0 AND FR.Del=0 " & _
+                "AND STFL.Del=0 AND N.Del=0) AND PN.isDefault = True AND Ownertype = '" & Ownertype.ToString & "' "
             Dim params() As OleDbParameter
             If stCriteria = "" Then
                 ReDim params(0)
