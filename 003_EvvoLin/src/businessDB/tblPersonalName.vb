@@ -262,18 +262,19 @@ Public Class tblPersonalName
         prmArray(1) = New OleDbParameter("@Surname", Surname)
         Try
             dt = OleDbProvider.ExecuteOleDbDataReader(strSQL, prmArray)
-            ' Only the first matching row is compared. True means that row belongs to a different
+            ' Every matching row is compared. True means some row belongs to a different
             ' name, so a name is not a duplicate of itself.
-            If dt.Read Then
-                If dt("PersonalNameID") = PersonalNameID Then Return False
-                Return True
-            End If
+            While dt.Read
+                If dt("PersonalNameID") <> PersonalNameID Then Return True
+            End While
             Return False
         Catch Ex As Exception
             ErrorLog.Log(Ex)
         Finally
-            dt.Close()
-            dt = Nothing
+            If Not dt Is Nothing Then
+                dt.Close()
+                dt = Nothing
+            End If
         End Try
     End Function
     Public Shared Function duplicate_sel(ByVal GivenName As String, ByVal Surname As String) As DataSet
