@@ -90,7 +90,7 @@ Public Class tblPlaces
              "FROM (tbl_IndividualRecords AS IR INNER JOIN ((tbl_Places AS P INNER JOIN tbl_EventDetails AS ED ON P.PlaceID = ED.PlaceID) " & _
              "INNER JOIN tbl_IndividualEvents AS IE ON ED.EventDetailID = IE.EventDetailID) ON IR.IndividualRecordID = IE.IndividualRecordID) " & _
              "INNER JOIN tbl_PersonalName AS PN ON IR.IndividualRecordID = PN.IndividualRecordID " & _
-             "WHERE (IR.Del=0 OR P.Del=0 OR ED.Del=0 OR IE.Del=0 OR PN.Del=0) AND PN.isDefault=true "
+             "WHERE (IR.Del=0 AND P.Del=0 AND ED.Del=0 AND IE.Del=0 AND PN.Del=0) AND PN.isDefault=true "
 
     Dim prmArray() As OleDbParameter
 
@@ -119,7 +119,7 @@ Public Class tblPlaces
              "FROM (tbl_IndividualRecords AS IR INNER JOIN ((tbl_Places AS P INNER JOIN tbl_EventDetails AS ED ON P.PlaceID = ED.PlaceID) " & _
              "INNER JOIN tbl_IndividualAttributes AS IA ON ED.EventDetailID = IA.EventDetailID) ON IR.IndividualRecordID = IA.IndividualRecordID) " & _
              "INNER JOIN tbl_PersonalName AS PN ON IR.IndividualRecordID = PN.IndividualRecordID " & _
-             "WHERE (IR.Del=0 OR P.Del=0 OR ED.Del=0 OR IA.Del=0 OR PN.Del=0) AND PN.isDefault=true "
+             "WHERE (IR.Del=0 AND P.Del=0 AND ED.Del=0 AND IA.Del=0 AND PN.Del=0) AND PN.isDefault=true "
 
     Dim prmArray() As OleDbParameter
 
@@ -152,7 +152,7 @@ Public Class tblPlaces
              "ON FR.FamilyRecordID = FE.FamilyRecordID) INNER JOIN tbl_SpouseToFamilyLink AS STFL ON " & _
              "FR.FamilyRecordID = STFL.FamilyRecordID) ON IR.IndividualRecordID = STFL.IndividualRecordID) " & _
              "INNER JOIN tbl_PersonalName AS PN ON IR.IndividualRecordID = PN.IndividualRecordID " & _
-             "WHERE (FR.Del=0 OR P.Del=0 OR ED.Del=0 OR FE.Del=0 OR IR.Del=0 OR STFL.Del=0 OR PN.Del=0) AND PN.isDefault=True "
+             "WHERE (FR.Del=0 AND P.Del=0 AND ED.Del=0 AND FE.Del=0 AND IR.Del=0 AND STFL.Del=0 AND PN.Del=0) AND PN.isDefault=True "
 
     Dim prmArray() As OleDbParameter
 
@@ -195,7 +195,7 @@ Public Class tblPlaces
     Catch ex As Exception
       ErrorLog.Log(ex)
     Finally
-      dtrReader.Close()
+      If Not dtrReader Is Nothing Then dtrReader.Close()
       myPlaces = Nothing
     End Try
   End Function
@@ -219,7 +219,7 @@ Public Class tblPlaces
     Catch ex As Exception
       ErrorLog.Log(ex)
     Finally
-      dtrReader.Close()
+      If Not dtrReader Is Nothing Then dtrReader.Close()
     End Try
   End Function
 End Class
