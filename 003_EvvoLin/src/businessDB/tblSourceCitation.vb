@@ -153,7 +153,7 @@ Public Class tblSourceCitation
     Public Shared Function IndiSourceSel(ByVal Ownertype As EvvoLin.OwnerType, Optional ByVal stCriteria As String = "", Optional ByVal stSearch1 As String = "", Optional ByVal stSearch2 As String = "") As DataSet
         strSQL = "SELECT DISTINCT IR.IndividualRecordID, SC.EventType AS Description, PN.PersonalNameID ,PN.Surname + ', ' + PN.GivenName AS Fullname " & _
                 "FROM (tbl_IndividualRecords AS IR INNER JOIN tbl_PersonalName AS PN ON IR.IndividualRecordID=PN.IndividualRecordID) INNER JOIN tbl_SourceCitation AS SC ON IR.IndividualRecordID=SC.OwnerID " & _
-                "WHERE (IR.Del=0 OR PN.Del=0 OR SC.Del=0) AND PN.isDefault = True AND Ownertype = '" & Ownertype.ToString & "' "
+                "WHERE (IR.Del=0 AND PN.Del=0 AND SC.Del=0) AND PN.isDefault = True AND Ownertype = '" & Ownertype.ToString & "' "
 
         Dim param() As OleDb.OleDbParameter
         ' With no criteria, stSearch2 is ignored.
@@ -186,7 +186,7 @@ Public Class tblSourceCitation
     Public Shared Function FamSourceSel(ByVal Ownertype As EvvoLin.OwnerType, Optional ByVal stCriteria As String = "", Optional ByVal stSearch1 As String = "", Optional ByVal stSearch2 As String = "") As DataSet
         strSQL = "SELECT DISTINCT IR.IndividualRecordID, SC.EventType AS Description, PN.PersonalNameID ,PN.Surname + ', ' + PN.GivenName AS Fullname " & _
                 "FROM ((tbl_IndividualRecords AS IR INNER JOIN tbl_PersonalName AS PN ON IR.IndividualRecordID=PN.IndividualRecordID) INNER JOIN (tbl_FamilyRecords AS FR INNER JOIN tbl_SpouseToFamilyLink AS STFL ON FR.FamilyRecordID=STFL.FamilyRecordID) ON IR.IndividualRecordID=STFL.IndividualRecordID) INNER JOIN tbl_SourceCitation AS SC ON FR.FamilyRecordID=SC.OwnerID " & _
-                "WHERE (IR.Del=0 Or PN.Del=0 OR FR.Del=0 OR STFL.Del=0 OR SC.Del=0) AND PN.isDefault = True AND Ownertype = '" & Ownertype.ToString & "' "
+                "WHERE (IR.Del=0 AND PN.Del=0 AND FR.Del=0 AND STFL.Del=0 AND SC.Del=0) AND PN.isDefault = True AND Ownertype = '" & Ownertype.ToString & "' "
 
         Dim param() As OleDb.OleDbParameter
         If stCriteria = "" Then
