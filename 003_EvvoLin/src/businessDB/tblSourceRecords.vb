@@ -112,7 +112,7 @@ Namespace businessDB
                 ErrorLog.Log(ex)
             Finally
                 re = Nothing
-                dt.Close()
+                If dt IsNot Nothing Then dt.Close()
             End Try
         End Function
 
@@ -167,7 +167,7 @@ Namespace businessDB
             Catch ex As Exception
                 ErrorLog.Log(ex)
             Finally
-                dr.Close()
+                If dr IsNot Nothing Then dr.Close()
             End Try
         End Function
 
@@ -210,6 +210,7 @@ Namespace businessDB
                 Return OleDbProvider.ExecuteDataset(strSQL, False).Tables(0)
             Catch ex As Exception
                 ErrorLog.Log(ex)
+                Return New DataTable()
             End Try
         End Function
 
