@@ -97,7 +97,7 @@ Namespace businessDB
             Catch ex As Exception
                 ErrorLog.Log(ex)
             Finally
-                objDataReader.Close()
+                If objDataReader IsNot Nothing Then objDataReader.Close()
             End Try
         End Function
 
@@ -278,8 +278,8 @@ Namespace businessDB
 
         ''' <summary>
         ''' Links the person to the family as a spouse and then flags the person as connected. Add
-        ''' logs its own exceptions, so the two updates that follow run whether or not the insert
-        ''' succeeded.
+        ''' logs its own exceptions and returns 0, so the two updates that follow run only when the
+        ''' insert succeeded.
         ''' </summary>
         Public Shared Sub AddParent(ByVal iID As Integer, ByVal tag As Tags, ByVal iFamRecID As Integer)
             Dim objSpouseToFamilyLink As New businessInfo.tblSpouseToFamilyLink
@@ -289,10 +289,10 @@ Namespace businessDB
             ' This must run before add. Otherwise the new row would be counted in its own maximum.
             ' A person whose live links are numbered 1 and 2 gets 3, and a first link gets 1.
             objSpouseToFamilyLink.LineNo = GetPartnerLineNo(iID) + 1
-            add(objSpouseToFamilyLink)
-
-            tblIndividualRecords.updateConnection(iID, True)
-            tblFamilyRecords.UpdateFamily(iFamRecID, iID, tag.ToString)
+            If add(objSpouseToFamilyLink) <> 0 Then
+                tblIndividualRecords.updateConnection(iID, True)
+                tblFamilyRecords.UpdateFamily(iFamRecID, iID, tag.ToString)
+            End If
         End Sub
 
 
@@ -316,7 +316,7 @@ Namespace businessDB
             Catch ex As Exception
                 ErrorLog.Log(ex)
             Finally
-                objDataReader.Close()
+                If objDataReader IsNot Nothing Then objDataReader.Close()
             End Try
         End Function
 
@@ -325,7 +325,7 @@ Namespace businessDB
             ' twice, once in each direction.
             strSQL = " SELECT DISTINCT tbl_SpouseToFamilyLink.IndividualRecordID AS IndividualRecordID, tbl_SpouseToFamilyLinkDetails.FamilyRecordID, tbl_SpouseToFamilyLinkDetails.IndividualRecordID AS SpouseID, tbl_SpouseToFamilyLinkDetails.Description " _
                     & " FROM tbl_SpouseToFamilyLink AS tbl_SpouseToFamilyLinkDetails INNER JOIN tbl_SpouseToFamilyLink ON tbl_SpouseToFamilyLinkDetails.FamilyRecordID = tbl_SpouseToFamilyLink.FamilyRecordID " _
-                    & " WHERE (((tbl_SpouseToFamilyLink.IndividualRecordID)<>[tbl_SpouseToFamilyLinkDetails].[IndividualRecordID])) "
+                    & " WHERE (((tbl_SpouseToFamilyLink.IndividualRecordID)<>[tbl_SpouseToFamilyLinkDetails].[IndividualRecordID])) AND tbl_SpouseToFamilyLink.Del=0 AND tbl_SpouseToFamilyLinkDetails.Del=0 "
             Try
                 Return OleDbProvider.ExecuteDataset(strSQL, False)
             Catch ex As Exception
