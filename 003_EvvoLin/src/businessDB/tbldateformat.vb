@@ -28,7 +28,7 @@ Public Class tbldateformat
             ErrorLog.Log(ex)
         Finally
             ' If an error occurs partway, items already added stay in the combo box.
-            ds.Dispose()
+            If ds IsNot Nothing Then ds.Dispose()
         End Try
 
     End Sub
