@@ -18,7 +18,7 @@ Namespace businessDB
                 ' OleDb binds these by position, so the first value fills @ID whatever name it
                 ' carries.
                 Dim objParameters(2) As OleDb.OleDbParameter
-                objParameters(0) = New OleDb.OleDbParameter("@IndividualID", e.IndividualID)
+                objParameters(0) = New OleDb.OleDbParameter("@ID", e.ID)
                 objParameters(1) = New OleDb.OleDbParameter("@IndividualID", e.IndividualID)
                 objParameters(2) = New OleDb.OleDbParameter("@Address", e.Address)
                 OleDbProvider.ExecuteOleDbCommand(strSQL, objParameters, False)
