@@ -98,7 +98,7 @@ Public Class frmAddAddress
                 Case OwnerType.IndRec
                     PopulateAddressTCb(.frmIndividualRec.RadcboAddress)
                     .frmIndividualRec.pnlAddress.Visible = False
-                    .frmIndividualRec.RadcboAddress.Text = .txtAddress.Text & " " & .txtAddress1.Text & " " & .txtAddress2.Text
+                    .frmIndividualRec.RadcboAddress.SelectedValue = ._AddressID
                     If Not .frmIndividualRec.frmAddAddress Is Nothing Then .frmIndividualRec.frmAddAddress = Nothing
                 Case OwnerType.FamSource
                 Case OwnerType.SouRec
@@ -113,8 +113,9 @@ Public Class frmAddAddress
             For Each C As Control In .pnlAddressEntry.Controls
                 If TypeOf C Is TextBox Then C.Text = String.Empty
             Next
-            ' The cancel handler is reused to hide the owner's address panel after a save.
-            btnCancel_Click(sender, e)
+            ' The cancel handler is reused to hide the owner's address panel after a save; the
+            ' individual record form's panel is hidden above so its combo keeps the new address.
+            If ._OwnerType <> OwnerType.IndRec Then btnCancel_Click(sender, e)
         End With
     End Sub
 
