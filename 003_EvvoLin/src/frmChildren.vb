@@ -24,10 +24,10 @@ Public Class frmChildren
 
     Private Sub langSettings()
         Try
-            Me.Text = language.d(lang, langType.app, "add", False) & " " & language.d(lang, langType.app, "partners", False)
-
             lang = appSettings.f("language")
             glbfamily = appSettings.f("family")
+
+            Me.Text = language.d(lang, langType.app, "add", False) & " " & language.d(lang, langType.app, "partners", False)
 
             lblCurrentIndividual.Text = language.d(lang, langType.app, "current_individual", False)
             lblPartner.Text = language.d(lang, langType.app, "partners", False)
@@ -91,7 +91,7 @@ Public Class frmChildren
     End Sub
 
     Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
-        If cboChildren.Text = "?" Or cboChildren.Text = "" Then
+        If cboChildren.Text = "?" Or cboChildren.SelectedItem Is Nothing Then
             Me.frmFamilies.iFamID = 0
         Else
             ' col2 holds the FamilyRecordID stored when the item was added.
