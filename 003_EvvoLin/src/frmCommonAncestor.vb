@@ -28,7 +28,7 @@ Public Class frmCommonAncestor
 
         Dim Search(2) As String
 
-        dtInFamily.Columns.Add("FamilyRecordID", System.Type.GetType("System.Int16"))
+        dtInFamily.Columns.Add("FamilyRecordID", System.Type.GetType("System.Int32"))
         dtDesc.Columns.Add("PersonalName", System.Type.GetType("System.String"))
         Search(0) = "IndividualRecordID"
         Search(1) = "GivenName"
