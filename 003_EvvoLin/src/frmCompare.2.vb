@@ -343,7 +343,7 @@ Partial Public Class frmCompare
     End Sub
 
     Private Sub DPopulateNotesCompare()
-        If txtSIndName.Tag = 0 Then Exit Sub
+        If txtDIndName.Tag = 0 Then Exit Sub
         Dim typNotes As New businessInfo.tblNotes
         Dim tblNotes As New businessDB.tblNotes(_NotesCategory)
         Try
