@@ -38,7 +38,7 @@ Partial Public Class frmCompare
         Dim ds As New DataSet
 
         Try
-            ds = OleDbProvider.ExecuteDataset("SELECT NoteID tbl_Notes=" & iID, False)
+            ds = OleDbProvider.ExecuteDataset("SELECT NoteID FROM tbl_Notes WHERE OwnerID=" & iID, False)
             If Not ds.Tables(0).Rows.Count = 0 Then Return ds.Tables(0).Rows(0).Item("NoteID")
         Catch ex As Exception
             ErrorLog.Log(ex)
@@ -235,7 +235,7 @@ Partial Public Class frmCompare
         Catch ex As Exception
             ErrorLog.Log(ex)
         Finally
-            rd.Close()
+            If rd IsNot Nothing Then rd.Close()
         End Try
     End Function
 
@@ -384,7 +384,7 @@ Partial Public Class frmCompare
             lstDIndNames.Columns.Item("colGivenName").Text = lstSIndNames.Columns.Item("colGivenName").Text
             lstSIndNames.Columns.Item("colNickname").Text = language.d(lang, langType.app, "nick_name", False)
             lstDIndNames.Columns.Item("colNickname").Text = lstSIndNames.Columns.Item("colNickname").Text
-            lstSearch.Columns.Item("colSurname").Text = lstSIndNames.Columns.Item("colNickname").Text
+            lstSearch.Columns.Item("colSurname").Text = lstSIndNames.Columns.Item("colLastName").Text
             tbrSIndEvents.HeaderText = language.d(lang, langType.app, "events_facts", False)
             lstSIndEvents.Columns.Item("colDescription").Text = language.d(lang, langType.app, "description", False)
             lstDIndEvents.Columns.Item("colDescription").Text = lstSIndEvents.Columns.Item("colDescription").Text
