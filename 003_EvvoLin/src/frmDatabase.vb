@@ -87,10 +87,11 @@ Partial Public Class frmDatabase
         Try
             Dim strbackupdate As String
             Dim sname As String
-            strbackupdate = Format(DateTime.Now, "_MM_dd_yyyy hh_mm tt")
+            Dim dtBackup As DateTime = DateTime.Now
+            strbackupdate = Format(dtBackup, "_MM_dd_yyyy hh_mm tt")
             sname = glbfamily
             Dim newdirectory As Object
-            newdirectory = lblpath.Text & familyname & "\" & Format(DateTime.Now, "MM_dd_yyyy")
+            newdirectory = lblpath.Text & familyname & "\" & Format(dtBackup, "MM_dd_yyyy")
             Dim tbl As New businessInfo.tblBackup
             disposeConnection()
             ' Creates the dated subfolder under lblpath; CreateBackupFile only makes sure the root
@@ -98,7 +99,7 @@ Partial Public Class frmDatabase
             Directory.CreateDirectory(newdirectory)
             'zip database
             Dim strbackupdate1 As String
-            strbackupdate1 = DateTime.Now
+            strbackupdate1 = dtBackup
 
             ' Each archive gets this base name. Restore appends "", "_files", "_multimedia" or
             ' "_images" plus ".zip" to find it again, so these suffixes must match
@@ -343,9 +344,8 @@ Partial Public Class frmDatabase
             'update appsettings and global variables
             EditConfig(WFConfigPath & "\appsettings.config", "family", WFFamilyPath & lstDatabaselist.SelectedItems.Item(0).subitems(0).text)
             ' The config entry and glbfamily now point at the selected database and stay that way
-            ' after the dialog closes. The config entry holds the full path, and glbfamily holds
-            ' only the folder name.
-            glbfamily = lstDatabaselist.SelectedItems.Item(0).subitems(0).text
+            ' after the dialog closes. Both the config entry and glbfamily hold the full path.
+            glbfamily = WFFamilyPath & lstDatabaselist.SelectedItems.Item(0).subitems(0).text
             Dim fr As New frmMergeDBDetails(strfamilyname)
             fr.frmDatabase = Me
             fr.ShowDialog()
