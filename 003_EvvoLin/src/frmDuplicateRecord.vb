@@ -70,7 +70,13 @@ Public Class frmDuplicateRecord
         'Open the existing Individual Record 
         If _IsIndRecord Then
             'Retrieve the Individual Record ID of the item on the list selected by the user.
-            Me.frmIndividualRec._IndividualRecordID = CInt(Me.GlacialList1.Items(Me.GlacialList1.LastSelectedIndex).SubItems(0).Text)
+            Try
+                Me.frmIndividualRec._IndividualRecordID = CInt(Me.GlacialList1.Items(Me.GlacialList1.LastSelectedIndex).SubItems(0).Text)
+            Catch ex As Exception
+                BusinessRules.infoProvider(language.d(lang, langType.err, "select_name_list", False))
+                Cursor = Cursors.Default
+                Exit Sub
+            End Try
             'Open the Individual Record selected by the user on the list.
             Me.frmIndividualRec.frmIndividualRec_Load(sender, e)
         End If
