@@ -141,6 +141,12 @@ Public Class frmEvent
         pnlEventEntry.Visible = True
         pnlEvent.Visible = False
         txtEvent.Text = String.Empty
+        chkIndividual.Checked = (_OwnerType = EvvoLin.OwnerType.IndRec OrElse _OwnerType = EvvoLin.OwnerType.IndEve)
+        chkFamily.Checked = (_OwnerType = EvvoLin.OwnerType.FamRec OrElse _OwnerType = EvvoLin.OwnerType.FamEve)
+        chkAttribute.Checked = (_OwnerType = EvvoLin.OwnerType.IndAtt)
+        chkIndividual.Enabled = Not chkIndividual.Checked
+        chkFamily.Enabled = Not chkFamily.Checked
+        chkAttribute.Enabled = Not chkAttribute.Checked
         ' An EventID of 0 tells Save to insert a new record instead of editing.
         _EventID = 0
     End Sub
@@ -159,18 +165,18 @@ Public Class frmEvent
             tblEvents.isAttribute = chkAttribute.Checked
             tblEvents.isFamily = chkFamily.Checked
             tblEvents.Description = txtEvent.Text.Trim
+            ' The duplicate-description check runs for both new and edited records.
+            If businessDB.tblEvents.isEventDescExists(_EventID, txtEvent.Text) Then
+                BusinessRules.infoProvider(language.d(lang, langType.err, "duplicate_event_description", False) & " " & Me.txtEvent.Text)
+                txtEvent.Focus()
+                Exit Sub
+            End If
             If _EventID = 0 Then 'new
                 ' Every added record gets the "EVEN" tag, so it counts as custom and can later be
                 ' edited or deleted.
                 tblEvents.Tag = "EVEN"
                 businessDB.tblEvents.add(tblEvents)
             Else
-                ' The duplicate-description check runs only on the edit path.
-                If businessDB.tblEvents.isEventDescExists(_EventID, txtEvent.Text) Then
-                    BusinessRules.infoProvider(language.d(lang, langType.err, "duplicate_event_description", False) & " " & Me.txtEvent.Text)
-                    txtEvent.Focus()
-                    Exit Sub
-                End If
                 businessDB.tblEvents.edit(tblEvents)
             End If
         Catch ex As Exception
@@ -220,9 +226,11 @@ Public Class frmEvent
         Dim tblEvents As New tblEvents
         Dim c As Control
         Try
-            ' If nothing is selected, _EventID keeps its earlier value, which can be 0 after Add.
+            ' If nothing is selected, this is reported and the list stays shown.
             _EventID = lstEvent.SelectedItems(0).tag
         Catch ex As Exception
+            BusinessRules.infoProvider(language.d(lang, langType.err, "no_event_selected", False))
+            Exit Sub
 
         End Try
         tblEvents = businessDB.tblEvents.sel(_EventID)
@@ -294,6 +302,7 @@ Public Class frmEvent
             End If
         Catch ex As Exception
             Me.Cursor = Cursors.Default
+            Exit Sub
         End Try
         If lstEvent.Items(lstEvent.LastSelectedIndex).SubItems(0).Text.Trim = "EVEN" Then
             btnDelete.Enabled = True

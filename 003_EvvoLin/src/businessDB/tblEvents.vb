@@ -163,7 +163,7 @@ Public Class tblEvents
     ''' <param name="Description">string value</param>
     ''' <returns>Boolean value</returns>
     Public Shared Function isEventDescExists(ByVal EventID As Integer, ByVal Description As String) As Boolean
-        strSQL = "SELECT EventID FROM tbl_Events WHERE [Description]=@Description "
+        strSQL = "SELECT EventID FROM tbl_Events WHERE [Description]=@Description AND Del=False "
         Dim objReader As OleDb.OleDbDataReader
         Try
             Dim params(0) As OleDb.OleDbParameter
@@ -173,8 +173,8 @@ Public Class tblEvents
             Dim isExists As Boolean = False
             If objReader.Read Then
                 ' Only the first row with this description is compared. A match on the record's
-                ' own EventID is not a clash, so saving an unchanged description passes. The query
-                ' has no Del filter, so soft-deleted rows also count.
+                ' own EventID is not a clash, so saving an unchanged description passes. Deleted rows
+                ' do not count, so a deleted type's description can be added again.
                 If objReader("EventID") <> EventID Then
                     isExists = True
                 ElseIf objReader("EventID") = EventID Then
