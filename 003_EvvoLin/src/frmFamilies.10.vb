@@ -307,6 +307,7 @@ Partial Public Class frmFamilies
                             End If
                         End If
                     Else
+                        If sender.name = "lstPartner" Then sPartnerName = lblPartner.Text Else sPartnerName = lblChildren.Text
                         MsgBox(stSelectOnList + " " + sPartnerName, MsgBoxStyle.Information)
                     End If
                 End If
