@@ -124,7 +124,7 @@ Partial Public Class frmFamilies
             If txtIndividual.Text = "" Then
                 ' When the individual has no name, this chain changes no add button. Exit Sub
                 ' still runs the Finally block, which disposes rsFT and restores the cursor.
-                If CBool(txtF.Text) Then
+                If txtF.Text = "" Then
                     Exit Sub
                 End If
                 '--- Means we have to add the whole family
@@ -434,7 +434,7 @@ Partial Public Class frmFamilies
                     LabelLinkageType(CStr(rsFT.Tables(0).Rows(0).Item("LinkageType")), lblFMother)
                 Else
                     LabelLinkageType(CStr(rsFT.Tables(0).Rows(0).Item("LinkageType")), lblMFather)
-                    LabelLinkageType(CStr(rsFT.Tables(0).Rows(0).Item("LinkageType")), lblMFather)
+                    LabelLinkageType(CStr(rsFT.Tables(0).Rows(0).Item("LinkageType")), lblMMother)
                 End If
             End If
 
