@@ -332,6 +332,7 @@ Partial Public Class frmFamilies
                         frm = New frmParentsLink(txtIndividual, e.Data.GetData(DataFormats.Text.Trim), 0, 0)
                         frm.frmFamilies = Me
                         frm.ShowDialog()
+                        frm.Dispose()
                         Call txtF.Focus()
                     End If
                 Else
