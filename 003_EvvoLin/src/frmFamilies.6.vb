@@ -137,6 +137,7 @@ Partial Public Class frmFamilies
                             ' so the refresh in Finally runs after it closes.
                             frm.frmFamilies = CType(Me, frmFamilies)
                             frm.ShowDialog()
+                            frm.Dispose()
                             txtM.Focus()
                         End If
                     End If
@@ -173,7 +174,7 @@ Partial Public Class frmFamilies
                     If CBool(appSettings.validation("Person_Not_Have_ChildrenB4")) = True Then
                         iMinAgePers = CShort(appSettings.validation("Not_Have_ChildrenB4"))
                         If iMinAgePers > iPersonAge Then
-                            If MsgBox(businessDB.tblPersonalName.selName(CInt(e.Data.GetData(DataFormats.Text.Trim))) & " cannot have children before the age of " & CStr(iMinAgePers), MsgBoxStyle.YesNo + MsgBoxStyle.Information) = MsgBoxResult.No Then
+                            If MsgBox(businessDB.tblPersonalName.selName(CInt(e.Data.GetData(DataFormats.Text.Trim))) & " cannot have children before the age of " & CStr(iMinAgePers) & "  " & stWantToContinue, MsgBoxStyle.YesNo + MsgBoxStyle.Information) = MsgBoxResult.No Then
                                 Exit Sub
                             End If
                         End If
@@ -256,6 +257,7 @@ Partial Public Class frmFamilies
                             Dim frm As New frmParentsLink(txtF, CInt(e.Data.GetData(DataFormats.Text.Trim)), 0, 0)
                             frm.frmFamilies = CType(Me, frmFamilies)
                             frm.ShowDialog()
+                            frm.Dispose()
                             txtFF.Focus()
                         End If
                     End If
@@ -366,6 +368,7 @@ Partial Public Class frmFamilies
                             Dim frm As New frmParentsLink(txtF, 0, CInt(e.Data.GetData(DataFormats.Text.Trim)), 0)
                             frm.frmFamilies = CType(Me, frmFamilies)
                             frm.ShowDialog()
+                            frm.Dispose()
                             txtFM.Focus()
                         End If
                     End If
