@@ -118,6 +118,7 @@ Partial Public Class frmFamilies
 							Dim frmParents As New frmParentsLink(Me.txtM, CInt(e.Data.GetData(DataFormats.Text.Trim())), 0, 0)
 							frmParents.frmFamilies = Me
 							frmParents.ShowDialog()
+							frmParents.Dispose()
 							Me.txtMF.Focus()
 						End If
 					End If
@@ -230,6 +231,7 @@ Partial Public Class frmFamilies
 							Dim frmParents As New frmParentsLink(Me.txtM, 0, CInt(e.Data.GetData(DataFormats.Text.Trim())), 0)
 							frmParents.frmFamilies = Me
 							frmParents.ShowDialog()
+							frmParents.Dispose()
 							Me.txtMM.Focus()
 						End If
 					End If
@@ -270,10 +272,10 @@ Partial Public Class frmFamilies
 					Me.stSex = Me.GetSex(iPartner)
 					Dim xPartner_marital As Tags = CType(CInt(MaritalDesc(stSex)), Tags)
 					'Check sexes
-					If xIndiv_marital.ToString = "" And xPartner_marital.ToString = "" Then  'Sex unavailable   
+					If xIndiv_marital = Tags.UNKM And xPartner_marital = Tags.UNKM Then  'Sex unavailable   
 						MsgBox(Me.stUndefinedSex, vbInformation)
 						Exit Sub
-					ElseIf xIndiv_marital.ToString = "" Then
+					ElseIf xIndiv_marital = Tags.UNKM Then
 						If xPartner_marital = Tags.HUSB Then
 							xIndiv_marital = Tags.WIFE
 						Else
@@ -425,7 +427,7 @@ Partial Public Class frmFamilies
 						Dim iMarital As Tags = CType(CInt(MaritalDesc(stSex)), Tags)
 						' A sex that maps to no marital tag stops the drop before any family
 						' record is created.
-						If iMarital.ToString = "" Then
+						If iMarital = Tags.UNKM Then
 							MsgBox(Me.stNoSex, vbInformation)
 							Exit Sub
 						Else
