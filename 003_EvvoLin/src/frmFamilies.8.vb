@@ -267,11 +267,11 @@ Partial Public Class frmFamilies
                 'check to which line you are trying to connect
                 If txtMFF.Tag = 0 And txtMFM.Tag <> 0 Then
                     'change MF
-                    Call Disconnect(txtMF, txtMM, txtMFM.Tag, True)
+                    Call Disconnect(txtMF, txtMM, txtMFM.Tag, False)
                 End If
                 If txtMFF.Tag <> 0 And txtMFM.Tag = 0 Then
                     'change MF
-                    Call Disconnect(txtMF, txtMM, txtMFF.Tag, True)
+                    Call Disconnect(txtMF, txtMM, txtMFF.Tag, False)
                 End If
             Else
                 'remove MF
@@ -309,11 +309,11 @@ Partial Public Class frmFamilies
                 'check to which line you are trying to connect
                 If txtMMF.Tag = 0 And txtMMM.Tag <> 0 Then
                     'change MM
-                    Call Disconnect(txtMM, txtMF, txtMMM.Tag, True)
+                    Call Disconnect(txtMM, txtMF, txtMMM.Tag, False)
                 End If
                 If txtMMF.Tag <> 0 And txtMMM.Tag = 0 Then
                     'change MM
-                    Call Disconnect(txtMM, txtMF, txtMMF.Tag, True)
+                    Call Disconnect(txtMM, txtMF, txtMMF.Tag, False)
                 End If
             Else
                 'remove MM
