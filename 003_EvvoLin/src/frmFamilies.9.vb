@@ -442,7 +442,7 @@ Partial Public Class frmFamilies
         Catch ex As Exception
             ErrorLog.Log(ex)
         Finally
-            dr.Close()
+            If dr IsNot Nothing Then dr.Close()
             dr = Nothing
         End Try
     End Function
