@@ -17,6 +17,7 @@ Public Class frmFamilyEvent
     Private _EventTag As String = String.Empty
     Private _AddressID As Integer = 0
     Private _isRunning As Boolean = False
+    Private _detailSaveFailed As Boolean = False
     ''' <summary>
     ''' Read once per form. The displayed dates and the reverse conversion both depend on it.
     ''' </summary>
@@ -76,6 +77,7 @@ Public Class frmFamilyEvent
                 ._EventID = FamEvent.EventID
                 ._AddressID = FamEvent.PlaceID
                 ._EventTag = FamEvent.Tag
+                ._Description = FamEvent.Description
                 ' Only the generic EVEN tag shows its stored description. Every other tag shows
                 ' the localized label for the tag.
                 If Not FamEvent.Tag = "EVEN" Then
@@ -87,7 +89,7 @@ Public Class frmFamilyEvent
                 If IsDate(FamEvent.EventDate) Then
                     .txtDate.Text = DateFormater.Dateformat(_DateFormat, FamEvent.EventDate)
                 Else
-                    If Not IsNothing(FamEvent.EventDate) And Not FamEvent.EventDate.ToString.Trim = String.Empty Then
+                    If Not IsNothing(FamEvent.EventDate) AndAlso Not FamEvent.EventDate.ToString.Trim = String.Empty Then
                         'para sa approximated date
                         FamEvent.EventDate = Replace(FamEvent.EventDate.ToString.Trim, language.d("english", langType.app, "BEF", True), language.d(Globals.lang, langType.app, "BEF", False))
                         FamEvent.EventDate = Replace(FamEvent.EventDate.ToString.Trim, language.d("english", langType.app, "AFT", True), language.d(Globals.lang, langType.app, "AFT", False))
@@ -155,6 +157,7 @@ Public Class frmFamilyEvent
 
         Dim EventDetail As New businessInfo.tblEventDetails
         Try
+            _detailSaveFailed = False
             With Me
                 EventDetail.EventDetailDesc = .txtDesc.Text
                 EventDetail.EventDate = EventDate
@@ -188,6 +191,7 @@ Public Class frmFamilyEvent
                 businessDB.tblFamilyRecords.update_Event(._OwnerID, ._EventDetailID, _EventTag, EventDetail.EventDate, cboAddress.Text, txtDesc.Text)
             End With
         Catch ex As Exception
+            _detailSaveFailed = True
             BusinessRules.errProvider(ex.Message)
         Finally
             EventDetail = Nothing
@@ -232,6 +236,7 @@ Public Class frmFamilyEvent
         ' The event counts as chosen when it is picked in the list or when _EventID was already
         ' set from a tag or a loaded record.
         If cboEvent.SelectedItem Is Nothing And _EventID = 0 Then
+            errProvider.SetError(cboEvent, stSelectOnList & " " & lblEvent.Text.TrimEnd(":"c))
             errProvider.SetIconAlignment(cboEvent, ErrorIconAlignment.MiddleLeft)
             Return False
         End If
@@ -265,6 +270,7 @@ Public Class frmFamilyEvent
     Sub saveCurrentRecord(Optional ByVal exitModule As Boolean = True)
         If Not isRequiredFieldIsNull() Then Exit Sub
         updateEventDetails()
+        If _detailSaveFailed Then Exit Sub
         updateFamilyEvents()
         _isChange = False
         If Not exitModule Then Exit Sub
@@ -313,6 +319,7 @@ Public Class frmFamilyEvent
     Private Sub lnkAddSource_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lnkAddSource.Click, lnkEditSource.Click, lnkShowSource.Click
         If Not isRequiredFieldIsNull() Then Exit Sub
         updateEventDetails()
+        If _detailSaveFailed Then Exit Sub
         updateFamilyEvents()
         With Me.frmFamilyInfo
             ._SourceOwner = SourceOwner.EventSource
@@ -343,6 +350,7 @@ Public Class frmFamilyEvent
     Private Sub lnkAddMultimedia_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lnkAddMultimedia.Click, lnkEditMultimedia.Click, lnkShowMultimedia.Click
         If Not isRequiredFieldIsNull() Then Exit Sub
         updateEventDetails()
+        If _detailSaveFailed Then Exit Sub
         updateFamilyEvents()
         With Me.frmFamilyInfo
             ._MultimediaOwner = MultimediaOwner.Events
@@ -415,8 +423,15 @@ Public Class frmFamilyEvent
             pnlAddressEntry.Visible = True
         Else
             pnlAddress.Visible = False
-            Me.frmAddPlace = Nothing
+            releaseAddPlace()
         End If
+    End Sub
+
+    Private Sub releaseAddPlace()
+        If Me.frmAddPlace Is Nothing Then Exit Sub
+        Me.frmAddPlace.pnlAddressEntry.Dispose()
+        Me.frmAddPlace.Dispose()
+        Me.frmAddPlace = Nothing
     End Sub
 
     Private Sub cboDateFormat_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -438,7 +453,7 @@ Public Class frmFamilyEvent
     ''' </summary>
     Private Sub cboEvent_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAddress.Enter, txtDesc.Enter, txtDate.Enter, btnSave.Enter, btnCancel.Enter, btnCancel.Enter, cboEvent.Enter, txtCauseofEvent.Enter, cboAddress.Enter
         pnlAddress.Visible = False
-        Me.frmAddPlace = Nothing
+        releaseAddPlace()
     End Sub
 
     Private Sub lnkLoadMultimediaFile_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkLoadMultimediaFile.LinkClicked
@@ -552,12 +567,14 @@ Public Class frmFamilyEvent
             Cursor = Cursors.WaitCursor
             If Not isRequiredFieldIsNull() Then Exit Sub
             updateEventDetails()
+            If _detailSaveFailed Then Exit Sub
             updateFamilyEvents()
             ' Saves first so that the note attaches to a stored _FamilyEventID. Passing 0 as the
             ' note ID is where Edit passes the selected note.
             Dim fr As New frmNotesEditor(OwnerType.FamEve, "", False, _FamilyEventID, NotesCategory.public_notes, 0, True, False)
             fr.frmFamilyEvent = Me
             fr.ShowDialog()
+            fr.Dispose()
         Catch ex As Exception
             ErrorLog.Log(ex)
         Finally
@@ -587,6 +604,7 @@ Public Class frmFamilyEvent
         Dim fr As New frmNotesEditor(OwnerType.FamEve, noteText, False, _FamilyEventID, NotesCategory.public_notes, SelItem, True, False)
         fr.frmFamilyEvent = Me
         fr.ShowDialog()
+        fr.Dispose()
         Cursor = Cursors.Default
     End Sub
 
