@@ -10,7 +10,7 @@ Partial Public Class frmFamilyInfo
     ''' <summary>
     ''' Writes one event row (marriage or divorce/annulment) and must run before updateFamilyEvents,
     ''' which reads the EventDetailID this leaves in txtFamilyEventID.Tag. Errors are logged, not
-    ''' rethrown, so the caller's save still completes.
+    ''' rethrown, and set boInvalid so the caller's save stops.
     ''' </summary>
     Private Sub updateEventDetails(ByVal txtFamilyEventID As TextBox, ByVal cboEvent As MTGCComboBox, ByVal txtDate As TextBox, ByVal txtCauseofEvent As TextBox, ByVal cboAddress As MTGCComboBox)
 
@@ -49,12 +49,12 @@ Partial Public Class frmFamilyInfo
                     .PlaceID = cboAddress.SelectedItem.col2
                 End If
                 ' An ID of 0 marks a new event, and add returns the new EventDetailID into Tag.
-                ' Otherwise the detail ID is looked up from the existing family event. CShort
-                ' throws on text that is not a number or is over 32767, and the Catch logs it.
-                If CShort(txtFamilyEventID.Text) = 0 Then
+                ' Otherwise the detail ID is looked up from the existing family event. CInt
+                ' throws on text that is not a number, and the Catch logs it.
+                If CInt(txtFamilyEventID.Text) = 0 Then
                     txtFamilyEventID.Tag = tblEventDetails.add(eventDetails, True)
                 Else
-                    txtFamilyEventID.Tag = tblFamilyEvents.EventDetails_Sel(CShort(txtFamilyEventID.Text))
+                    txtFamilyEventID.Tag = tblFamilyEvents.EventDetails_Sel(CInt(txtFamilyEventID.Text))
                     .EventDetailID = CInt(txtFamilyEventID.Tag)
                     tblEventDetails.edit(eventDetails, True)
                 End If
@@ -65,6 +65,7 @@ Partial Public Class frmFamilyInfo
             End With
         Catch ex As Exception
             ErrorLog.Log(ex)
+            boInvalid = True
         Finally
             eventDetails = Nothing
         End Try
@@ -90,7 +91,7 @@ Partial Public Class frmFamilyInfo
                 Else
                     .EventDescription = cboEvent.SelectedItem.col3
                 End If
-                If CShort(txtFamilyEventID.Text) = 0 Then
+                If CInt(txtFamilyEventID.Text) = 0 Then
                     ' Writing the new ID back into the text box makes the next save of this row
                     ' edit it rather than add a second one.
                     txtFamilyEventID.Text = CStr(tblFamilyEvents.add(familyEvent))
@@ -130,16 +131,19 @@ Partial Public Class frmFamilyInfo
         Me.tbrIndNotes.Visible = False
         If Not frmFamilyEvent Is Nothing Then
             frmFamilyEvent.pnlEvents.Visible = False
+            frmFamilyEvent.pnlEvents.Dispose()
             frmFamilyEvent.Dispose()
             frmFamilyEvent = Nothing
         End If
         If Not frmFamilySourceCitation Is Nothing Then
             frmFamilySourceCitation.pnlSourceCitation.Visible = False
+            frmFamilySourceCitation.pnlSourceCitation.Dispose()
             frmFamilySourceCitation.Dispose()
             frmFamilySourceCitation = Nothing
         End If
         If Not frmFamilyMultimedia Is Nothing Then
             frmFamilyMultimedia.pnlMultimedia.Visible = False
+            frmFamilyMultimedia.pnlMultimedia.Dispose()
             frmFamilyMultimedia.Dispose()
             frmFamilyMultimedia = Nothing
         End If
@@ -270,7 +274,6 @@ Partial Public Class frmFamilyInfo
 #Region "Form Load"
 
     Private Sub frmFamilyInfo_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        _IndividualRecordID = 32
         SpouseToFamilyLink_Sel()
         ' Address and event lists are filled before populateFamily_Info so they already hold
         ' entries when it runs.
@@ -311,7 +314,8 @@ Partial Public Class frmFamilyInfo
 
         If Not _isChange Then Exit Sub
 
-        ' boInvalid ends True only when the user answers No to a validation prompt.
+        ' boInvalid ends True when the user answers No to a validation prompt or an event detail
+        ' cannot be written.
         boInvalid = False
 
         If appSettings.validation("Divorce_Date") Then
@@ -423,15 +427,17 @@ Partial Public Class frmFamilyInfo
         ' empty rows are left untouched. The detail row is saved before the family event row.
         If isRequiredFieldIsNull(cboMarriage1, txtDate1, txtCauseOfEvent1, cboAddress1) Then
             updateEventDetails(txtFamilyEventID1, cboMarriage1, txtDate1, txtCauseOfEvent1, cboAddress1)
+            If boInvalid Then Exit Sub
             updateFamilyEvents(txtFamilyEventID1, cboMarriage1)
         End If
 
         If isRequiredFieldIsNull(cboMarriage2, txtDate2, txtCauseOfEvent2, cboAddress2) Then
             updateEventDetails(txtFamilyEventID2, cboMarriage2, txtDate2, txtCauseOfEvent2, cboAddress2)
+            If boInvalid Then Exit Sub
             updateFamilyEvents(txtFamilyEventID2, cboMarriage2)
         End If
 
-        ' Reached only when no prompt or deletion step stopped the save.
+        ' Reached only when no prompt, deletion or detail write step stopped the save.
         _isChange = False
         Me.btnSave.Enabled = False
         If exitModule Then
