@@ -13,10 +13,10 @@ Partial Public Class frmFamilyInfo
             col = New String() {"Description", "EventDate", "Address", "CauseOfEvent", "Tag"}
             populateGlacialList(lstIndEvents, col, "FamilyEventID", ds, True)
             For liEvents = 0 To lstIndEvents.Items.Count - 1
-                ' SubItems(4) is the Tag column, the fifth entry in col. Rows tagged "EVEN" keep
-                ' their stored description; any other tag is replaced with the localized text
-                ' looked up by the lowercased tag.
-                If lstIndEvents.Items(liEvents).SubItems(4).Text.ToUpper <> "EVEN" Then
+                ' SubItems(4) is the Tag column, the fifth entry in col. Rows tagged "EVEN" or with
+                ' an empty tag keep their stored description; any other tag is replaced with the
+                ' localized text looked up by the lowercased tag.
+                If lstIndEvents.Items(liEvents).SubItems(4).Text <> "" AndAlso lstIndEvents.Items(liEvents).SubItems(4).Text.ToUpper <> "EVEN" Then
                     lstIndEvents.Items(liEvents).SubItems(0).Text = d(lang, langType.app, LCase(lstIndEvents.Items(liEvents).SubItems(4).Text))
                 End If
                 lstIndEvents.Items(liEvents).SubItems(1).Text = DateFormater.getCurrentSystemDate(lstIndEvents.Items(liEvents).SubItems(1).Text)
@@ -400,6 +400,10 @@ Partial Public Class frmFamilyInfo
             pnlAddressEntry.Visible = True
         Else
             pnlAddress.Visible = False
+            If frmAddPlace IsNot Nothing Then
+                frmAddPlace.pnlAddressEntry.Dispose()
+                frmAddPlace.Dispose()
+            End If
             frmAddPlace = Nothing
         End If
     End Sub
@@ -502,9 +506,13 @@ Partial Public Class frmFamilyInfo
         ' ShowDialog blocks until the dialog closes, so the wait cursor stays while the dialog is
         ' built and shown.
         Me.Cursor = Cursors.WaitCursor
-        frmMasterSource = New frmMasterSource(OwnerType.FamRec)
-        frmMasterSource.ShowDialog()
-        Me.Cursor = Cursors.Default
+        Try
+            frmMasterSource = New frmMasterSource(OwnerType.FamRec)
+            frmMasterSource.ShowDialog()
+        Finally
+            Me.Cursor = Cursors.Default
+            If frmMasterSource IsNot Nothing Then frmMasterSource.Dispose()
+        End Try
     End Sub
 
     ''' <summary>
