@@ -18,6 +18,7 @@ Public Class frmFamilySourceCitation
     Private stSelectOnList As String
 
     Private _isEditableParentWindow As Boolean = False
+    Private _isUpdateFailed As Boolean = False
 
     ''' <summary>
     ''' Order matters here. langSettings runs before anything reads lang. The form is cleared and
@@ -220,6 +221,7 @@ Public Class frmFamilySourceCitation
 
         Dim tblSourceCitation As New businessInfo.tblSourceCitation
         Dim tblNotes As New businessInfo.tblNotes
+        _isUpdateFailed = False
 
         With Me
             Try
@@ -278,6 +280,7 @@ Public Class frmFamilySourceCitation
 
             Catch ex As Exception
                 ErrorLog.Log(ex)
+                _isUpdateFailed = True
             Finally
                 tblSourceCitation = Nothing
                 tblNotes = Nothing
@@ -311,6 +314,7 @@ Public Class frmFamilySourceCitation
         If Not isRequiredFieldIsNull() Then Exit Sub
         passDate = DateFormater.parsedate(_DateFormat, txtEventDate.Text)
         UpdateRecord()
+        If _isUpdateFailed Then Exit Sub
         _isChange = False
         If exitModule Then backToMasterSource()
 
@@ -352,7 +356,7 @@ Public Class frmFamilySourceCitation
     ''' <summary>
     ''' Any edit marks the record changed, including values set in code while loading.
     ''' </summary>
-    Private Sub cboSource_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboSource.TextChanged, opt1.TextChanged, opt2.TextChanged, opt3.TextChanged, opt4.TextChanged, txtEventType.TextChanged, txtPage.TextChanged, txtEventDate.TextChanged, txtEventRole.TextChanged, txtTextfromSource.TextChanged
+    Private Sub cboSource_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboSource.TextChanged, opt1.CheckedChanged, opt2.CheckedChanged, opt3.CheckedChanged, opt4.CheckedChanged, txtEventType.TextChanged, txtPage.TextChanged, txtEventDate.TextChanged, txtEventRole.TextChanged, txtTextfromSource.TextChanged
         _isChange = True
     End Sub
     Friend Sub lnkShared1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
@@ -409,6 +413,7 @@ Public Class frmFamilySourceCitation
             ' Saving first gives a new citation its ID before the note is attached to
             ' _SourceCitationID.
             saveCurrentRecord(False)
+            If _SourceCitationID = 0 Then Exit Sub
             Dim frmNotesEditor As New frmNotesEditor(OwnerType.FamSource, "", False, _SourceCitationID, NotesCategory.public_notes, 0, True, False)
             frmNotesEditor.frmFamilySourceCitation = Me
             frmNotesEditor.ShowDialog()
