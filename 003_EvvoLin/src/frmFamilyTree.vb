@@ -72,8 +72,8 @@ Partial Public Class frmFamilyTree
 
     ''' <summary>
     ''' Loads the captions in the current language, restores chkOptions from the config file and
-    ''' fills cboSearchFor. An exception is logged and every step after it is skipped, so an
-    ''' unreadable config file also leaves cboSearchFor without items.
+    ''' fills cboSearchFor. An exception is logged and every step after it is skipped; an
+    ''' unreadable config file is logged on its own and cboSearchFor is still filled.
     ''' </summary>
     Private Sub langSettings()
         Try
@@ -107,13 +107,18 @@ Partial Public Class frmFamilyTree
 
             'Check configuration file
             Dim ds As New DataSet
-            ' The file must hold at least one table with at least one row and a show_option column
-            ' that converts to Boolean.
-            ds.ReadXml(Globals.WFConfigPath & "\familytreesetting.config")
-            ' When the stored value is True, setting Checked raises chkOptions_CheckedChanged,
-            ' which writes the same value back to this file.
-            chkOptions.Checked = CBool(ds.Tables(0).Rows(0).Item("show_option"))
-            ds.Dispose()
+            Try
+                ' The file must hold at least one table with at least one row and a show_option column
+                ' that converts to Boolean.
+                ds.ReadXml(Globals.WFConfigPath & "\familytreesetting.config")
+                ' When the stored value is True, setting Checked raises chkOptions_CheckedChanged,
+                ' which writes the same value back to this file.
+                chkOptions.Checked = CBool(ds.Tables(0).Rows(0).Item("show_option"))
+            Catch ex As Exception
+                Call ErrorLog.Log(ex)
+            Finally
+                ds.Dispose()
+            End Try
 
             'Set search combo
             cboSearchFor.Items.Add(language.d(Globals.lang, langType.app, "id", False))
@@ -189,8 +194,12 @@ Partial Public Class frmFamilyTree
             Return
         Catch exp As Exception
             ' Any failure is logged and the viewer is not started.
+            ErrorLog.DoWrite = True
             Call ErrorLog.Log(exp)
             Return
+        Finally
+            If wOutput IsNot Nothing Then wOutput.Close()
+            If fsOutput IsNot Nothing Then fsOutput.Close()
         End Try
     End Sub
 
@@ -242,12 +251,15 @@ Partial Public Class frmFamilyTree
             Dim shellApp As String = Globals.WFAppPath & "\td\wftd.exe "
 
             If System.IO.File.Exists(shellApp) = True Then
-                Call Shell(shellApp & " " & """" & Globals.WFStorePath & "\wintree.ged""", AppWinStyle.MinimizedFocus)
+                Call Shell(shellApp & stOption & " " & """" & Globals.WFStorePath & "\wintree.ged""", AppWinStyle.MinimizedFocus)
             End If
             Return
         Catch exp As Exception
             Call ErrorLog.Log(exp)
             Return
+        Finally
+            If wOutput IsNot Nothing Then wOutput.Close()
+            If fsOutput IsNot Nothing Then fsOutput.Close()
         End Try
 
     End Sub
