@@ -427,7 +427,9 @@ Partial Public Class frmImportExportDetails
                             stDBField &= ",Surname"
                             ' For "John /Smith/", stSurname here is "/Smith/". InStr(2, …, "/")
                             ' gives 7, so Mid(stSurname, 2, 5) returns "Smith".
-                            stData(iCnt) = Trim(Mid(stSurname, 2, InStr(2, stSurname, "/") - 2))
+                            Dim iEnd As Integer = InStr(2, stSurname, "/")
+                            If iEnd = 0 Then iEnd = Len(stSurname) + 1
+                            stData(iCnt) = Trim(Mid(stSurname, 2, iEnd - 2))
                             iSurname = iCnt
                             iCnt += 1
                         End If
