@@ -49,8 +49,8 @@ Partial Public Class frmImportExportDetails
                     stPGAddress = stPGAddress & stAddress
                 ElseIf stGedID = Tags.CONT.ToString Then
                     iPos = InStr(stRecord, Tags.CONT.ToString) + 4
-                    stAddress = stAddress & Trim(Mid(stRecord, iPos))
-                    stPGAddress = stPGAddress & " " & stAddress
+                    stAddress = stAddress & " " & Trim(Mid(stRecord, iPos))
+                    stPGAddress = stPGAddress & " " & Trim(Mid(stRecord, iPos))
                 ElseIf stGedID = Tags.ADR1.ToString Then
                     iPos = InStr(stRecord, Tags.ADR1.ToString) + 4
                     objAddresses.Address1 = Trim(Mid(stRecord, iPos))
@@ -238,9 +238,8 @@ Partial Public Class frmImportExportDetails
             Loop Until (Mid(stRecord, 1, InStr(stRecord, " ") - 1) <= stLevel)
             timelogf("z1")
 
-            ' Cut to the 120 characters that are stored, before the lookup and insert.
-            stPlace = Mid(stPlace, 1, 120)
-            iAddrID = PlaceLookup(stPlace)
+            ' Only the first 120 characters are stored, so the lookup and insert use that part.
+            iAddrID = PlaceLookup(Mid(stPlace, 1, 120))
             ' For a place that already exists, nothing is written, so the notes read above are not
             ' kept.
             If iAddrID > 0 Then
@@ -252,6 +251,7 @@ Partial Public Class frmImportExportDetails
             If Len(stPlace) > 120 Then
                 sw.WriteLine("Failed to import some data of place because it is too long")
                 sw.WriteLine("*** " & Mid(stPlace, 121))
+                stPlace = Mid(stPlace, 1, 120)
             End If
 
             Dim params(2) As System.Data.OleDb.OleDbParameter
@@ -350,6 +350,7 @@ Partial Public Class frmImportExportDetails
 
         Catch ex As Exception
             ErrorLog.Log(ex)
+            Return stRecord
         Finally
             stText.Dispose()
         End Try
