@@ -193,6 +193,7 @@ Partial Public Class frmImportExportDetails
                             stSQL = stSQL & "VALUES(@SubmitterText, @SubmitterTextTemp, 'IndRec'," & CStr(iIndiEventID) & ")"
                             ReDim params(1)
                             params(0) = New OleDbParameter("@SubmitterText", RTB.Rtf)
+                            RTB.Dispose()
                             params(1) = New OleDbParameter("@SubmitterTextTemp", stNote)
                             OleDbProvider.ExecuteOleDbCommand(stSQL, params, False)
                         End If
@@ -270,10 +271,11 @@ Partial Public Class frmImportExportDetails
 
 
             If IsDate(stBirthDate) And IsDate(stDeathDate) Then
-                ' DateDiff by year counts calendar-year boundaries, not birthdays, so someone born
-                ' on the last day of one year who dies the next day gets age 1. If either date
+                ' DateDiff by year counts calendar-year boundaries, not birthdays, so one year is
+                ' taken off when the birthday had not yet come in the year of death. If either date
                 ' does not parse, Age stays 0.
                 iAge = DateDiff(DateInterval.Year, DateValue(stBirthDate), DateValue(stDeathDate))
+                If DateValue(stDeathDate) < DateAdd(DateInterval.Year, iAge, DateValue(stBirthDate)) Then iAge = iAge - 1
             End If
 
 
