@@ -191,7 +191,7 @@ Partial Public Class frmImportExportDetails
                         ' Must match the deletion above, since the detail row for a blank type-0
                         ' marriage no longer exists. After a remap stEvent is no longer MARR and
                         ' the update always runs.
-                        If Val(stPGType) = 0 And boPGBlank Then 'just skip this record so it won't update fam table
+                        If stPG_Type.ToString.Trim = "" And IsNumeric(stPGType) And Val(stPGType) = 0 And boPGBlank Then 'just skip this record so it won't update fam table
                         Else
                             UpdateFamEvent(stEvent, iEventDetailID, stPGDate, stPGAddress, iFamRecID)
                         End If
