@@ -113,6 +113,7 @@ Partial Public Class frmImportExportDetails
 
         Catch MyException As Exception
             Call ErrorLog.Log(MyException)
+            Return stRecord
         End Try
 
     End Function
@@ -282,6 +283,7 @@ Partial Public Class frmImportExportDetails
 
         Catch MyException As Exception
             Call ErrorLog.Log(MyException)
+            Return stRecord
         End Try
 
     End Function
@@ -347,6 +349,7 @@ Partial Public Class frmImportExportDetails
 
         Catch MyException As Exception
             Call ErrorLog.Log(MyException)
+            Return stRecord
         Finally
             ' Disposed here so the control is released on both the normal and the error path.
             rtfImport.Dispose()
