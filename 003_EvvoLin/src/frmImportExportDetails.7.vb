@@ -229,7 +229,7 @@ Partial Public Class frmImportExportDetails
                 Else
                     stSQL = "INSERT INTO tbl_Notes SELECT SubmitterText,SubmitterTextTemp,ImportLogs FROM tbl_Notes WHERE del = 0 AND OwnerIDRef='" & Replace(stOwnerIDRef, "'", "''") & "'"
                     iNoteID = OleDbProvider.ExecuteAddOleDbCommand(stSQL, False)
-                    stSQL = "UPDATE tbl_Notes SET OwnerID=" & iOwnerID & ",OwnerType='" & OwnType.ToString & "' WHERE del = 0 AND OwnerID=" & iNoteID
+                    stSQL = "UPDATE tbl_Notes SET OwnerID=" & iOwnerID & ",OwnerType='" & OwnType.ToString & "' WHERE del = 0 AND NoteID=" & iNoteID
                     OleDbProvider.ExecuteOleDbCommand(stSQL)
                 End If
             End If
@@ -329,6 +329,7 @@ Partial Public Class frmImportExportDetails
                             sw.Close()
                             brRead = New StreamReader(stImportLogPath, System.Text.Encoding.Default)
                             stCurrentLine = brRead.ReadToEnd
+                            brRead.Close()
                             ' An empty or all-whitespace log means no problems were written.
                             If stCurrentLine.Trim = "" Then
                                 MsgBox(language.d(lang, langType.err, "succesffully_imported", False), MsgBoxStyle.Information)
@@ -354,7 +355,7 @@ Partial Public Class frmImportExportDetails
                     stCurrentLine = sr.ReadLine
                     iLine = iLine + 1
                 Else
-                    boRet = True
+                    boRet = False
                 End If
             Loop
             ' The counters are compared as numbers with the totals shown before the import (a counter
@@ -366,8 +367,8 @@ Partial Public Class frmImportExportDetails
             ErrorLog.Log(ex)
             MessageBox.Show(String.Format("Error details: Last line number: {0} last line text : {1}", iLine, stCurrentLine))
         Finally
-            sw.Close()
-            sr.Close()
+            If sw IsNot Nothing Then sw.Close()
+            If sr IsNot Nothing Then sr.Close()
             OleDbProvider.disposeConnection()
             Me.Close()
             Me.Dispose()
