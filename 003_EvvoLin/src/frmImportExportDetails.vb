@@ -354,7 +354,7 @@ Partial Public Class frmImportExportDetails
                 ' ends the loop, counts in iLine.
                 stRecord = sr.ReadLine                                       ''Moving to Next Level Line
                 iLine = iLine + 1
-            Loop While Mid(stRecord, 1, InStr(stRecord, " ") - 1) > stLevel 'Match for Next Level
+            Loop While stRecord IsNot Nothing AndAlso (stRecord.Trim = "" OrElse InStr(stRecord, " ") > 0 AndAlso Mid(stRecord, 1, InStr(stRecord, " ") - 1) > stLevel) 'Match for Next Level
             Return stRecord
         Catch ex As Exception
             ErrorLog.Log(ex)
@@ -365,7 +365,7 @@ Partial Public Class frmImportExportDetails
             Do
                 stRecord = sr.ReadLine                                       ''Moving to Next Level Line
                 iLine = iLine + 1
-            Loop While Mid(stRecord, 1, InStr(stRecord, " ") - 1) > stLevel 'Match for Next Level
+            Loop While stRecord IsNot Nothing AndAlso (stRecord.Trim = "" OrElse InStr(stRecord, " ") > 0 AndAlso Mid(stRecord, 1, InStr(stRecord, " ") - 1) > stLevel) 'Match for Next Level
             Return stRecord
         Catch ex As Exception
             ErrorLog.Log(ex)
@@ -399,6 +399,7 @@ Partial Public Class frmImportExportDetails
                 End Select
                 stRecord = sr.ReadLine  'Reading Next Line From gedcom file
                 iLine = iLine + 1
+                If stRecord Is Nothing Then Exit Do
                 If boGedAnsel Then ' Convert from Ansel
                     stRecord = AV.ToAnsi(stRecord)
                 End If
@@ -406,6 +407,7 @@ Partial Public Class frmImportExportDetails
                 If stRecord.Trim = "" Then ' read the next line
                     stRecord = sr.ReadLine
                     iLine = iLine + 1
+                    If stRecord Is Nothing Then Exit Do
                     If boGedAnsel Then ' Convert from Ansel
                         stRecord = AV.ToAnsi(stRecord)
                     End If
