@@ -219,13 +219,13 @@ Public Class frmIndividualEvent
             ' we need to populate the PersonEventDetail object
             With Me
                 _tblEventDetail.EventDetailDesc = .txtDesc.Text
-                If IsDate(_date) Then _date = Format("dd MMM yyyy", _date)
+                If IsDate(_date) Then _date = Format(CDate(_date), "dd MMM yyyy")
                 _tblEventDetail.EventDate = _date
                 _tblEventDetail.DateFormat = _DateFormat
                 _tblEventDetail.CauseOfEvent = .txtCauseofEvent.Text
 
-                ' A fixed _EventID takes precedence over whatever the combo holds.
-                If ._EventID <> 0 OrElse .cboEvent.SelectedItem Is Nothing Then
+                ' A combo selection takes precedence over the fixed _EventID.
+                If .cboEvent.SelectedItem Is Nothing Then
                     _tblEventDetail.EventID = ._EventID
                     _tblEventDetail.EventType = ._Description
                 Else
@@ -263,6 +263,7 @@ Public Class frmIndividualEvent
             End With
         Catch ex As Exception
             BusinessRules.errProvider(ex.Message)
+            _EventDetailID = 0
         Finally
             _tblEventDetail = Nothing
         End Try
@@ -345,21 +346,23 @@ Public Class frmIndividualEvent
             _tmpSVal2 = Replace(_tmpSVal2, language.d(Globals.lang, langType.app, "AND"), "")
 
             If IsDate(_tmpSVal1) And IsDate(_tmpSVal2) Then
-                ' For two full dates opr is ignored, and the result is False unless sVal2 is at
-                ' least one day after sVal1. For example, 1 May 1900 then 2 May 1900 gives 1 and
-                ' passes, while the same day gives 0 and fails. This branch sets no error icon.
-                If DateDiff(DateInterval.Day, Convert.ToDateTime(_tmpSVal1), Convert.ToDateTime(_tmpSVal2)) < 1 Then
+                ' For two full dates with "<" the result is False unless sVal2 is at least one day
+                ' before sVal1; otherwise it is False unless sVal2 is at least one day after sVal1.
+                ' For example, with ">" 1 May 1900 then 2 May 1900 gives 1 and passes, while the
+                ' same day gives 0 and fails. This branch sets no error icon.
+                Dim _diff As Long = DateDiff(DateInterval.Day, Convert.ToDateTime(_tmpSVal1), Convert.ToDateTime(_tmpSVal2))
+                If (opr = "<" And _diff > -1) Or (opr <> "<" And _diff < 1) Then
                     Return (0)
                 End If
             ElseIf IsNumeric(_tmpSVal1) And IsNumeric(_tmpSVal2) And opr = "<" Then
-                If _tmpSVal1 <= _tmpSVal2 Then
+                If CDbl(_tmpSVal1) <= CDbl(_tmpSVal2) Then
                     errProvider.SetIconAlignment(txtDate, ErrorIconAlignment.MiddleLeft)
                     errProvider.SetError(txtDate, language.d(Globals.lang, langType.app, "invalid_date"))
                     errProvider.BlinkStyle = ErrorBlinkStyle.NeverBlink
                     Return (0)
                 End If
             ElseIf IsNumeric(_tmpSVal1) And IsNumeric(_tmpSVal2) And opr = ">" Then
-                If _tmpSVal1 > _tmpSVal2 Then
+                If CDbl(_tmpSVal1) > CDbl(_tmpSVal2) Then
                     errProvider.SetIconAlignment(txtDate, ErrorIconAlignment.MiddleLeft)
                     errProvider.SetError(txtDate, language.d(Globals.lang, langType.app, "invalid_date"))
                     errProvider.BlinkStyle = ErrorBlinkStyle.NeverBlink
@@ -485,6 +488,7 @@ Public Class frmIndividualEvent
         ' the constructor tag or the stored record.
         If cboEvent.SelectedItem Is Nothing And _EventID = 0 Then
             errProvider.SetIconAlignment(cboEvent, ErrorIconAlignment.MiddleLeft)
+            errProvider.SetError(cboEvent, stSelectOnList)
             Return (0)
         End If
         If Not errProviderDate(txtDate, errProvider, _DateFormat) Then
@@ -509,7 +513,7 @@ Public Class frmIndividualEvent
                 Return (0)
             End If
         Else
-            If txtDate.Text = "" Then Return (True)
+            If txtDate.Text.Trim = "" Then Return (True)
         End If
         Return (0)
     End Function
@@ -519,6 +523,7 @@ Public Class frmIndividualEvent
         ' The order matters: updateEventDetails sets _EventDetailID, and updateIndividualEvents
         ' writes that ID into the individual event row.
         updateEventDetails()
+        If _EventDetailID = 0 Then Exit Sub
         updateIndividualEvents()
 
         Dim _max_age As Short
@@ -597,6 +602,7 @@ Public Class frmIndividualEvent
         ' of adding again.
         If Not isRequiredFieldIsNull() Then Exit Sub
         updateEventDetails()
+        If _EventDetailID = 0 Then Exit Sub
         updateIndividualEvents()
 
         With frmIndividualRec
@@ -638,6 +644,7 @@ Public Class frmIndividualEvent
 
         If Not isRequiredFieldIsNull() Then Exit Sub
         updateEventDetails()
+        If _EventDetailID = 0 Then Exit Sub
         updateIndividualEvents()
 
         With frmIndividualRec
@@ -710,15 +717,24 @@ Public Class frmIndividualEvent
             pnlAddress.Top = 26
             pnlAddress.Visible = True
             ' Each opening builds a new frmAddPlace and moves its entry panel into
-            ' pnlAddressEntry. Hiding the panel drops the reference.
+            ' pnlAddressEntry. Hiding the panel releases that form and its panel.
+            releaseAddPlace()
             frmAddPlace = New frmAddPlace(OwnerType.IndEve)
             frmAddPlace.frmIndividualEvent = Me
             pnlAddressEntry.Controls.Add(frmAddPlace.pnlAddressEntry)
             pnlAddressEntry.Visible = True
         Else
             pnlAddress.Visible = False
-            frmAddPlace = Nothing
+            releaseAddPlace()
         End If
+    End Sub
+
+    Private Sub releaseAddPlace()
+        If frmAddPlace Is Nothing Then Exit Sub
+        pnlAddressEntry.Controls.Remove(frmAddPlace.pnlAddressEntry)
+        frmAddPlace.pnlAddressEntry.Dispose()
+        frmAddPlace.Dispose()
+        frmAddPlace = Nothing
     End Sub
 
     Private Sub btnEvent_Click(ByVal sender As System.Object, _
@@ -726,6 +742,7 @@ Public Class frmIndividualEvent
         Dim _frmEvent As New frmEvent(OwnerType.IndEve)
         _frmEvent.frmIndividualEvent = Me
         _frmEvent.ShowDialog()
+        _frmEvent.Dispose()
     End Sub
 
     Private Sub txtDate_Leave(ByVal sender As System.Object, _
@@ -753,7 +770,7 @@ Public Class frmIndividualEvent
         btnCancel.Enter, btnCancel.Enter, btnAddress.Enter, btnEvent.Enter, txtCauseofEvent.Enter
         ' Entering any main field closes the add-place panel.
         pnlAddress.Visible = False
-        frmAddPlace = Nothing
+        releaseAddPlace()
     End Sub
 
     Private Sub lnkLoadMultimediaFile_LinkClicked(ByVal sender As System.Object, _
@@ -883,6 +900,7 @@ Public Class frmIndividualEvent
         End If
         _frmNotesEditor.frmIndividualEvent = Me
         _frmNotesEditor.ShowDialog()
+        _frmNotesEditor.Dispose()
         Cursor = Cursors.Default
     End Sub
     Private Sub lnkInd_AddNote_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lnkInd_AddNote.Click
@@ -891,10 +909,12 @@ Public Class frmIndividualEvent
             ' A new note needs the event saved first so it has an owner ID.
             If Not isRequiredFieldIsNull() Then Exit Sub
             updateEventDetails()
+            If _EventDetailID = 0 Then Exit Sub
             updateIndividualEvents()
             Dim _frmNotesEditor As New frmNotesEditor(OwnerType.IndEve, , , _IndividualEventID, NotesCategory.public_notes, , True)
             _frmNotesEditor.frmIndividualEvent = Me
             _frmNotesEditor.ShowDialog()
+            _frmNotesEditor.Dispose()
         Catch ex As Exception
             ErrorLog.Log(ex)
         Finally
