@@ -568,6 +568,8 @@ Partial Public Class frmIndividualRec
             If oInfo.AddressID > 0 Then
                 Me._AddressID = oInfo.AddressID
                 Me.RadcboAddress.SelectedValue = oInfo.AddressID
+            Else
+                Me._AddressID = 0
             End If
             ' The photo is reset before loading so that a missing file leaves no picture from the
             ' previous person. A Tag of 0 means no photo, and PopulateMultimedia checks for "0".
@@ -580,7 +582,7 @@ Partial Public Class frmIndividualRec
                 Dim _extension As String
                 ' LastIndexOf is 0-based and Mid is 1-based, so the result keeps the dot. For
                 ' example, "a.jpg" gives index 1, Mid starts at 2, and the result is ".jpg".
-                _extension = Mid(oInfo.Filename, oInfo.Filename.LastIndexOf(".") + 1, oInfo.Filename.Length)
+                _extension = If(oInfo.Filename.LastIndexOf(".") >= 0, Mid(oInfo.Filename, oInfo.Filename.LastIndexOf(".") + 1, oInfo.Filename.Length), "")
                 ' A name containing a backslash or slash is used as a full path. Otherwise it is resolved
                 ' in the multimedia directory for its extension.
                 If InStr(Replace(oInfo.Filename, "/", "\"), "\") <> 0 Then
