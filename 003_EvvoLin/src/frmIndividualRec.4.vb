@@ -174,6 +174,7 @@ Partial Public Class frmIndividualRec
             lnkInd_ShowResi.Text = lnkShow.Text
 
             ' The sex options are inserted at fixed positions: 0 male, 1 female, 2 undetermined.
+            cboInd_Sex.Items.Clear()
             cboInd_Sex.Items.Insert(0, language.d(lang, langType.app, "male"))
             cboInd_Sex.Items.Insert(1, language.d(lang, langType.app, "female"))
             cboInd_Sex.Items.Insert(2, language.d(lang, langType.app, "undetermined"))
