@@ -163,12 +163,13 @@ Partial Public Class frmIndividualRec
 
         Try
             _IndividualEventID = CInt(lstIndEvents.SelectedItems(0).tag)
+            _Tag = lstIndEvents.Items.Item(lstIndEvents.LastSelectedIndex).SubItems(4).Text
         Catch ex As Exception
             BusinessRules.infoProvider(stSelectOnList & " " & tbrIndEvents.HeaderText)
             Exit Sub
         End Try
 
-        ' This handler does not set _Tag. The value passed is the one left by
+        ' _Tag is set above from the fifth column of the chosen event row, as in
         ' lnkInd_EditEvents_Click.
         If BusinessRules.isDeleted("tbl_IndividualEvents", "IndividualEventID", _IndividualEventID, True, _Tag, _IndividualRecordID) Then
             PopulateEvents()
@@ -279,7 +280,7 @@ Partial Public Class frmIndividualRec
     Private Sub lnkManageMasterSource_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkManageMasterSource.LinkClicked
         Cursor = Cursors.WaitCursor
 
-        frmMasterSource = New frmMasterSource(OwnerType.FamRec)
+        frmMasterSource = New frmMasterSource(OwnerType.IndRec)
         frmMasterSource.ShowDialog()
 
         'Reset cursor
@@ -346,7 +347,7 @@ Partial Public Class frmIndividualRec
     End Sub
 
     Private Sub frmIndividualRec_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
-        Dispose()
+        BeginInvoke(New MethodInvoker(AddressOf Dispose))
     End Sub
 
 #Region " Search By "
@@ -427,6 +428,8 @@ Partial Public Class frmIndividualRec
             For Each dR In ds.Tables(0).Select("file like '%" & fi.Name.Replace("'", "''") & "%'")
                 picPhoto.Tag = dR("MultimediaLinkID")
             Next
+            ' A path that no link row matches leaves no link ID, so the photo is added anew.
+            If Not IsNumeric(picPhoto.Tag) Then picPhoto.Tag = 0
             ds.Dispose()
             ds = Nothing
         End If
