@@ -132,7 +132,7 @@ Partial Public Class frmIndividualRec : Inherits System.Windows.Forms.Form
         Dim _NoteID As Integer = Nothing
         Dim private_note As Boolean
         Dim frm As frmNotesEditor
-        If lstNote.Items.Count <= 0 Then Exit Sub
+        If lstNote.Items.Count <= 0 Then Cursor = Windows.Forms.Cursors.Default : Exit Sub
         Dim content As String
         Try
             _NoteID = lstNote.SelectedItems(0).tag
