@@ -29,7 +29,7 @@ Public Class frmListPD
                 lstOption.Items(i).Checked = CBool(drRow!ReportSel)
                 ' Text is the translation keyed by Tag; ReportDescription only decides whether
                 ' there is any.
-                lstOption.Items(i).SubItems(1).Text = IIf(Not IsDBNull(drRow!ReportDescription), language.d(Globals.lang, langType.app, CStr(drRow!Tag), False), "")
+                lstOption.Items(i).SubItems(1).Text = If(Not IsDBNull(drRow!ReportDescription) AndAlso Not IsDBNull(drRow!Tag), language.d(Globals.lang, langType.app, CStr(drRow!Tag), False), "")
                 lstOption.Items(i).SubItems(2).Text = IIf(Not IsDBNull(drRow!Tag), drRow!Tag, "")
                 lstOption.Items(i).SubItems(2).Tag = IIf(Not IsDBNull(drRow!Category), drRow!Category, "")
                 lstOption.Items(i).Tag = drRow!ID
@@ -39,6 +39,7 @@ Public Class frmListPD
             ds.Dispose()
         Catch ex As Exception
             ErrorLog.Log(ex)
+            EventPopulate = True
         End Try
     End Sub
     
