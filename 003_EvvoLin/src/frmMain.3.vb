@@ -63,6 +63,11 @@ Partial Public Class frmMain : Inherits System.Windows.Forms.Form
             frmLogo.Dispose()
             frmLogo = Nothing
         End If
+
+        If Not frmSwapFLName Is Nothing Then
+            frmSwapFLName.Dispose()
+            frmSwapFLName = Nothing
+        End If
     End Sub
 
 
