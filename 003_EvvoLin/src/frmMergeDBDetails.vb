@@ -89,6 +89,7 @@ Public Class frmMergeDBDetails
 
         Try
             Me.Cursor = Cursors.WaitCursor
+            btnYes.Enabled = False
 
             BusinessRules.UpdateReference(True)
 
@@ -113,6 +114,7 @@ Public Class frmMergeDBDetails
             ErrorLog.Log(ex)
         Finally
             Me.Cursor = Cursors.Default
+            btnYes.Enabled = True
         End Try
 
     End Sub
@@ -190,7 +192,7 @@ Public Class frmMergeDBDetails
         '--------------------------------
         Try
             Dim tblAddr As New businessInfo.tblAddresses
-            For i As Int16 = 0 To dsAddr.Tables(0).Rows.Count - 1
+            For i As Integer = 0 To dsAddr.Tables(0).Rows.Count - 1
                 tblAddr.AddressIDRef = dsAddr.Tables(0).Rows(i).Item("AddressID").ToString
                 tblAddr.Address = dsAddr.Tables(0).Rows(i).Item("Address").ToString
                 tblAddr.Address1 = dsAddr.Tables(0).Rows(i).Item("Address1").ToString
@@ -214,7 +216,7 @@ Public Class frmMergeDBDetails
         '--------------------------------
         Try
             Dim tblPlace As New businessInfo.tblPlaces
-            For i As Int16 = 0 To dsPlace.Tables(0).Rows.Count - 1
+            For i As Integer = 0 To dsPlace.Tables(0).Rows.Count - 1
                 tblPlace.PlaceIDRef = dsPlace.Tables(0).Rows(i).Item("PlaceID").ToString
                 tblPlace.PlaceName = dsPlace.Tables(0).Rows(i).Item("PlaceName").ToString
                 tblPlace.SubmitterTextTemp = dsPlace.Tables(0).Rows(i).Item("SubmitterTextTemp").ToString
@@ -231,7 +233,7 @@ Public Class frmMergeDBDetails
         ' Adding new eventdetails
         '--------------------------------
         Try
-            For i As Int16 = 0 To dsEveDet.Tables(0).Rows.Count - 1
+            For i As Integer = 0 To dsEveDet.Tables(0).Rows.Count - 1
                 stSQL = "INSERT INTO tbl_EventDetails(EventType,EventDetailDesc,EventDate,CauseOfEvent,PlaceID,EventID,EventDetailIDRef)"
                 stSQL &= "VALUES(@EventType,@EventDetailDesc,@EventDate,@CauseOfEvent," & dsEveDet.Tables(0).Rows(i).Item("PlaceID") & "," & dsEveDet.Tables(0).Rows(i).Item("EventID") & ",@EventDetailIDRef)"
 
@@ -300,7 +302,8 @@ Public Class frmMergeDBDetails
 
             stSQL = "UPDATE tbl_SourceRecords INNER JOIN tbl_SourceCitation " & _
                     "ON tbl_SourceRecords.SourceRecordIDRef=trim(tbl_SourceCitation.SourceRecordID) " & _
-                    "SET tbl_SourceCitation.SourceRecordID = tbl_SourceRecords.SourceRecordID"
+                    "SET tbl_SourceCitation.SourceRecordID = tbl_SourceRecords.SourceRecordID " & _
+                    "WHERE tbl_SourceCitation.SourceCitationIDRef<>''"
 
             Try
                 OleDbProvider.ExecuteOleDbCommand(stSQL)
@@ -487,7 +490,7 @@ Public Class frmMergeDBDetails
         ' Adding new multimediarecords
         '--------------------------------
         Try
-            For i As Int16 = 0 To dsMultRec.Tables(0).Rows.Count - 1
+            For i As Integer = 0 To dsMultRec.Tables(0).Rows.Count - 1
                 stSQL = "INSERT INTO tbl_MultimediaRecords(Format, Title, File, MultimediaDesc, MultimediaRecordIDRef, [isLink]) "
                 stSQL &= "VALUES(@Format, @Title, @File, @MultimediaDesc, @MultimediaRecordIDRef, " & dsMultRec.Tables(0).Rows(i).Item("isLink").ToString & ")"
 
@@ -533,7 +536,7 @@ Public Class frmMergeDBDetails
                 "INNER JOIN tbl_MultimediaRecords " & _
                 "ON trim(tbl_MultimediaLinks.MultimediaRecordID)=tbl_MultimediaRecords.MultimediaRecordIDRef " & _
                 "SET tbl_MultimediaLinks.MultimediaRecordID = tbl_MultimediaRecords.MultimediaRecordID " & _
-                "WHERE tbl_MultimediaLinks.Del=0 AND tbl_MultimediaRecords.Del=0"
+                "WHERE tbl_MultimediaLinks.Del=0 AND tbl_MultimediaRecords.Del=0 AND tbl_MultimediaLinks.OwnerIDRef<>0"
         Try
             OleDbProvider.ExecuteOleDbCommand(stSQL)
         Catch ex As Exception
@@ -626,7 +629,7 @@ Public Class frmMergeDBDetails
 
     Private Sub AddFamilyEvents()
         Try
-            For i As Int16 = 0 To dsFamEve.Tables(0).Rows.Count - 1
+            For i As Integer = 0 To dsFamEve.Tables(0).Rows.Count - 1
                 stSQL = "INSERT INTO tbl_FamilyEvents(FamilyEventIDRef, EventDescription, FamilyRecordIDRef, EventDetailIDRef) "
 
                 stSQL &= "VALUES(@FamilyEventIDRef, @EventDescription, @FamilyRecordIDRef, @EventDetailIDRef)"
@@ -946,7 +949,7 @@ Public Class frmMergeDBDetails
         '--------------------------------
         Try
             Dim tblNames As New businessInfo.tblPersonalName
-            For i As Int16 = 0 To dsNames.Tables(0).Rows.Count - 1
+            For i As Integer = 0 To dsNames.Tables(0).Rows.Count - 1
                 tblNames.NamePrefix = dsNames.Tables(0).Rows(i).Item("NamePrefix").ToString
                 tblNames.GivenName = dsNames.Tables(0).Rows(i).Item("GivenName").ToString
                 tblNames.GivenNamePrefix = dsNames.Tables(0).Rows(i).Item("GivenNamePrefix").ToString
@@ -976,7 +979,7 @@ Public Class frmMergeDBDetails
 
     Private Sub AddIndividualEvents()
         Try
-            For i As Int16 = 0 To dsIndiEve.Tables(0).Rows.Count - 1
+            For i As Integer = 0 To dsIndiEve.Tables(0).Rows.Count - 1
                 stSQL = "INSERT INTO tbl_IndividualEvents(IndividualEventIDRef, EventDescription, IndividualRecordIDRef, EventDetailIDRef) "
 
                 stSQL &= "VALUES(@IndividualEventIDRef, @EventDescription, @IndividualRecordIDRef, @EventDetailIDRef)"
@@ -1042,7 +1045,7 @@ Public Class frmMergeDBDetails
 
     Private Sub AddIndividualAttribute()
         Try
-            For i As Int16 = 0 To dsIndiAttr.Tables(0).Rows.Count - 1
+            For i As Integer = 0 To dsIndiAttr.Tables(0).Rows.Count - 1
                 stSQL = "INSERT INTO tbl_IndividualAttributes(IndividualAttributeIDRef, AttrDescription, IndividualRecordIDRef, EventDetailIDRef) "
 
                 stSQL &= "VALUES(@IndividualAttributeIDRef, @AttrDescription, @IndividualRecordIDRef, @EventDetailIDRef)"
