@@ -70,10 +70,12 @@ Public Class frmMultimediaInd
 
             If .txtTitle.Text.Trim = "" Then
                 .errProvider.SetIconAlignment(.txtTitle, ErrorIconAlignment.MiddleLeft)
+                .errProvider.SetError(.txtTitle, "Multimedia Title required")
             End If
 
             If .txtFileName.Text.Trim = "" Then
                 .errProvider.SetIconAlignment(.txtFileName, ErrorIconAlignment.MiddleLeft)
+                .errProvider.SetError(.txtFileName, "Filename required")
             End If
 
             ' A blank title or file name ends the save with the dialog still open and nothing
