@@ -59,7 +59,7 @@ Public Class frmNotesEditor
     Private Sub btnBold_Activate(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuBold.Click, btnBold.Click
         ' The new font is built from the control's font, not the selection's, so applying one
         ' style drops any other style on the selection.
-        If rtfNote.SelectionFont.Bold = False Then
+        If rtfNote.SelectionFont Is Nothing OrElse rtfNote.SelectionFont.Bold = False Then
             rtfNote.SelectionFont = New Font(rtfNote.Font.Name, rtfNote.Font.Size, FontStyle.Bold)
         Else
             rtfNote.SelectionFont = New Font(rtfNote.Font.Name, rtfNote.Font.Size, FontStyle.Regular)
@@ -69,7 +69,7 @@ Public Class frmNotesEditor
 
 
     Private Sub btnItalic_Activate(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuItalic.Click, btnItalic.Click
-        If rtfNote.SelectionFont.Italic = False Then
+        If rtfNote.SelectionFont Is Nothing OrElse rtfNote.SelectionFont.Italic = False Then
             rtfNote.SelectionFont = New Font(rtfNote.Font.Name, rtfNote.Font.Size, FontStyle.Italic)
         Else
             rtfNote.SelectionFont = New Font(rtfNote.Font.Name, rtfNote.Font.Size, FontStyle.Regular)
@@ -77,7 +77,7 @@ Public Class frmNotesEditor
     End Sub
 
     Private Sub btnUnderline_Activate(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuUnderline.Click, btnUnderline.Click
-        If rtfNote.SelectionFont.Underline = False Then
+        If rtfNote.SelectionFont Is Nothing OrElse rtfNote.SelectionFont.Underline = False Then
             rtfNote.SelectionFont = New Font(rtfNote.Font.Name, rtfNote.Font.Size, FontStyle.Underline)
         Else
             rtfNote.SelectionFont = New Font(rtfNote.Font.Name, rtfNote.Font.Size, FontStyle.Regular)
@@ -114,8 +114,9 @@ Public Class frmNotesEditor
     End Sub
 
     Private Sub btnFontStyle_Activate(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuFont.Click, btnFontStyle.Click
-        FontDlg.ShowDialog()
-        rtfNote.SelectionFont = New Font(FontDlg.Font.Name, FontDlg.Font.Size, FontDlg.Font.Style)
+        If FontDlg.ShowDialog() = DialogResult.OK Then
+            rtfNote.SelectionFont = New Font(FontDlg.Font.Name, FontDlg.Font.Size, FontDlg.Font.Style)
+        End If
     End Sub
 
     Private Sub btnClose_Activate(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnClose.Click, mnuClose.Click
@@ -188,9 +189,9 @@ Public Class frmNotesEditor
         Dim OpenFileName As String = opd1.FileName.ToString
         Dim FileExt As String
         Path.GetExtension(OpenFileName)
-        FileExt = Path.GetExtension(OpenFileName)
-        ' The comparison is case-sensitive; anything but a lowercase ".rtf" extension loads as
-        ' plain text.
+        FileExt = Path.GetExtension(OpenFileName).ToLowerInvariant()
+        ' The extension is lowercased first, so the comparison ignores case; anything but ".rtf"
+        ' loads as plain text.
         If FileExt = ".txt" Or FileExt = ".text" Then
             ' LoadFile replaces the whole note and raises TextChanged, so the note counts as
             ' changed.
