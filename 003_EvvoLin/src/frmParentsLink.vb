@@ -108,7 +108,9 @@ Public Class frmParentsLink
     ''' </summary>
     Private Sub ParentsInfo(Optional ByVal iFatherID As Integer = 0, Optional ByVal iMotherID As Integer = 0, Optional ByVal iFamilyID As Integer = 0)
         'father
-        FillPartners(cboFather, cboMother.Tag)
+        cboFather.Tag = iFatherID
+        cboMother.Tag = iMotherID
+        FillPartners(cboFather, iMotherID)
         If iFatherID <> 0 Then
             cboFather.Text = tblPersonalName.selName(iFatherID)
             ' Tag is set after Text because setting Text may fire SelectedIndexChanged, which
