@@ -14,8 +14,10 @@ Public Class frmPartners
         txtIndividual.Tag = txtBox.Tag
         txtIndividual.Text = txtBox.Text
         lblCurrentIndividual.Text = stCurrentText
+        stCurrentIndividual = stCurrentText
     End Sub
     Private stRelationship As String
+    Private stCurrentIndividual As String
 
     Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
         ' The list is DropDownList, so empty text means no relationship was picked.
@@ -65,7 +67,8 @@ Public Class frmPartners
             ' cboLinkageType.
             langSettings()
             cboPartners.Items.Clear()
-            cboPartners.Items.Add(New MTGCComboBoxItem("?", 0, 0, 0))
+            Dim noPartner As New MTGCComboBoxItem("?", 0, 0, 0)
+            cboPartners.Items.Add(noPartner)
 
             DSSpouses = EvvoLin.businessDB.tblSpouseToFamilyLink.GetSpouse(txtIndividual.Tag, True)
             For intSpouID As Integer = 0 To DSSpouses.Tables(0).Rows.Count - 1
@@ -91,7 +94,7 @@ Public Class frmPartners
                 End If
             Next
             cboPartners.Sorted = True
-            cboPartners.SelectedIndex = 0
+            cboPartners.SelectedItem = noPartner
             cboLinkageType.Text = language.d(lang, langType.app, "BIRT", False)
         Catch ex As Exception
             errProvider(ex.Message)
@@ -114,7 +117,11 @@ Public Class frmPartners
             glbFamily = appSettings.f("family")
             Me.Text = language.d(lang, langType.app, "partners", False)
             lblPartner.Text = Me.Text
-            lblCurrentIndividual.Text = language.d(lang, langType.app, "current_individual", False)
+            If String.IsNullOrEmpty(stCurrentIndividual) Then
+                lblCurrentIndividual.Text = language.d(lang, langType.app, "current_individual", False)
+            Else
+                lblCurrentIndividual.Text = stCurrentIndividual
+            End If
             lblRelationship.Text = language.d(lang, langType.app, "relationship_to_child", False)
             btnOk.Text = language.d(lang, langType.app, "ok", False)
             btnCancel.Text = language.d(lang, langType.app, "cancel", False)
