@@ -104,9 +104,11 @@ txtNames_GivenNamePrefix.TextChanged, txtNames_GivenName.TextChanged
                 End If
             End If
 
-            ' UpdateNames catches and logs its own errors, so the steps below still run if the
-            ' store call throws.
+            ' UpdateNames catches and logs its own errors and clears the dirty flag only on
+            ' success, so a failed store leaves the form open with its edits.
+            _isChange = True
             UpdateNames()
+            If _isChange Then Exit Sub
             _isChange = False
             If exitModule Then
                 Close()
@@ -116,6 +118,7 @@ txtNames_GivenNamePrefix.TextChanged, txtNames_GivenName.TextChanged
         Catch ex As Exception
             ErrorLog.Log(ex)
         Finally
+            Cursor = Cursors.Default
         End Try
     End Sub
 
@@ -131,7 +134,7 @@ txtNames_GivenNamePrefix.TextChanged, txtNames_GivenName.TextChanged
             With cPersonalName
                 .PersonalNameID = _PersonalNameID
                 .IndividualRecordID = _IndividualRecordID
-                .NamePrefix = txtNames_NameSuffix.Text
+                .NamePrefix = businessDB.tblPersonalName.sel(_PersonalNameID, False).NamePrefix
                 .GivenName = txtNames_GivenName.Text
                 .GivenNamePrefix = txtNames_GivenNamePrefix.Text
                 .Nickname = txtNames_Nickname.Text
