@@ -43,10 +43,11 @@ Public Class frmPictureEditor
         If Me.picbox1.Image Is Nothing Then
             Exit Sub
         End If
-        If Not bmpUndo Is Nothing Then
-            bmpUndo = Nothing
-        End If
+        Dim bmpOld As Bitmap = bmpUndo
         bmpUndo = New Bitmap(Me.picbox1.Image)
+        If Not bmpOld Is Nothing AndAlso Not bmpOld Is Me.picbox1.Image Then
+            bmpOld.Dispose()
+        End If
     End Sub
 
 #Region "Event Without menu.."
@@ -63,9 +64,14 @@ Public Class frmPictureEditor
 
         ' Only the first of several dropped files is loaded.
         Me.picbox1.Image = System.Drawing.Image.FromFile(strFiles(0).ToString)
+        Dim objbitmap As New Bitmap(Me.picbox1.Image)
+        Me.picbox1.Image.Dispose()
+        Me.picbox1.Image = objbitmap
+        strfilename = strFiles(0).ToString
         Me.picbox1.Refresh()
 L0:
         If Err.Number <> "0" Then
+            MessageBox.Show(Err.Description, " " & stError, MessageBoxButtons.OK, MessageBoxIcon.Stop)
         End If
     End Sub
     Private Sub picbox1_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles picbox1.DragEnter
@@ -91,7 +97,9 @@ L0:
                 ' or up gives negative values.
                 cropWidth = e.X - cropX
                 cropHeight = e.Y - cropY
-                Me.picbox1.CreateGraphics.DrawRectangle(Me.cropPen, cropX, cropY, cropWidth, cropHeight)
+                Using g As Graphics = Me.picbox1.CreateGraphics
+                    g.DrawRectangle(Me.cropPen, cropX, cropY, cropWidth, cropHeight)
+                End Using
                 ' These hidden text boxes carry the selection to btnCrop.
                 Me.txtX.Text = cropX
                 Me.txtY.Text = cropY
@@ -190,9 +198,10 @@ L0:
                     Me.picbox1.Refresh()
                 End If
             End If
-            f.Dispose()
         Catch ex As Exception
             ErrorLog.Log(ex)
+        Finally
+            f.Dispose()
         End Try
     End Sub
     Private Sub btnContrast_Activate(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnContrast.Click
@@ -211,9 +220,10 @@ L0:
                     Me.picbox1.Refresh()
                 End If
             End If
-            f.Dispose()
         Catch ex As Exception
             ErrorLog.Log(ex)
+        Finally
+            f.Dispose()
         End Try
 
     End Sub
@@ -262,6 +272,7 @@ L0:
         ' Go thru all files in the directory
         Try
             For Each Dirfn In Directory.GetFiles(Dirlist)
+                Try
                 DirInfo = New FileInfo(Dirfn)
                 ' The extension test is case-sensitive. ".JPG" is the only upper-case form
                 ' accepted, so a file such as ".PNG" is skipped.
@@ -297,11 +308,15 @@ L0:
                         ' The full path is stored in Tag, and OpenImage reads it from there.
                         .Tag = DirInfo.FullName
                     End With
+                    bmp.Dispose()
                     Me.Panel3.Controls.Add(PBox)
                     AddHandler PBox.Click, AddressOf OpenImage
                     ImgX = ImgX + 72 + 2
 
                 End If
+                Catch ex1 As Exception
+                    ErrorLog.Log(ex1)
+                End Try
             Next
 
             Img = Nothing
