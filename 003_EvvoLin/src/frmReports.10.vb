@@ -14,6 +14,7 @@ Partial Public Class frmReports
         Dim IndvDetails As String = ""
         Dim sImgChildResultHtml As String
         Dim SpouseInfo As String = ""
+        Dim SpouseDetails As String = ""
         Dim DrIndi As DataRow
         Dim DrSpouse As DataRow
         Dim DrParent As DataRow
@@ -136,9 +137,10 @@ Partial Public Class frmReports
                             IndvDetails = Mid(IndvDetails, 1, IndvDetails.Length) & ")"
                         End If
                     End If
+                    SpouseDetails = SpouseDetails & IndvDetails
                 Next
                 rowIndex("SpouseName") = SpouseInfo
-                rowIndex("SpouseData") = IndvDetails
+                rowIndex("SpouseData") = SpouseDetails
 
                 ' When several notes match, the last one selected overwrites the others.
                 For Each DrImgNotes In DTNotes.Select("IndividualID=" & IndividualID)
@@ -278,6 +280,8 @@ Partial Public Class frmReports
                 frmview.crviewer.ReportSource = PageOption(rptDoc) 'OK
                 System.Windows.Forms.Application.DoEvents()
                 frmview.ShowDialog()
+                frmview.Dispose()
+                rptDoc.Dispose()
 
 
             ElseIf rdbPlace.Checked = True Then 'OK
@@ -370,19 +374,24 @@ Partial Public Class frmReports
             pnlPersonalDetail.Controls.Clear()
 
             cmbPerson.Enabled = True
+            ' This reset runs before the branches, so an index chosen below is kept.
+            cmbPerson.SelectedIndex = 0
             TabControlPerson.Enabled = True
             lstIndividual.Visible = True
             tabPerson.Enabled = True
             frmPageSetup = New frmPageSetup(0)
             pnlPage.Controls.Clear()
             pnlPage.Controls.Add(frmPageSetup.pnlPageSetup)
+            frmPageSetup.Dispose()
 
             If rdbList.Checked = True Then
                 Dim frm As New frmListPD
                 pnlPersonalDetail.Controls.Add(frm.pnlList)
+                frm.Dispose()
             ElseIf rdbPersonal.Checked = True Then
                 Dim frm As New frmListPD
                 pnlPersonalDetail.Controls.Add(frm.pnlList)
+                frm.Dispose()
             ElseIf rdbWorksheetBlank.Checked = True Then
                 cmbPerson.Enabled = False
                 tabPerson.Enabled = False
@@ -393,22 +402,27 @@ Partial Public Class frmReports
                 cmbPerson.Enabled = False
                 Dim frm As New frmOverviewNames
                 pnlPersonalDetail.Controls.Add(frm.pnlOverview)
+                frm.Dispose()
                 tabPerson.Enabled = False
                 frmPageSetup = New frmPageSetup(1)
                 pnlPage.Controls.Clear()
                 pnlPage.Controls.Add(frmPageSetup.pnlPageSetup)
+                frmPageSetup.Dispose()
             ElseIf rdbOverview.Checked = True Then
                 Dim frm As New frmOverviewNames
                 pnlPersonalDetail.Controls.Add(frm.pnlOverview)
+                frm.Dispose()
                 cmbPerson.SelectedIndex = 1
             ElseIf rdbDescendant.Checked = True Then 'Descendant Chart
                 cmbPerson.SelectedIndex = 4
                 cmbPerson.Enabled = False
                 Dim frm As New frmListPD
                 pnlPersonalDetail.Controls.Add(frm.pnlList)
+                frm.Dispose()
                 frmPageSetup = New frmPageSetup(1)
                 pnlPage.Controls.Clear()
                 pnlPage.Controls.Add(frmPageSetup.pnlPageSetup)
+                frmPageSetup.Dispose()
             ElseIf rdbShared.Checked = True Then
 
                 'Shared data Option
@@ -416,17 +430,21 @@ Partial Public Class frmReports
                 cmbPerson.SelectedIndex = 1
                 cmbPerson.Enabled = False
                 pnlPersonalDetail.Controls.Add(frm.pnlSharedOption)
+                frm.Dispose()
                 frmPageSetup = New frmPageSetup(1)
                 pnlPage.Controls.Clear()
                 pnlPage.Controls.Add(frmPageSetup.pnlPageSetup)
+                frmPageSetup.Dispose()
 
             ElseIf rdbRefMosaic.Checked = True Then
 
                 Dim frm As New frmImgOption
                 pnlPersonalDetail.Controls.Add(frm.pnlimg)
+                frm.Dispose()
                 frmPageSetup = New frmPageSetup(1)
                 pnlPage.Controls.Clear()
                 pnlPage.Controls.Add(frmPageSetup.pnlPageSetup)
+                frmPageSetup.Dispose()
             ElseIf rdbFix.Checked = True Then 'fixbook
 
                 ' The count check at the top of this handler relies on exactly these two entries.
@@ -438,13 +456,12 @@ Partial Public Class frmReports
                 frmPageSetup = New frmPageSetup(1)
                 pnlPage.Controls.Clear()
                 pnlPage.Controls.Add(frmPageSetup.pnlPageSetup)
+                frmPageSetup.Dispose()
             Else
 
                 pnlPersonalDetail.Controls.Add(lblmsg)
             End If
 
-            ' This reset runs for every branch, after any index chosen above.
-            cmbPerson.SelectedIndex = 0
         Catch ex As Exception
             ErrorLog.Log(ex)
         End Try
