@@ -18,10 +18,9 @@ Partial Public Class frmReports
         Try
             If DTIndividual Is Nothing Then
                 Dim dr As DataRow
-                ' The table is assigned before it is filled, so a call made while DoEvents runs
-                ' finds it non-Nothing and skips the build. If an error is logged partway through,
-                ' the half-filled table stays and is not rebuilt.
-                DTIndividual = New DataTable
+                ' The table is filled locally and assigned only once it is complete, so a call made
+                ' while DoEvents runs or after a logged error still finds Nothing and builds it.
+                Dim tbl As New DataTable
                 Dim strOption As String = OverviewOption()
                 If Overview = True Then
                     If strOption = "All" Then
@@ -42,13 +41,13 @@ Partial Public Class frmReports
                     ' the main form.
                     dt = main._dtIndividualRecord
                 End If
-                DTIndividual.Columns.Add("IndividualRecordID", GetType(System.Int32))
-                DTIndividual.Columns.Add("GivenName", GetType(System.String))
-                DTIndividual.Columns.Add("Surname", GetType(System.String))
-                DTIndividual.Columns.Add("DeathDate", GetType(System.String))
-                DTIndividual.Columns.Add("BirthDate", GetType(System.String))
-                DTIndividual.Columns.Add("Sex", GetType(System.String))
-                DTIndividual.Columns.Add("Age", GetType(System.String))
+                tbl.Columns.Add("IndividualRecordID", GetType(System.Int32))
+                tbl.Columns.Add("GivenName", GetType(System.String))
+                tbl.Columns.Add("Surname", GetType(System.String))
+                tbl.Columns.Add("DeathDate", GetType(System.String))
+                tbl.Columns.Add("BirthDate", GetType(System.String))
+                tbl.Columns.Add("Sex", GetType(System.String))
+                tbl.Columns.Add("Age", GetType(System.String))
 
                 For Each dr In dt.Rows
                     ' Lets the form repaint and respond to input while long tables are copied.
@@ -58,9 +57,10 @@ Partial Public Class frmReports
                     ' display.
                     Age = DateFormater.GetAge(dr("BirthDate"), dr("DeathDate"))
 
-                    DTIndividual.Rows.Add(dr("IndividualRecordID"), dr("GivenName"), dr("Surname"), DateFormater.getCurrentSystemDate(dr("DeathDate")), _
+                    tbl.Rows.Add(dr("IndividualRecordID"), dr("GivenName"), dr("Surname"), DateFormater.getCurrentSystemDate(dr("DeathDate")), _
                     DateFormater.getCurrentSystemDate(dr("BirthDate")), LangConvert(CType(dr("Sex"), String)), Age)
                 Next
+                DTIndividual = tbl
                 dt.Dispose()
             End If
         Catch ex As Exception
@@ -80,24 +80,24 @@ Partial Public Class frmReports
 
             If DTFam Is Nothing Then
                 Dim drp As DataRow, drs As DataRow, dri As DataRow
-                DTFam = New DataTable
+                Dim tbl As New DataTable
                 dsParent = EvvoLin.businessDB.ReportQuery.selParent(0)
 
 
-                DTFam.Columns.Add("IndividualRecordID", GetType(System.Int32))
-                DTFam.Columns.Add("Givenname", GetType(System.String))
-                DTFam.Columns.Add("Surname", GetType(System.String))
-                DTFam.Columns.Add("Name", GetType(System.String))
-                DTFam.Columns.Add("Description", GetType(System.String))
-                DTFam.Columns.Add("LinkID", GetType(System.Int32))
-                DTFam.Columns.Add("BIRTDATE", GetType(System.String))
-                DTFam.Columns.Add("FamilyRecordID", GetType(System.Int32))
-                DTFam.Columns.Add("_BirtDate", GetType(WFComps.WFDate))
+                tbl.Columns.Add("IndividualRecordID", GetType(System.Int32))
+                tbl.Columns.Add("Givenname", GetType(System.String))
+                tbl.Columns.Add("Surname", GetType(System.String))
+                tbl.Columns.Add("Name", GetType(System.String))
+                tbl.Columns.Add("Description", GetType(System.String))
+                tbl.Columns.Add("LinkID", GetType(System.Int32))
+                tbl.Columns.Add("BIRTDATE", GetType(System.String))
+                tbl.Columns.Add("FamilyRecordID", GetType(System.Int32))
+                tbl.Columns.Add("_BirtDate", GetType(WFComps.WFDate))
 
                 For Each drp In dsParent.Tables(0).Rows
                     System.Windows.Forms.Application.DoEvents()
                     ' Parent and spouse rows keep an empty BIRTDATE and no _BirtDate.
-                    DTFam.Rows.Add(drp("IndividualRecordID"), drp("Givenname"), drp("Surname"), drp("Fullname"), drp("Description"), drp("LinkID"), "", drp("FamilyRecordID"))
+                    tbl.Rows.Add(drp("IndividualRecordID"), drp("Givenname"), drp("Surname"), drp("Fullname"), drp("Description"), drp("LinkID"), "", drp("FamilyRecordID"))
                 Next
                 dsParent.Dispose()
 
@@ -105,7 +105,7 @@ Partial Public Class frmReports
                 dsParent = EvvoLin.businessDB.ReportQuery.selSpouse(0)
                 For Each drs In dsParent.Tables(0).Rows
                     System.Windows.Forms.Application.DoEvents()
-                    DTFam.Rows.Add(drs("IndividualRecordID"), drs("Givenname"), drs("Surname"), drs("Fullname"), drs("Description"), drs("LinkID"), "", drs("FamilyRecordID"))
+                    tbl.Rows.Add(drs("IndividualRecordID"), drs("Givenname"), drs("Surname"), drs("Fullname"), drs("Description"), drs("LinkID"), "", drs("FamilyRecordID"))
 
                 Next
                 dsParent.Dispose()
@@ -121,8 +121,9 @@ Partial Public Class frmReports
                     dataFormater.Value = dri("BIRTDATE")
                     ' Child rows get only the birth year as text, a FamilyRecordID of -1 and the
                     ' full date in _BirtDate.
-                    DTFam.Rows.Add(dri("IndividualRecordID"), dri("Givenname"), dri("Surname"), dri("Fullname"), dri("Description"), dri("LinkID"), DateFormater.getYear(dri("BIRTDATE").ToString), -1, dataFormater)
+                    tbl.Rows.Add(dri("IndividualRecordID"), dri("Givenname"), dri("Surname"), dri("Fullname"), dri("Description"), dri("LinkID"), DateFormater.getYear(dri("BIRTDATE").ToString), -1, dataFormater)
                 Next
+                DTFam = tbl
                 dsParent.Dispose()
             End If
         Catch ex As Exception
@@ -138,21 +139,22 @@ Partial Public Class frmReports
             If DTEvent Is Nothing Then
                 Dim dsEvent As New DataSet
                 Dim drEvent As DataRow
-                DTEvent = New DataTable
+                Dim tbl As New DataTable
                 dsEvent = EvvoLin.businessDB.ReportQuery.selEvent()
 
-                DTEvent.Columns.Add("IndividualID", GetType(System.Int32))
-                DTEvent.Columns.Add("EventType", GetType(System.String))
-                DTEvent.Columns.Add("EventDate", GetType(System.String))
-                DTEvent.Columns.Add("Address", GetType(System.String))
-                DTEvent.Columns.Add("Tag", GetType(System.String))
-                DTEvent.Columns.Add("Symbol", GetType(System.String))
+                tbl.Columns.Add("IndividualID", GetType(System.Int32))
+                tbl.Columns.Add("EventType", GetType(System.String))
+                tbl.Columns.Add("EventDate", GetType(System.String))
+                tbl.Columns.Add("Address", GetType(System.String))
+                tbl.Columns.Add("Tag", GetType(System.String))
+                tbl.Columns.Add("Symbol", GetType(System.String))
                 For Each drEvent In dsEvent.Tables(0).Rows
                     System.Windows.Forms.Application.DoEvents()
                     ' EventType holds the translated tag for display, and Tag keeps the raw tag so
                     ' it can still be matched.
-                    DTEvent.Rows.Add(drEvent("IndividualID"), LangConvert(CType(drEvent("Tag"), String)), DateFormater.getCurrentSystemDate(drEvent("EventDate")), drEvent("Address"), drEvent("Tag"), drEvent("Symbol"))
+                    tbl.Rows.Add(drEvent("IndividualID"), LangConvert(CType(drEvent("Tag"), String)), DateFormater.getCurrentSystemDate(drEvent("EventDate")), drEvent("Address"), drEvent("Tag"), drEvent("Symbol"))
                 Next
+                DTEvent = tbl
                 dsEvent.Dispose()
             End If
         Catch ex As Exception
@@ -342,19 +344,20 @@ Partial Public Class frmReports
             If DTFamEvent Is Nothing Then
                 Dim dsFamEvent As New DataSet
                 Dim drFamEvent As DataRow
-                DTFamEvent = New DataTable
+                Dim tbl As New DataTable
                 dsFamEvent = EvvoLin.businessDB.tblFamilyEvents.selMarriageEvent("All")
 
-                DTFamEvent.Columns.Add("FamilyRecordID", GetType(System.Int32))
-                DTFamEvent.Columns.Add("Tag", GetType(System.String))
-                DTFamEvent.Columns.Add("EventDate", GetType(System.String))
-                DTFamEvent.Columns.Add("Description", GetType(System.String))
+                tbl.Columns.Add("FamilyRecordID", GetType(System.Int32))
+                tbl.Columns.Add("Tag", GetType(System.String))
+                tbl.Columns.Add("EventDate", GetType(System.String))
+                tbl.Columns.Add("Description", GetType(System.String))
                 For Each drFamEvent In dsFamEvent.Tables(0).Rows
                     System.Windows.Forms.Application.DoEvents()
                     ' Tag is stored already translated here, and the date is converted to the
                     ' display format.
-                    DTFamEvent.Rows.Add(drFamEvent("FamilyRecordID"), LangConvert(CType(drFamEvent("Tag"), String)), DateFormater.getCurrentSystemDate(drFamEvent("EventDate")), drFamEvent("Description"))
+                    tbl.Rows.Add(drFamEvent("FamilyRecordID"), LangConvert(CType(drFamEvent("Tag"), String)), DateFormater.getCurrentSystemDate(drFamEvent("EventDate")), drFamEvent("Description"))
                 Next
+                DTFamEvent = tbl
                 dsFamEvent.Dispose()
             End If
         Catch ex As Exception
