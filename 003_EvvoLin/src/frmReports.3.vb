@@ -247,9 +247,9 @@ Partial Public Class frmReports
             Dim ChildID As String
             For Each ChildID In ListIndividualID
                 Levelid = Levelid + 1
-                ' The child's ID is added to the level passed down, so deeper levels jump: a
-                ' Levelid of 7 and child ID 42 become 8 here, and the recursive call starts at 50.
-                GetDescendant(Table, CInt(ChildID), Spouse, Parent, Levelid + CDbl(ChildID))
+                ' The current level is passed down, so a Levelid of 7 becomes 8 here, and the
+                ' recursive call starts at 8.
+                GetDescendant(Table, CInt(ChildID), Spouse, Parent, Levelid)
             Next
 
         Catch exc As Exception
