@@ -8,12 +8,13 @@ Partial Public Class frmReports
         objreader = New OleDb.OleDbDataAdapter
         objreader = New OleDb.OleDbDataAdapter(strSQL, OleDbProvider.ExecuteOleDbConnection())
         objset = New DataSet
+        Dim Worksheet As rptWorksheet = Nothing
         Try
             Select Case rptCrystal
                 Case "Worksheet"
                     ' The data source is set before login info and sorting are applied. Translated
                     ' text is written only after Refresh, so the refresh does not replace it.
-                    Dim Worksheet As New rptWorksheet
+                    Worksheet = New rptWorksheet
                     objreader.Fill(objset, "ListPersonalData")
                     Worksheet.SetDataSource(objset)
                     Worksheet = CrystalLoginInfo(Worksheet, True, Nothing)
@@ -25,10 +26,13 @@ Partial Public Class frmReports
             ' Lets pending paint messages run before the modal preview blocks the form.
             Application.DoEvents()
             Report.ShowDialog()
-            objset.Dispose()
-            Report.Dispose()
         Catch ex As Exception
             ErrorLog.Log(ex)
+        Finally
+            Report.Dispose()
+            If Worksheet IsNot Nothing Then Worksheet.Dispose()
+            objset.Dispose()
+            objreader.Dispose()
         End Try
     End Sub
     Private Sub IndexReportBind()
@@ -143,6 +147,7 @@ Private Function piclookup() As Boolean
             End If
         End If
     Next
+    frmListPD.Dispose()
     Return False
 End Function
 Private Sub ListPersonalData(ByVal iValue As Integer, ByVal PNData As String)
