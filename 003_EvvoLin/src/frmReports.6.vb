@@ -198,8 +198,8 @@ Partial Public Class frmReports
                 Next
 
                 For Each rowNotes As DataRow In DTNotes.Select("IndividualID=" & IndID)
-                    ' Note rows reuse whatever ChildDesc holds at this point as their label.
-                    DTList.Rows.Add(IndID, CurrID, strGivenName, strBirthDate, strSex, StrAge, ChildDesc, "", "", "", "", 2, intLevelCount, strSort, rowNotes.Item("SubmitterText"), 0, 0)
+                    ' Note rows are labelled with the notes label.
+                    DTList.Rows.Add(IndID, CurrID, strGivenName, strBirthDate, strSex, StrAge, LangConvert("Notes"), "", "", "", "", 2, intLevelCount, strSort, rowNotes.Item("SubmitterText"), 0, 0)
                 Next
                 intLevelCount = RecordLevel(IndividualRecordID, intLevelCount)
             Next
