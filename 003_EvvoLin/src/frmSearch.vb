@@ -286,10 +286,10 @@ Public Class frmSearch
             Me.Cursor = Cursors.WaitCursor
             ' With no selection or more than one selected row, nothing is opened.
             If ((Me.lstIndividual.SelectedItems.Count = 1)) Then
-                ' A row opens as a family when its Search In text contains "Family". That text is
+                ' A row opens as a family when its Search In text contains the family label. That text is
                 ' built from the translated labels in btnSearch_Click. For a family row, the ID
                 ' column is passed and the tag is not used.
-                If InStr(Me.lstIndividual.SelectedItems(0).subitems(1).text, "Family") Then
+                If InStr(Me.lstIndividual.SelectedItems(0).subitems(1).text, ":" & stFamily) Then
                     Me.frmMain.search(True, CInt(Me.lstIndividual.SelectedItems(0).subitems(0).text), 0)
                 Else
                     Me.frmMain.search(False, CInt(Me.lstIndividual.SelectedItems(0).subitems(0).text), CInt(Me.lstIndividual.SelectedItems(0).tag))
@@ -347,6 +347,9 @@ Public Class frmSearch
 
             ' ShowDialog blocks until the preview is closed.
             frmReportPreview.ShowDialog()
+            frmReportPreview.Dispose()
+            frmReports.Dispose()
+            rptSearch.Dispose()
         Catch ex As Exception
             ErrorLog.Log(ex)
         End Try
@@ -357,10 +360,11 @@ Public Class frmSearch
     ''' This fires from any control only because KeyPreview is set in the designer.
     ''' </summary>
     Private Sub frmSearch_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
-        Dim frmHelp As New frmHelp
+        Dim frmHelp As frmHelp
 
         Try
             If e.KeyValue = (Keys.F1) Then
+                frmHelp = New frmHelp
                 frmHelp.rtfHelp.LoadFile(WFAppPath & "\language\" & lang & "\help\Search.rtf")
                 frmHelp.StartPosition = FormStartPosition.CenterScreen
                 frmHelp.Show()
