@@ -218,6 +218,7 @@ Public Class frmSourceCitation
     errProvider.SetError(cboSource, vbNullString)
     If cboSource.SelectedItem Is Nothing Then
       errProvider.SetIconAlignment(cboSource, ErrorIconAlignment.MiddleLeft)
+      errProvider.SetError(cboSource, stSelectOnList & " " & language.d(Globals.lang, langType.app, "source"))
       Return False
     Else
       errProviderDate(txtEventDate, errProvider, _DateFormat)
@@ -487,8 +488,8 @@ Public Class frmSourceCitation
   ''' <remarks></remarks>
   Private Sub cboSource_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
   cboSource.TextChanged, txtEventDate.TextChanged, txtEventType.TextChanged, txtEventRole.TextChanged, _
-  txtTextfromSource.TextChanged, txtPage.TextChanged, opt1.TextChanged, opt2.TextChanged, _
-  opt3.TextChanged, opt4.TextChanged
+  txtTextfromSource.TextChanged, txtPage.TextChanged, opt1.CheckedChanged, opt2.CheckedChanged, _
+  opt3.CheckedChanged, opt4.CheckedChanged
     ' Any edit marks the form as changed, and Cancel checks this flag before asking to save.
     main._isChange = True
   End Sub
@@ -637,6 +638,7 @@ Public Class frmSourceCitation
       End If
       frm.frmIndividualSourceCitation = Me
       frm.ShowDialog()
+      frm.Dispose()
 
       Me.Cursor = Cursors.Default
     End Sub
@@ -653,9 +655,11 @@ Public Class frmSourceCitation
         Me.Cursor = Cursors.WaitCursor
         ' Saving first gives a new citation an ID, so the note editor can attach the note to it.
         saveCurrentRecord(False)
+        If _SourceCitationID = 0 Then Exit Sub
         Dim frm As New frmNotesEditor(OwnerType.IndSource, "", False, _SourceCitationID, EvvoLin.NotesCategory.public_notes, 0, True)
         frm.frmIndividualSourceCitation = Me
         frm.ShowDialog()
+        frm.Dispose()
       Catch ex As Exception
         ErrorLog.Log(ex)
       Finally
