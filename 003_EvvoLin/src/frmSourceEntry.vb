@@ -115,7 +115,7 @@ Public Class frmSourceEntry
                 Else
                     businessDB.tblSourceRecords.edit(r)
                 End If
-                If txtNotes.Text.Trim IsNot Nothing Then
+                If txtNotes.Text.Trim <> "" OrElse CInt(txtNotes.Tag) <> 0 Then
                     ' Tag holds the note ID, and CInt of an empty Tag gives 0. A new note's ID is
                     ' written back to Tag so the next save edits it.
                     rn.NoteID = CInt(txtNotes.Tag)
@@ -208,11 +208,14 @@ Public Class frmSourceEntry
     ''' </summary>
     Public Sub populateSourceEntry(ByVal SourceRecordID As Integer, ByVal isEditable As Boolean)
         lockObject(Panel5, isEditable)
-        ' The rich text boxes sit outside Panel5, so lockObject does not cover them. Only the
-        ' read-only case is applied here.
+        ' The rich text boxes sit outside Panel5, so lockObject does not cover them. Both
+        ' cases are applied here.
         If isEditable = False Then
             txtPublicationFacts.ReadOnly = True
             txtText.ReadOnly = True
+        Else
+            txtPublicationFacts.ReadOnly = False
+            txtText.ReadOnly = False
         End If
         clearSource()
         _SourceRecordID = SourceRecordID
@@ -345,6 +348,16 @@ Public Class frmSourceEntry
     Private Sub cboSource_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Enter, txtAgency.Enter, txtAbbreviation.Enter, txtSourceOriginator.Enter, txtTitle.Enter, _
         txtDataEventDate.Enter, cboAddress.Enter, txtText.Enter, txtPublicationFacts.Enter, btnSave.Enter, btnAddress.Enter
         Me.pnlAddress.Visible = False
+        releaseAddressEntry()
+    End Sub
+
+    Private Sub releaseAddressEntry()
+        ' frmAddAddress drops its own reference after a save, so every panel left in the
+        ' container is disposed, not only the current form's.
+        While pnlAddressEntry.Controls.Count > 0
+            pnlAddressEntry.Controls(0).Dispose()
+        End While
+        If frmAddAddress IsNot Nothing Then frmAddAddress.Dispose()
         frmAddAddress = Nothing
     End Sub
 #End Region
@@ -362,7 +375,7 @@ Public Class frmSourceEntry
             pnlAddressEntry.Visible = True
         Else
             pnlAddress.Visible = False
-            frmAddAddress = Nothing
+            releaseAddressEntry()
         End If
     End Sub
 
@@ -373,6 +386,7 @@ Public Class frmSourceEntry
         Dim frmNotesEditor As New frmNotesEditor(OwnerType.SouRec, txtNotes.Rtf, False, 0, NotesCategory.public_notes, 0, True, False)
         frmNotesEditor.frmSourceEntry = Me
         frmNotesEditor.ShowDialog()
+        frmNotesEditor.Dispose()
     End Sub
 #End Region
 
