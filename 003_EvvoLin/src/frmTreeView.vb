@@ -17,6 +17,7 @@ Public Class frmTreeView
     Friend DiagramSwim As SwimlaneLayout
     Friend DiagramTopological As TopologicalLayout
     Friend DiagramTree As TreeLayout
+    Private bInProgress As Boolean
 
     Private Sub frmTreeView_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
@@ -86,6 +87,7 @@ Public Class frmTreeView
     End Sub
 
     Private Sub Button_Up_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Up.Click
+        If bInProgress Then Return
 
         Me.DiagramTree.Direction = TreeLayoutDirections.BottomToTop
         Me.DiagramTree.Arrange(Me.DiagramView.Diagram)
@@ -103,6 +105,7 @@ Public Class frmTreeView
     End Sub
 
     Private Sub Button_Right_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Right.Click
+        If bInProgress Then Return
         ' TopologicalLayout offers only Straight and Reversed, so only the left and right buttons
         ' map onto it.
         If Me.clayout.Text = "TopologicalLayout" Then
@@ -123,6 +126,7 @@ Public Class frmTreeView
     End Sub
 
     Private Sub Button_Down_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Down.Click
+        If bInProgress Then Return
 
         Me.DiagramTree.Direction = TreeLayoutDirections.TopToBottom
         Me.DiagramTree.Arrange(Me.DiagramView.Diagram)
@@ -136,6 +140,7 @@ Public Class frmTreeView
     End Sub
 
     Private Sub Button_Left_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Left.Click
+        If bInProgress Then Return
         If Me.clayout.Text = "TopologicalLayout" Then
             Me.DiagramTopological.Direction = Direction.Reversed
             Me.DiagramTopological.Arrange(Me.DiagramView.Diagram)
@@ -227,6 +232,7 @@ Public Class frmTreeView
     ''' carry over.
     ''' </summary>
     Public Sub ChangeView()
+        If bInProgress Then Return
 
         Cursor = Cursors.WaitCursor
         ' All direction buttons start disabled. Only the topological and tree branches enable them
@@ -320,7 +326,10 @@ Public Class frmTreeView
         ProgressBar1.Value = CInt(100 * c / n)
         ProgressBar1.Refresh()
         ' Lets the bar repaint during Arrange, but it also processes other queued input, so
-        ' controls can react before the layout finishes.
+        ' controls can react before the layout finishes; handlers that start an arrangement
+        ' return while it runs.
+        bInProgress = True
         Application.DoEvents()
+        bInProgress = False
     End Sub
 End Class
