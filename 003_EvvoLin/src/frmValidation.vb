@@ -270,7 +270,7 @@ Public Class frmValidation
                 Finally
 
                     ' Cleared so the next rule builds its own table.
-                    dtBirthDeath.Dispose()
+                    If Not dtBirthDeath Is Nothing Then dtBirthDeath.Dispose()
                     dtBirthDeath = Nothing
                 End Try
             End If
@@ -378,7 +378,7 @@ Public Class frmValidation
                     ErrorLog.Log(Err)
                 Finally
 
-                    dtMarr.Dispose()
+                    If Not dtMarr Is Nothing Then dtMarr.Dispose()
                     dtMarr = Nothing
 
                 End Try
@@ -476,7 +476,7 @@ Public Class frmValidation
                 Catch Err As Exception
                     ErrorLog.Log(Err)
                 Finally
-                    dtBirthDeath.Dispose()
+                    If Not dtBirthDeath Is Nothing Then dtBirthDeath.Dispose()
                     dtBirthDeath = Nothing
                 End Try
 
@@ -538,7 +538,7 @@ Public Class frmValidation
                 Catch Err As Exception
                     ErrorLog.Log(Err)
                 Finally
-                    dtBirthDeath.Dispose()
+                    If Not dtBirthDeath Is Nothing Then dtBirthDeath.Dispose()
                     dtBirthDeath = Nothing
                 End Try
 
@@ -597,7 +597,7 @@ Public Class frmValidation
                 Catch Err As Exception
                     ErrorLog.Log(Err)
                 Finally
-                    dtBirthDeath.Dispose()
+                    If Not dtBirthDeath Is Nothing Then dtBirthDeath.Dispose()
                     dtBirthDeath = Nothing
                 End Try
 
@@ -611,16 +611,16 @@ Public Class frmValidation
 
                 Try
 
-                    ' The query joins every child link of the person's families and has no
-                    ' DISTINCT. A spouse in a family with three children yields three rows, and
-                    ' can therefore be reported three times.
-                    stQuery = "SELECT IR.BIRTDATE AS Description, PN.Surname+', '+PN.GivenName+' ( '+Trim(PN.IndividualRecordID)+')' AS Name, " & _
+                    ' The query joins every child link of the person's families. DISTINCT
+                    ' collapses the repeated rows that a spouse in a family with several
+                    ' children would otherwise yield.
+                    stQuery = "SELECT DISTINCT IR.BIRTDATE AS Description, PN.Surname+', '+PN.GivenName+' ( '+Trim(PN.IndividualRecordID)+')' AS Name, " & _
                               "IIf(DeatDate<>'',DeatDate,IIf(BURIDATE<>'',BURIDATE,'')) AS EventDate " & _
                               "FROM tbl_IndividualRecords AS IR " & _
                               "INNER JOIN (tbl_PersonalName AS PN " & _
                               "INNER JOIN (tbl_ChildToFamilyLink AS CTFL INNER JOIN tbl_SpouseToFamilyLink AS STFL ON CTFL.FamilyRecordID = STFL.FamilyRecordID) " & _
                               "ON PN.IndividualRecordID = STFL.IndividualRecordID) ON IR.IndividualRecordID = PN.IndividualRecordID " & _
-                              "WHERE (((IR.BIRTDATE)<>'') AND ((PN.isDefault)=True) AND ((CTFL.Del)=False) AND ((STFL.Del)=False))"
+                              "WHERE (((IR.BIRTDATE)<>'') AND ((IR.Del)=False) AND ((PN.isDefault)=True) AND ((CTFL.Del)=False) AND ((STFL.Del)=False))"
 
                     dtValidation = ExecuteDataTable(stQuery)
 
@@ -660,7 +660,7 @@ Public Class frmValidation
                     ErrorLog.Log(Err)
 
                 Finally
-                    dtBirthDeath.Dispose()
+                    If Not dtBirthDeath Is Nothing Then dtBirthDeath.Dispose()
                     dtBirthDeath = Nothing
                 End Try
 
@@ -675,13 +675,13 @@ Public Class frmValidation
 
                 Try
 
-                    stQuery = "SELECT IR.BIRTDATE AS Description, PN.Surname+', '+PN.GivenName+' ( '+Trim(PN.IndividualRecordID)+')' AS Name, " & _
+                    stQuery = "SELECT DISTINCT IR.BIRTDATE AS Description, PN.Surname+', '+PN.GivenName+' ( '+Trim(PN.IndividualRecordID)+')' AS Name, " & _
                               "IIf(DeatDate<>'',DeatDate,IIf(BURIDATE<>'',BURIDATE,'')) AS EventDate " & _
                               "FROM tbl_IndividualRecords AS IR " & _
                               "INNER JOIN (tbl_PersonalName AS PN " & _
                               "INNER JOIN (tbl_ChildToFamilyLink AS CTFL INNER JOIN tbl_SpouseToFamilyLink AS STFL ON CTFL.FamilyRecordID = STFL.FamilyRecordID) " & _
                               "ON PN.IndividualRecordID = STFL.IndividualRecordID) ON IR.IndividualRecordID = PN.IndividualRecordID " & _
-                              "WHERE (((IR.BIRTDATE)<>'') AND ((PN.isDefault)=True) AND ((CTFL.Del)=False) AND ((STFL.Del)=False))"
+                              "WHERE (((IR.BIRTDATE)<>'') AND ((IR.Del)=False) AND ((PN.isDefault)=True) AND ((CTFL.Del)=False) AND ((STFL.Del)=False))"
 
                     dtValidation = ExecuteDataTable(stQuery)
 
@@ -721,7 +721,7 @@ Public Class frmValidation
                 Catch Err As Exception
                     ErrorLog.Log(Err)
                 Finally
-                    dtBirthDeath.Dispose()
+                    If Not dtBirthDeath Is Nothing Then dtBirthDeath.Dispose()
                     dtBirthDeath = Nothing
                 End Try
 
@@ -753,6 +753,8 @@ Public Class frmValidation
                 frm.crviewer.ReportSource = cryRpt
                 frm.crviewer.Refresh()
                 frm.ShowDialog()
+                frm.Dispose()
+                cryRpt.Dispose()
                 Me.Close()
 
             End If
