@@ -80,9 +80,9 @@ Partial Public Class frmWebsite
             ' Encoding.Default is the machine's ANSI code page, so the written bytes depend on its
             ' regional settings.
             Dim encode As Encoding = Encoding.Default ' UTF8, Default (ANSI), Unicode, ASCII
-            Dim myStreamWriter As New StreamWriter(strFileName, False, encode)
-            myStreamWriter.Write(strContent)
-            myStreamWriter.Close()
+            Using myStreamWriter As New StreamWriter(strFileName, False, encode)
+                myStreamWriter.Write(strContent)
+            End Using
         Catch ex As Exception
             ErrorLog.Log(ex)
         End Try
@@ -100,9 +100,11 @@ Partial Public Class frmWebsite
             End If
             If OleDbConn.State = ConnectionState.Closed Then OleDbConn.Open()
 
-            Dim command As New OleDbCommand(strsql, OleDbConn)
-            Dim objAdapter As New OleDbDataAdapter(command)
-            objAdapter.Fill(dsAll, strTableName)
+            Using command As New OleDbCommand(strsql, OleDbConn)
+                Using objAdapter As New OleDbDataAdapter(command)
+                    objAdapter.Fill(dsAll, strTableName)
+                End Using
+            End Using
 
         Catch ex As Exception
             ErrorLog.Log(ex)
@@ -120,7 +122,7 @@ Partial Public Class frmWebsite
             Dim ratio As Double = 0.0
 
             If Not System.IO.File.Exists(filename) Then
-                Return False
+                Return ""
             End If
             orig = New System.Drawing.Bitmap(filename.Replace("\", "/"))
             ' Mid is 1-based and LastIndexOfAny is 0-based, so +2 starts just past the last
@@ -159,6 +161,8 @@ Partial Public Class frmWebsite
                     If MsgBox(stOverwrite & " " & strDirectory & "\" & strsrc & "?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, stConfirmOverwrite) = MsgBoxResult.No Then
                         ' Declining keeps the existing image and returns Nothing instead of a
                         ' name.
+                        If Not IsNothing(img) Then img.Dispose()
+                        orig.Dispose()
                         Exit Function
                     End If
                 End If
