@@ -145,8 +145,8 @@ Partial Public Class frmWebsite
             ' A relative path is resolved against the process's current directory.
             strPath = Path.GetFullPath(txtFolderDestination.Text)
 
-            'delete existing folder
-            If IO.Directory.Exists(strPath) Then IO.Directory.Delete(strPath, True)
+            'delete existing stylesheet
+            If IO.File.Exists(strPath & "\scripts\style.css") Then IO.File.Delete(strPath & "\scripts\style.css")
 
             strDirectory = strPath & "\scripts"
             filename = "style.css"
@@ -202,17 +202,17 @@ Partial Public Class frmWebsite
 
                 ' With no image text entered, the image option falls back to the page colour.
                 If txtPageBackground.Text.Length > 0 Then
-                    If dlFile.CheckFileExists Then
+                    If IO.File.Exists(txtPageBackground.Text) Then
                         wsBackground.Image = Nothing
                         pbPageBackground.Image = Nothing
 
                         Application.DoEvents()
-                        copyImage(dlFile.FileName, 0)
+                        copyImage(txtPageBackground.Text, 0)
                         ImageCls.LoadImage(txtPageBackground.Text, pbPageBackground, pbPageBackground.Width, pbPageBackground.Height)
                         ImageCls.LoadImage(txtPageBackground.Text, wsBackground, pbPageBackground.Width, pbPageBackground.Height)
                         ' The stylesheet is written under "scripts", so "../images/" resolves to
                         ' an images folder beside it.
-                        addCss("    background-image: url(../images/" & Path.GetFileName(dlFile.FileName) & ");")
+                        addCss("    background-image: url(../images/" & Path.GetFileName(txtPageBackground.Text) & ");")
                     End If
                 Else
                     addCss("    background-color: #" & getRGB(wsBackground.BackColor) & ";")
