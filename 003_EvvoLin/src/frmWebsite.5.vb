@@ -39,7 +39,7 @@ Partial Public Class frmWebsite
         addFooter("<SCRIPT LANGUAGE=""JavaScript""><!--", _
             "Stamp = new Date();" & _
             "document.write('' + (Stamp.getMonth() + 1) +" & Chr(34) & _
-            "/" & Chr(34) & "+Stamp.getDate()+ " & Chr(34) & "/" & Chr(34) & "+Stamp.getYear());" & _
+            "/" & Chr(34) & "+Stamp.getDate()+ " & Chr(34) & "/" & Chr(34) & "+Stamp.getFullYear());" & _
             "var Hours;" & _
             "var Mins;" & _
             "var Time;" & _
@@ -245,8 +245,8 @@ Partial Public Class frmWebsite
             lblOverallText.Font = fntFont
             lblOverallText.ForeColor = Color.FromArgb(CInt(drTable.Item("textColor")))
 
-            Color.FromName(CStr(drTable.Item("pbPageLink")))
-            Color.FromName(CStr(drTable.Item("pbPageLinkVisited")))
+            pbPageLink.BackColor = Color.FromArgb(CInt(drTable.Item("pbPageLink")))
+            pbPageLinkVisited.BackColor = Color.FromArgb(CInt(drTable.Item("pbPageLinkVisited")))
 
             pbPageLinkHover.BackColor = Color.FromArgb(CInt(drTable.Item("pbPageLinkHover")))
 
@@ -434,7 +434,7 @@ Partial Public Class frmWebsite
             dtcColumns.Add("pbPageBackgroundColor", GetType(String))
             dtcColumns.Add("txtPageBackground", GetType(String))
             dtcColumns.Add("textName", GetType(String))
-            dtcColumns.Add("textSize", GetType(Integer))
+            dtcColumns.Add("textSize", GetType(String))
             dtcColumns.Add("textStyle", GetType(String))
             dtcColumns.Add("textColor", GetType(String))
             dtcColumns.Add("pbPageLink", GetType(String))
@@ -588,7 +588,7 @@ Partial Public Class frmWebsite
 
         If checkRequiredFields() = False Then
             ' Index 2 is the third tab.
-            TabControl1.TabPages(2).Focus()
+            TabControl1.SelectedTab = TabControl1.TabPages(2)
             Exit Sub
         End If
 
