@@ -100,7 +100,7 @@ Public Class frmWebsiteDialog
                 ' without a leading zero; text it rejects, such as a partial or approximate date,
                 ' is kept as given. IsDate and CDate follow the current culture, so the same text
                 ' can parse differently on another system.
-                If value.Trim <> "" OrElse value IsNot Nothing Then
+                If value IsNot Nothing AndAlso value.Trim <> "" Then
 
                     If IsDate(value) Then
                         _EventDate = VB.Day(CDate(value)) & " " _
@@ -173,10 +173,10 @@ Public Class frmWebsiteDialog
 
             ret.EventDate = DateFormater.getCurrentSystemDate(dr("EventDate"))
 
-            ret.EventDetailDescription = dr("EventDetailDesc")
+            ret.EventDetailDescription = dr("EventDetailDesc").ToString
             ' "EVEN" rows carry their own title; every other tag is translated through language.d.
             If ret.EventDescription = "EVEN" Then
-                ret.Title = dr("title")
+                ret.Title = dr("title").ToString
             Else
                 ret.Title = language.d(lang, langType.app, ret.EventDescription)
             End If
@@ -205,9 +205,9 @@ Public Class frmWebsiteDialog
             ret.IndividualRecordID = dr("IndividualRecordID")
             ret.AttrDescription = dr("AttrDescription").ToString
             ret.EventDetailID = dr("EventDetailID")
-            ret.EventDetailDescription = dr("EventDetailDesc")
+            ret.EventDetailDescription = dr("EventDetailDesc").ToString
             If ret.AttrDescription = "EVEN" Then
-                ret.Title = dr("title")
+                ret.Title = dr("title").ToString
             Else
                 ret.Title = language.d(lang, langType.app, ret.AttrDescription)
             End If
@@ -264,9 +264,9 @@ Public Class frmWebsiteDialog
                     If Not IsDBNull(DrEvent("Address")) Then
                         ret.Address = DrEvent("Address").ToString
                     End If
-                    If Not IsDBNull(dr("deatDate")) Then
-                        ret.deatDate = DateFormater.getCurrentSystemDate(dr("deatDate"))
-                    End If
+                End If
+                If Not IsDBNull(dr("deatDate")) Then
+                    ret.deatDate = DateFormater.getCurrentSystemDate(dr("deatDate"))
                 End If
 
                 ret.AddressID = dr("AddressID")
@@ -540,7 +540,7 @@ Public Class frmWebsiteDialog
                 ' index_place, which keeps that row out of the place index.
                 For Each drEvt As DataRow In dtc("tbl_events").Select("IndividualRecordID=" & ID)
                     index_place = ""
-                    If Not IsDBNull(drEvt("Address")) Then
+                    If Not IsDBNull(drEvt("Address")) AndAlso drEvt("Address").ToString.Length > 0 Then
                         index_place = UCase(drEvt("Address").ToString.Chars(0).ToString)
                     End If
 
@@ -875,7 +875,7 @@ Public Class frmWebsiteDialog
                     "</tr>" & Environment.NewLine
                 Dim _order As String = String.Empty
                 If Me.frmWebsite.optSortByFirstName.Checked Then
-                    _order = "DESC"
+                    _order = "ASC"
                 Else
                     _order = "ASC"
                 End If
@@ -939,15 +939,15 @@ Public Class frmWebsiteDialog
 
                         If Not IsDBNull(drIndex("place")) Then
                             If drIndex("place").length > 0 Then
-                                strPlaceIndex += " [ " & HtmlText(drIndex("place")) & "]"
+                                strPersonIndex += " [ " & HtmlText(drIndex("place")) & "]"
                             End If
                         End If
 
                         If Not IsDBNull(drIndex("birtDate")) AndAlso (drIndex("birtDate").length > 0 And chkBirth) Then
-                            Me.strPlaceIndex &= " ( " & getSymbol("BIRT") & HtmlText(DateFormater.getCurrentSystemDate(drIndex("birtDate"))) & " )"
+                            Me.strPersonIndex &= " ( " & getSymbol("BIRT") & HtmlText(DateFormater.getCurrentSystemDate(drIndex("birtDate"))) & " )"
                         End If
                         If Not IsDBNull(drIndex("deatDate")) AndAlso (drIndex("deatDate").length > 0 And chkDeath) Then
-                            Me.strPlaceIndex &= " ( " & getSymbol("DEAT") & HtmlText(DateFormater.getCurrentSystemDate(drIndex("deatDate"))) & " )"
+                            Me.strPersonIndex &= " ( " & getSymbol("DEAT") & HtmlText(DateFormater.getCurrentSystemDate(drIndex("deatDate"))) & " )"
                         End If
 
                         Me.strPersonIndex &= "</a></div></td>" & Environment.NewLine & _
@@ -1047,7 +1047,7 @@ Public Class frmWebsiteDialog
                             "<html>" & Environment.NewLine & _
                             "<head>" & Environment.NewLine & _
                             "<meta http-equiv=""Content-Type"" content=""text/html; charset=iso-8859-1"">" & Environment.NewLine & _
-                            "<title>Persons's Name - Index of " & HtmlText(drPlace("index")) & "</title>" & Environment.NewLine & _
+                            "<title>Persons's Name - Index of " & HtmlText(drPlace("index_place")) & "</title>" & Environment.NewLine & _
                             "<link href=""../scripts/style.css"" rel=""stylesheet"" type=""text/css"">" & Environment.NewLine & _
                             "</head>" & Environment.NewLine & _
                             "<body>" & Environment.NewLine & _
@@ -1160,8 +1160,10 @@ Public Class frmWebsiteDialog
         ' otherwise the first person page.
         If frmWebsite.optAllPerson.Checked Then
             a &= "header/person_index1.htm"
-        Else
+        ElseIf bolMultiple Then
             a &= "person/person1.htm"
+        Else
+            a &= "person/" & getParent(dtIndex.Rows(0)("individualrecordid")).getFileName
         End If
         a &= """ name=""body"">" & _
             "</frameset>" & _
@@ -1228,7 +1230,7 @@ Public Class frmWebsiteDialog
                 End If
             End If
             If strPic.Length > 0 Then
-                strHTML &= "<div align=""center""><table border=""1"" cellpadding=5><tr><td><img src=""../images/" & strPic & """ width=" & frmWebsite.txtPictureWidth.Text & " height=" & frmWebsite.txtPictureWidth.Text & """></td></tr></table></div>"
+                strHTML &= "<div align=""center""><table border=""1"" cellpadding=5><tr><td><img src=""../images/" & strPic & """ width=" & frmWebsite.txtPictureWidth.Text & " height=" & frmWebsite.txtPictureWidth.Text & "></td></tr></table></div>"
                 strPic = String.Empty
             End If
             'fullname + alternate names
@@ -1286,7 +1288,7 @@ Public Class frmWebsiteDialog
                               "<TD widTR=20%><B>" & HtmlText(tbl_event.Title) & "</B></TD>" & _
                               "<TD><B>" & HtmlText(tbl_event.EventDate) & "</B></TD>" & _
                               "<TD><B>" & HtmlText(tbl_event.getPlace) & "</B></TD>" & _
-                              "<TD><B>" & HtmlText(tbl_event.getEventSource) & "</B></TD></TD>"
+                              "<TD><B>" & HtmlText(tbl_event.getEventSource) & "</B></TD></TR>"
                         End If
                     Next
 
@@ -1372,7 +1374,7 @@ Public Class frmWebsiteDialog
                     If isIndexed(intFatherID) Then
                         strFather &= "<A HREF=""" & perDummy.getFileName & """>" & getName(perDummy, bolSetLimit) & "</A>"
                     Else
-                        strFather = getName(perDummy, bolSetLimit)
+                        strFather &= getName(perDummy, bolSetLimit)
                     End If
                 ElseIf perDummy.Sex = "Female" Then
                     If bolMother Then
@@ -1388,7 +1390,7 @@ Public Class frmWebsiteDialog
                     If isIndexed(intFatherID) Then
                         strMother &= "<A HREF=""" & perDummy.getFileName & """>" & getName(perDummy, bolSetLimit) & "</A>"
                     Else
-                        strMother = getName(perDummy, bolSetLimit)
+                        strMother &= getName(perDummy, bolSetLimit)
                     End If
                 End If
 
@@ -1409,7 +1411,7 @@ Public Class frmWebsiteDialog
                 If isIndexed(intID) Then
                     strSpouse &= "<A HREF=""" & perDummy.getFileName & """>" & getName(perDummy, bolSetLimit) & getFamDivEvent(intID) & "</A>"
                 Else
-                    strSpouse = getName(perDummy, bolSetLimit)
+                    strSpouse &= getName(perDummy, bolSetLimit)
                 End If
             Next
             strChildren = ""
@@ -1430,7 +1432,7 @@ Public Class frmWebsiteDialog
                 If isIndexed(intID) Then
                     strChildren &= "<A HREF=""" & perDummy.getFileName & """>" & getName(perDummy, bolSetLimit) & "</A>"
                 Else
-                    strChildren = getName(perDummy, bolSetLimit)
+                    strChildren &= getName(perDummy, bolSetLimit)
                 End If
 
             Next
