@@ -7,6 +7,8 @@ Public Class frm_BrightnessContrast
     ''' </summary>
     Public Shared nBrightness As Integer
     Public Shared nContrast As Integer
+    Private nBrightnessAtOpen As Integer
+    Private nContrastAtOpen As Integer
 
     Public Sub New()
 
@@ -18,6 +20,8 @@ Public Class frm_BrightnessContrast
 
     End Sub
     Private Sub Form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        nBrightnessAtOpen = nBrightness
+        nContrastAtOpen = nContrast
         ' The caller chooses the mode by setting Text to exactly "Brightness" first; any other
         ' caption edits contrast. Stored values must stay within -255 to 255 or this assignment
         ' throws.
@@ -34,6 +38,10 @@ Public Class frm_BrightnessContrast
         Else
             nContrast = tb.Value
         End If
+    End Sub
+    Private Sub cmdCancel_RestoreValues(ByVal sender As Object, ByVal e As EventArgs) Handles cmdCancel.Click
+        nBrightness = nBrightnessAtOpen
+        nContrast = nContrastAtOpen
     End Sub
     Private Sub langSettings()
         Try
