@@ -176,6 +176,7 @@ Module main
                     'if not configured show options
                     If RegistryRead("", "configured") <> "True" Then
                         ErrorLog.LogString("configure check demodata")
+                        Dim linkOk As Boolean = True
                         Try
 
                             If glbfamily = "demodata" Then
@@ -187,6 +188,7 @@ Module main
                                     ErrorLog.LogDebug("glbfamily er demo, men vi fant ikke demodata!")
                                     MessageBox.Show("no demodata aviable something is wrong and RalnoRia will exit. Contact support")
                                     Application.Exit()
+                                    Exit Sub
                                 End If
                             End If
                             ErrorLog.LogDebug("not configured: " & glbfamily & " - " & familyname)
@@ -199,7 +201,8 @@ Module main
                             NewFamily(WFFamilyPath & familyname & "\" & familyname & Extension, "tmpPersonalData")
                             ErrorLog.LogDebug("config done")
                         Catch ex As Exception
-
+                            ErrorLog.Log(ex)
+                            linkOk = False
                         End Try
 
                         SplashFrm.Hide()
@@ -209,7 +212,9 @@ Module main
                         optionsForm.ShowDialog()
                         SplashFrm.Show()
 
-                        RegistryWrite("", "configured", "True")
+                        If linkOk Then
+                            RegistryWrite("", "configured", "True")
+                        End If
                     End If
 
                     Dim Trial As String = RegistryRead("", "trial")
