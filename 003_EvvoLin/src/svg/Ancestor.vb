@@ -155,9 +155,9 @@ Public Class Ancestor
                 lst.Add(drSpouse(sp)("HUSBID"))
                 lst.Add(drSpouse(sp)("WIFEID"))
             Next
-            Dim temp As Int16
+            Dim temp As Integer
             For Each lst_item In lst
-                temp = CShort(lst_item)
+                temp = CInt(lst_item)
                 ancestor(temp)
             Next
         Next
