@@ -1,4 +1,5 @@
 Imports System.Text
+Imports System.Globalization
 
 Namespace svg
     Public Class Ancestor_BookForm
@@ -72,8 +73,16 @@ Namespace svg
                 ' previous X and y.
                 If dr("LevelID") > 0 Then
                     ' A box in a deeper column than the previous row takes the current y, level
-                    ' with the box before it. No page-height check is done on this path.
+                    ' with the box before it, unless it does not fit there; then it moves to a lower page row.
                     If dr("LevelID") > LevelID Then
+                        If isOutofPaperHeight(Height + page_gutter, y) Then
+                            Dim newY As Double = getCurrentPage(Height + page_gutter, y)
+                            If newY = 0 Then
+                                docBodyString.Append(insertNewPage().ToString())
+                                newY = getCurrentPage(Height + page_gutter, y)
+                            End If
+                            y = newY + page_gutter
+                        End If
                         docBodyString.Append(svgElement.rect(X, y, Width - widthPadding, Height))
                         UpdateCurrentRowLevel(dr("LevelID"), y, True)
                     ElseIf dr("LevelID") = LevelID Or dr("LevelID") < LevelID Then
@@ -89,8 +98,11 @@ Namespace svg
                         End If
 
                         If isOutofPaperHeight(Height + page_gutter, y) Then
-                            docBodyString.Append(insertNewPage().ToString())
                             Dim newY As Double = getCurrentPage(Height + page_gutter, y)
+                            If newY = 0 Then
+                                docBodyString.Append(insertNewPage().ToString())
+                                newY = getCurrentPage(Height + page_gutter, y)
+                            End If
                             y = newY + page_gutter
                             page_change = True
                         End If
@@ -402,7 +414,7 @@ Namespace svg
             Dim dRows() As DataRow
             ' The box fits when some page has top <= y and bottom >= y + h. All pages in a row
             ' share y, so only the vertical extent is tested.
-            dRows = dtPages.Select("y <= " & y & " And y + height >= " & h + y)
+            dRows = dtPages.Select("y <= " & y.ToString(CultureInfo.InvariantCulture) & " And y + height >= " & (h + y).ToString(CultureInfo.InvariantCulture))
             For i As Int32 = 0 To dRows.Length - 1
                 Return False
             Next
@@ -483,7 +495,7 @@ Namespace svg
             Dim pageY As Double = 0
             ' Returns the top of the first page row, in table order, that starts at or below y.
             ' Returns 0 when none does.
-            Dim dRows() As DataRow = dtPages.Select("y >= " & y & " or y + height >= " & h + y)
+            Dim dRows() As DataRow = dtPages.Select("y >= " & y.ToString(CultureInfo.InvariantCulture) & " or y + height >= " & (h + y).ToString(CultureInfo.InvariantCulture))
             For i As Int32 = 0 To dRows.Length - 1
                 pageY = dRows(i)("y")
                 Exit For
@@ -691,7 +703,7 @@ Namespace svg
                         bookFormBuilder.Append(bookFormPattern)
                         ' Only a page whose bottom edge lies exactly at j matches. If none
                         ' matches, page keeps its previous value, which is 0 on the first pass.
-                        Dim _dRows() As DataRow = dtPages.Select(" y + height = " & j & " And x <= " & x & " And x + width  >= " & x)
+                        Dim _dRows() As DataRow = dtPages.Select(" y + height = " & j & " And x <= " & x.ToString(CultureInfo.InvariantCulture) & " And x + width  >= " & x.ToString(CultureInfo.InvariantCulture))
                         Dim bookCode As Guid = Guid.NewGuid
                         Dim randomBookCode As String = Text.RegularExpressions.Regex.Replace(bookCode.ToString(), "[0-9-]", "").ToUpper()
                         For k As Int16 = 0 To _dRows.Length - 1
@@ -722,7 +734,7 @@ Namespace svg
         Private Function getPageNo(ByVal x As Double, ByVal y As Double) As Int32
             ' The left edge is excluded (x <), so a point exactly on a page's left edge matches no
             ' page to its right. Returns 0 when nothing matches.
-            Dim dRows As DataRow() = dtPages.Select(" x < " & x & " And x + width >= " & x & " And y <= " & y & " And y + height >= " & y)
+            Dim dRows As DataRow() = dtPages.Select(" x < " & x.ToString(CultureInfo.InvariantCulture) & " And x + width >= " & x.ToString(CultureInfo.InvariantCulture) & " And y <= " & y.ToString(CultureInfo.InvariantCulture) & " And y + height >= " & y.ToString(CultureInfo.InvariantCulture))
             Dim page As Int32 = 0
             For renum As Int16 = 0 To dRows.Length - 1
                 page = CType(dRows(renum)("pageNo"), Int32)
