@@ -77,6 +77,7 @@ Public Class Bloodrelative
         Dim rpt As New frmTestingReport
         rpt.DataGrid1.DataSource = dtIndiDetails
         rpt.ShowDialog()
+        rpt.Dispose()
 
     End Function
     Private Shared Function getDescendant(ByVal IndiID As Integer) As Boolean
@@ -123,7 +124,7 @@ Public Class Bloodrelative
 
     Private Shared Sub descendantConstructor(ByVal IndiID As Integer, Optional ByVal isAnc As Boolean = False, Optional ByVal levelID As Integer = 0)
 
-        Dim famID As Int16
+        Dim famID As Integer
         Dim FamID_C As New Collection
         Dim dr As DataRow()
         Dim dr_C As DataRow()
@@ -228,7 +229,7 @@ Public Class Bloodrelative
 
         Dim famID As Integer = 0
         Dim indi_C As New Collection
-        Dim i As Int16
+        Dim i As Integer
 
         For rowID_child = 0 To dr_child.Length - 1
             famID = CInt(dr_child(rowID_child)("FamilyRecordID"))
@@ -239,10 +240,10 @@ Public Class Bloodrelative
             columnlevel = columnlevel - 1
             For rowID_family = 0 To dr_family.Length - 1
                 updatePersonalDetailsAnc(CInt(dr_family(rowID_family)("HUSBID")), "H", CInt(dr_family(rowID_family)("FamilyRecordID")), 0, columnlevel)
-                GetBrother_Sister(dr_family(rowID_family)("FamilyRecordID"), dr_family(rowID_family)("HUSBID"))
+                GetBrother_Sister(dr_family(rowID_family)("FamilyRecordID") & "~", dr_family(rowID_family)("HUSBID"))
 
                 updatePersonalDetailsAnc(CInt(dr_family(rowID_family)("WIFEID")), "W", CInt(dr_family(rowID_family)("FamilyRecordID")), 0, columnlevel)
-                GetBrother_Sister(dr_family(rowID_family)("FamilyRecordID"), dr_family(rowID_family)("WIFEID"))
+                GetBrother_Sister(dr_family(rowID_family)("FamilyRecordID") & "~", dr_family(rowID_family)("WIFEID"))
 
                 indi_C.Add(dr_family(rowID_family)("HUSBID"))
                 indi_C.Add(dr_family(rowID_family)("WIFEID"))
@@ -455,10 +456,10 @@ Public Class Bloodrelative
         Dim IndiID_Temp As Integer
 
         If IndiID = 0 Then
-            ' A placeholder takes the first ID from 200000 to 200020 not yet in the table. This
+            ' A placeholder takes the first ID from 200000 upward not yet in the table. This
             ' keeps it clear of the primary key of real records.
             newIndiID = 200000
-            For IndiID_Temp = 200000 To 200020
+            For IndiID_Temp = 200000 To 200000 + dtIndividualDetails.Rows.Count
 
                 drPK = dtIndividualDetails.Rows.Find(IndiID_Temp)
                 If drPK Is Nothing Then
@@ -745,7 +746,7 @@ Public Class Bloodrelative
 
                 IndiID = DR(row)("IndividualRecordID")
                 drPK = dtIndividualDetails.Rows.Find(IndiID)
-                Men = MarrDetails.getMarrDetails(dtMarriageDetails, Mid(dtIndividualDetails.Rows(row)("xRefNo1"), 2))
+                Men = MarrDetails.getMarrDetails(dtMarriageDetails, Mid(xRefNo1, 2))
                 If Men.MARRDATE.Trim <> "" Then
                     drPK("MARRDATE") = Men.MARRDATE
                     dblHeight = dblHeight + 1
