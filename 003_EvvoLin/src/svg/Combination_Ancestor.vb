@@ -117,7 +117,7 @@ Public Class Combination_Ancestor
             ' Each ID collected so far is climbed in turn, so a person's parents, grandparents and
             ' older generations are all added. The recursion ends at people with no
             ' child-to-family link.
-            For Each ancestorIndiID As Int16 In ancestorID
+            For Each ancestorIndiID As Integer In ancestorID
                 ancestor(ancestorIndiID)
             Next
         Next
