@@ -121,7 +121,7 @@ Public Class Combination_Ancestor_BookForm
                 col.Add(drSpouse(colIndex)("WIFEID"), )
             Next
 
-            For Each itm As Int16 In col
+            For Each itm As Integer In col
                 ancestor(itm)
             Next
         Next
