@@ -270,7 +270,7 @@ Public Class Combination_Descendant
     ''' this order.
     ''' </summary>
     Private Shared Sub descendantConstructor(ByVal IndiID As Integer)
-        Dim familyID As Short
+        Dim familyID As Integer
         Dim familyID2 As Integer
         Dim columnLevel As Integer
         Dim collFamilyID As New Collection
@@ -283,8 +283,8 @@ Public Class Combination_Descendant
             ' A HUSBID or WIFEID of 0 produces a placeholder row instead of a person.
             updatePersonalDetails(CInt(dr(i)("HUSBID")), "H", CInt(dr(i)("FamilyRecordID")), 0)
             updatePersonalDetails(CInt(dr(i)("WIFEID")), "W", CInt(dr(i)("FamilyRecordID")), 0)
-            ' CShort throws OverflowException for a FamilyRecordID above 32767.
-            familyID = CShort(dr(i)("FamilyRecordID"))
+            ' The family ID is kept for the child pass below.
+            familyID = CInt(dr(i)("FamilyRecordID"))
 
             collFamilyID.Add(familyID)
             Application.DoEvents()
@@ -319,10 +319,9 @@ Public Class Combination_Descendant
 
         'if the record is empty then add a new placeholder row
         If IndiID = 0 Then
-            ' Placeholders take the first free ID from 200000 to 200020; when all 21 are taken the
-            ' value stays 200000, which the primary key rejects.
+            ' Placeholders take the first free ID from 200000 upward.
             IndividualRecordIDEmpty = 200000
-            For i As Integer = 200000 To 200020
+            For i As Integer = 200000 To Integer.MaxValue
                 dr = dtIndividualDetails.Rows.Find(i)
                 If dr Is Nothing Then
                     IndividualRecordIDEmpty = i
@@ -548,7 +547,7 @@ Public Class Combination_Descendant
                 dr = dtIndividualDetails.Rows.Find(eRecordID)
                 dr("columnLevel") = columnLevel
 
-                marrInfo = MarrDetails.getMarrDetails(dtMarriageDetails, Mid(dtIndividualDetails.Rows(i)("xRefNo1"), 2))
+                marrInfo = MarrDetails.getMarrDetails(dtMarriageDetails, Mid(xRefNo1, 2))
                 If Not marrInfo.MARRDATE.Trim = "" Then
                     dr("MARRDATE") = marrInfo.MARRDATE
                     countMarrInfo += 1
@@ -711,6 +710,7 @@ Public Class Combination_Descendant
         For i As Int16 = 0 To dtIndividualDetails.Rows.Count - 1
             genID = dtIndividualDetails.Rows(i)("GenID")
             textHeight = 0
+            pictureHeight = 0
 
             picturePath = IIf(IsDBNull(dtIndividualDetails.Rows(i)("Photo")), "", dtIndividualDetails.Rows(i)("Photo"))
             If svgImage.creatingThumbnail(picturePath, imageWidthPadding, imageHeightPadding, "") Then
