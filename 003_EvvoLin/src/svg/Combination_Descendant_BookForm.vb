@@ -281,7 +281,7 @@ Public Class Combination_Descendant_BookForm
         Dim dr As System.Data.DataRow
         Dim drsc() As DataRow 'Spouse
         Dim drc() As DataRow 'Child
-        Dim FamilyRecordID As Int16
+        Dim FamilyRecordID As Integer
 
         drsc = dtSpouse.Select("HUSBID=" + IndiID.ToString + " or WIFEID = " & IndiID.ToString)
 
@@ -289,8 +289,8 @@ Public Class Combination_Descendant_BookForm
             updatePersonalDetails(CInt(drsc(i)("HUSBID")), "H", CInt(drsc(i)("FamilyRecordID")), 0)
             updatePersonalDetails(CInt(drsc(i)("WIFEID")), "W", CInt(drsc(i)("FamilyRecordID")), 0)
 
-            ' CShort raises OverflowException when a FamilyRecordID exceeds 32767.
-            FamilyRecordID = CShort(drsc(i)("FamilyRecordID"))
+            ' FamilyRecordID is read as a full Integer.
+            FamilyRecordID = CInt(drsc(i)("FamilyRecordID"))
             coll.Add(FamilyRecordID)
 
             Application.DoEvents()
@@ -323,11 +323,10 @@ Public Class Combination_Descendant_BookForm
         Dim textHeight As Int16
         xRefNo1 = ""
         xRefNo2 = ""
-        ' Id 0 marks a missing partner. Placeholders take the first free id from 200000 to 200020.
-        ' If all 21 are taken, ID stays 200000 and Rows.Add raises a constraint error.
+        ' Id 0 marks a missing partner. Placeholders take the first free id from 200000.
         If IndiID = 0 Then
             Dim ID As Int32 = 200000
-            For idx As Int32 = 200000 To 200020 'Find the first free Id from 200000.
+            For idx As Int32 = 200000 To Int32.MaxValue 'Find the first free Id from 200000.
                 dr = dtIndividualDetails.Rows.Find(idx)
                 If dr Is Nothing Then
                     ID = idx
@@ -594,7 +593,7 @@ Public Class Combination_Descendant_BookForm
                 dr = dtIndividualDetails.Rows.Find(IndiID)
                 dr("columnLevel") = columnLevel
 
-                marrDetailsObj = MarrDetails.getMarrDetails(dtMarriageDetails, Mid(dtIndividualDetails.Rows(i)("xRefNo1"), 2))
+                marrDetailsObj = MarrDetails.getMarrDetails(dtMarriageDetails, Mid(xRefNo1, 2))
 
                 If marrDetailsObj.MARRDATE.Trim <> "" Then
 
@@ -766,6 +765,7 @@ Public Class Combination_Descendant_BookForm
         For x As Int16 = 0 To dtIndividualDetails.Rows.Count - 1
             GenID = CInt(dtIndividualDetails.Rows(x)("GenID"))
             height = 0
+            image_textHeight = 0
             Dim Photo As String = IIf(IsDBNull(dtIndividualDetails.Rows(x)("Photo")), "", dtIndividualDetails.Rows(x)("Photo"))
             If svgImage.creatingThumbnail(Photo, imageWidthPadding, imageHeightPadding, "") Then
                 image_textHeight = imageHeightPadding + line_spacing
