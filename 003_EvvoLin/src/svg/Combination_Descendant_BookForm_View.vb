@@ -1,4 +1,5 @@
 Imports System.Text
+Imports System.Globalization
 Namespace svg
 ''' <summary>
 ''' Lays out a descendant chart in page-sized columns and collects boxes, text, connector lines and
@@ -87,8 +88,16 @@ Public Class Combination_Descendant_BookForm_View
             End If
 
             ' A deeper column than the previous row is a child of that row, so its box shares the
-            ' parent's top y.
+            ' parent's top y, unless it does not fit there; then it moves to a lower page row.
             If dr.Item("columnLevel") > previousID Then
+                If isOutofPaperHeight(textHeight + page_gutter, pageNumber) Then
+                    Dim currentY As Double = getCurrentPage(textHeight + page_gutter, pageNumber)
+                    If currentY = 0 Then
+                        insertNewPage()
+                        currentY = getCurrentPage(textHeight + page_gutter, pageNumber)
+                    End If
+                    pageNumber = currentY + page_gutter
+                End If
                 builder.Append(SVGElement.rect(x, pageNumber, y, textHeight, fill.none, stroke.black, 1, 0, 0))
                 UpdateCurrentRowLevel(dr.Item("columnlevel"), pageNumber, True)
             ElseIf dr.Item("columnLevel") = previousID Or dr.Item("columnLevel") < previousID Then
@@ -101,12 +110,15 @@ Public Class Combination_Descendant_BookForm_View
                     pageNumber = getRowLevel(dr.Item("columnLevel"))
                 End If
 
-                ' The height tested includes one gutter. If no page row spans it, a new page row
-                ' is added and the box moves to the top of that row plus a gutter.
+                ' The height tested includes one gutter. If no page row spans it, the box moves to
+                ' the top of the next lower page row plus a gutter; that row is added first when
+                ' there is none.
                 If isOutofPaperHeight(textHeight + page_gutter, pageNumber) Then
-                    insertNewPage()
-
                     Dim currentY As Double = getCurrentPage(textHeight + page_gutter, pageNumber)
+                    If currentY = 0 Then
+                        insertNewPage()
+                        currentY = getCurrentPage(textHeight + page_gutter, pageNumber)
+                    End If
 
                     pageNumber = currentY + page_gutter
 
@@ -384,7 +396,7 @@ Public Class Combination_Descendant_BookForm_View
     ''' False when some page spans y through y + h vertically.
     ''' </summary>
     Private Function isOutofPaperHeight(ByVal h As Double, ByVal y As Double) As Boolean
-        Dim drs As DataRow() = dtPages.Select("y <= " & y & " And y + height >= " & h + y)
+        Dim drs As DataRow() = dtPages.Select("y <= " & y.ToString(CultureInfo.InvariantCulture) & " And y + height >= " & (h + y).ToString(CultureInfo.InvariantCulture))
         For i As Integer = 0 To drs.Length - 1
             Return False
         Next
@@ -404,7 +416,7 @@ Public Class Combination_Descendant_BookForm_View
     Private Function getCurrentPage(ByVal h As Double, ByVal y As Double) As Double
         Dim _y As Double = 0
         ' Returns the y of the first matching page in table order, or 0 when none matches.
-        Dim drs As DataRow() = dtPages.Select("y >= " & y & " or y + height >= " & h + y)
+        Dim drs As DataRow() = dtPages.Select("y >= " & y.ToString(CultureInfo.InvariantCulture) & " or y + height >= " & (h + y).ToString(CultureInfo.InvariantCulture))
         For i As Integer = 0 To drs.Length - 1
                 _y = drs(i).Item("y")
                 Return _y
@@ -622,7 +634,7 @@ Public Class Combination_Descendant_BookForm_View
 
             If isNewPage Then
 
-                drs = dtPages.Select("x <= " & newPageColumnWidth & " and x + width >= " & newPageColumnWidth)
+                drs = dtPages.Select("x <= " & newPageColumnWidth.ToString(CultureInfo.InvariantCulture) & " and x + width >= " & newPageColumnWidth.ToString(CultureInfo.InvariantCulture))
                 For i As Int16 = 0 To drs.Length - 1
                     ' Gap to the page's right edge. Example: page 0 to 170, column ends at 150, so
                     ' the line runs from 150 to 182.
@@ -712,7 +724,7 @@ Public Class Combination_Descendant_BookForm_View
     Private Shared Sub updateBookForm(ByVal x As Double, ByVal y As Double, ByVal height As Double, ByVal width As Double, ByVal isnextpage As Boolean)
         ' Skips a rectangle already recorded with the same position and size. i stays 0 after the
         ' loop, so a row is added only when nothing matched.
-        Dim drs As DataRow() = dtBookForm.Select(" x = " & x & " and y = " & y & " and height = " & height & " and width = " & width)
+        Dim drs As DataRow() = dtBookForm.Select(" x = " & x.ToString(CultureInfo.InvariantCulture) & " and y = " & y.ToString(CultureInfo.InvariantCulture) & " and height = " & height.ToString(CultureInfo.InvariantCulture) & " and width = " & width.ToString(CultureInfo.InvariantCulture))
         Dim i As Int16
         For i = 0 To drs.Length - 1
             Exit For
@@ -727,7 +739,7 @@ Public Class Combination_Descendant_BookForm_View
     Private Shared Function getPageNo(ByVal x As Double, ByVal y As Double) As Integer
         ' Finds the page whose right edge equals x and that spans y vertically; returns 0 when
         ' none does.
-        Dim drs As DataRow() = dtPages.Select(" x + width = " & x & " And y <= " & y & " And y + height >= " & y)
+        Dim drs As DataRow() = dtPages.Select(" x + width = " & x.ToString(CultureInfo.InvariantCulture) & " And y <= " & y.ToString(CultureInfo.InvariantCulture) & " And y + height >= " & y.ToString(CultureInfo.InvariantCulture))
         For i As Int16 = 0 To drs.Length - 1
             Return drs(i).Item("pageNo")
         Next
