@@ -310,7 +310,7 @@ Namespace svg
         Public Shared emptyBox As Double = 10
 
         Private Shared Sub descendantConstructor(ByVal IndiID As Integer)
-            Dim FamID As Short
+            Dim FamID As Integer
 
             Dim famColl As Collection = New Collection
 
@@ -322,8 +322,8 @@ Namespace svg
                 updatePersonalDetails(findResult(a)("HUSBID"), "H", findResult(a)("FamilyRecordID"), 0)
                 updatePersonalDetails(findResult(a)("WIFEID"), "W", findResult(a)("FamilyRecordID"), 0)
 
-                ' FamID is a Short, so a FamilyRecordID above 32767 raises an overflow exception.
-                ' The Short loop counters used throughout limit row counts in the same way.
+                ' FamID is an Integer, so it holds any FamilyRecordID.
+                ' The Short loop counters used throughout still limit row counts to 32767.
                 FamID = findResult(a)("FamilyRecordID")
 
                 famColl.Add(FamID) '=== separate for both spouse and children
@@ -398,11 +398,9 @@ Namespace svg
             '       if Indi ID =0 ->create a dummy with IndiID  
             '============================================================================
             If IndiID = 0 Then
-                ' A missing husband or wife (ID 0) gets the first free ID from 200000 to 200020.
-                ' When all 21 are in use, dummyRecID stays 200000 and Rows.Add raises a
-                ' primary-key constraint exception.
+                ' A missing husband or wife (ID 0) gets the first free ID from 200000 upward.
                 Dim dummyRecID As Integer = 200000
-                For a As Integer = 200000 To 200020
+                For a As Integer = 200000 To Integer.MaxValue
                     r = dtIndividualDetails.Rows.Find(a)
 
                     If r Is Nothing Then
@@ -707,7 +705,7 @@ Namespace svg
                     r = dtIndividualDetails.Rows.Find(IndiID)
                     r("columnLevel") = columnLevel
 
-                    objMarrDetailsInfo = MarrDetails.getMarrDetails(dtMarriageDetails, Mid(dtIndividualDetails.Rows(a)("xRefNo1"), 2))
+                    objMarrDetailsInfo = MarrDetails.getMarrDetails(dtMarriageDetails, Mid(xRefNo1, 2))
 
                     If Not objMarrDetailsInfo.MARRDATE.Trim = "" Then
                         r("MARRDATE") = objMarrDetailsInfo.MARRDATE
@@ -874,6 +872,7 @@ Namespace svg
                 GenID = dtIndividualDetails.Rows(a)("GenID")
 
                 textHeightinPixels = 0
+                photoHeight = 0
 
                 textHeightinPixels = (line_spacing * 3)
 
