@@ -1,5 +1,6 @@
 Imports System.IO
 Imports System.Text
+Imports System.Globalization
 Imports System.Text.RegularExpressions
 
 Namespace svg
@@ -91,9 +92,17 @@ Public Class Descendant_BookForm
                 currentY = page_gutter
             End If
 
-            ' A deeper column gets no page-height check; its box starts at the current y.
+            ' A deeper column's box starts at the current y, unless it does not fit there; then it
+            ' moves to a lower page row.
             If dr.Item("columnLevel") > columnLevel Then
-
+                If isOutofPaperHeight(h:=(maxDepth + page_gutter), y:=currentY) Then
+                    Dim val As Double = getCurrentPage(h:=(maxDepth + page_gutter), y:=currentY)
+                    If val = 0 Then
+                        body_sb.Append(insertNewPage().ToString())
+                        val = getCurrentPage(h:=(maxDepth + page_gutter), y:=currentY)
+                    End If
+                    currentY = (val + page_gutter)
+                End If
                 body_sb.Append(svgElement.rect(width_, currentY, x_, maxDepth, fill.none, stroke.black, 1, 0, 0))
                 UpdateCurrentRowLevel(ColumnLevelID:=dr.Item("columnlevel"), y:=currentY, isCurrentRow:=True)
 
@@ -111,8 +120,11 @@ Public Class Descendant_BookForm
                 ' Breaks when no page row holds y to y + box height + gutter. y then moves to a
                 ' page top from getCurrentPage plus the gutter.
                 If isOutofPaperHeight(h:=(maxDepth + page_gutter), y:=currentY) Then
-                    body_sb.Append(insertNewPage().ToString())
                     Dim val As Double = getCurrentPage(h:=(maxDepth + page_gutter), y:=currentY)
+                    If val = 0 Then
+                        body_sb.Append(insertNewPage().ToString())
+                        val = getCurrentPage(h:=(maxDepth + page_gutter), y:=currentY)
+                    End If
 
                     currentY = (val + page_gutter)
                     newPageFlag = True
@@ -425,7 +437,7 @@ Public Class Descendant_BookForm
     ''' True when no page row contains the whole span y to y + h.
     ''' </summary>
     Private Function isOutofPaperHeight(ByVal h As Double, ByVal y As Double) As Boolean
-        Dim rows() As DataRow = dtPages.Select("y <= " & y & " And y + height >= " & (h + y))
+        Dim rows() As DataRow = dtPages.Select("y <= " & y.ToString(CultureInfo.InvariantCulture) & " And y + height >= " & (h + y).ToString(CultureInfo.InvariantCulture))
 
         For index As Int32 = 0 To rows.Length - 1
             Return False
@@ -453,7 +465,7 @@ Public Class Descendant_BookForm
     Private Function getCurrentPage(ByVal h As Double, ByVal y As Double) As Double
         Dim y1 As Double = 0
 
-        Dim rows() As DataRow = dtPages.Select("y >= " & y & " or y + height >= " & (h + y))
+        Dim rows() As DataRow = dtPages.Select("y >= " & y.ToString(CultureInfo.InvariantCulture) & " or y + height >= " & (h + y).ToString(CultureInfo.InvariantCulture))
 
         For index As Int32 = 0 To rows.Length - 1
             y1 = rows(index).Item("y")
@@ -698,7 +710,7 @@ Public Class Descendant_BookForm
                 ' Finds the page holding the column's right edge; the connector runs from there to
                 ' 12 units past that page's right edge. Any page row matches, because every row
                 ' repeats the same x values.
-                rows = dtPages.Select("x <= " & x & " and x + width >= " & x)
+                rows = dtPages.Select("x <= " & x.ToString(CultureInfo.InvariantCulture) & " and x + width >= " & x.ToString(CultureInfo.InvariantCulture))
 
                 For inDex As Int16 = 0 To rows.Length - 1
                     newX = (rows(inDex).Item("x") + rows(inDex).Item("width")) - x
@@ -806,7 +818,7 @@ Public Class Descendant_BookForm
                     bookFormBuilder.Append(currentString)
 
                     'fix page number
-                    Dim rows() As DataRow = dtPages.Select(" y + height = " & ySpace & " And x <= " & x & " And x + width  >= " & x)
+                    Dim rows() As DataRow = dtPages.Select(" y + height = " & ySpace & " And x <= " & x.ToString(CultureInfo.InvariantCulture) & " And x + width  >= " & x.ToString(CultureInfo.InvariantCulture))
 
                     Dim gId As Guid = Nothing
                     Dim uId As Guid = System.Guid.NewGuid
@@ -845,7 +857,7 @@ Public Class Descendant_BookForm
     Private Shared Function getPageNo(ByVal x As Double, ByVal y As Double) As Int32
 
         ' Only an exact match on a page's right edge counts; any other x gives 0.
-        Dim rows() As DataRow = dtPages.Select(" x + width = " & x & " And y <= " & y & " And y + height >= " & y)
+        Dim rows() As DataRow = dtPages.Select(" x + width = " & x.ToString(CultureInfo.InvariantCulture) & " And y <= " & y.ToString(CultureInfo.InvariantCulture) & " And y + height >= " & y.ToString(CultureInfo.InvariantCulture))
 
         For inDex As Int16 = 0 To rows.Length - 1
             Return rows(inDex).Item("pageNo")
@@ -856,7 +868,7 @@ Public Class Descendant_BookForm
     End Function
     Private Shared Function getIncrementNo(ByVal x As Double, ByVal y As Double) As Double
 
-        Dim rows() As DataRow = dtPages.Select(" y <= " & (y) & " And (y <= " & y & " And y + height >= " & y & ")")
+        Dim rows() As DataRow = dtPages.Select(" y <= " & y.ToString(CultureInfo.InvariantCulture) & " And (y <= " & y.ToString(CultureInfo.InvariantCulture) & " And y + height >= " & y.ToString(CultureInfo.InvariantCulture) & ")")
 
         Return 0
 
