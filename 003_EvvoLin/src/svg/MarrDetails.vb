@@ -24,7 +24,7 @@ Public Class MarrDetails
         drsp = dtMarriageDetails.Select("ID1 like '%" + xRefNo1 + "%' or ID2 like '%" + xRefNo1 + "%'")
 
         If drsp.Length > 0 Then
-            XRefno1Arr = xRefNo1
+            XRefno1Arr = "ID1 like '%" + xRefNo1 + "%' or ID2 like '%" + xRefNo1 + "%'"
 
             Dim dvMarriages As New DataView(dtMarriageDetails, XRefno1Arr, "MarrDate DESC", DataViewRowState.CurrentRows)
 
