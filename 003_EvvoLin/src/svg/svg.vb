@@ -24,11 +24,11 @@ Public Class svgImage
         'Create an Image object and set it to the file
         originalImg = New Drawing.Bitmap(filename)
         ' Scales the longer side to the box value and keeps the aspect ratio; 400x200 with
-        ' boxHeight 15 gives ratio 0.0375, so 15x8.
+        ' boxWidth 15 gives ratio 0.0375, so 15x8.
         If originalImg.Height < originalImg.Width Then
-            ratio = boxHeight / originalImg.Width
+            ratio = boxWidth / originalImg.Width
         Else
-            ratio = boxWidth / originalImg.Height
+            ratio = boxHeight / originalImg.Height
         End If
         'Shrink the image using the dimensions
         ImgWidth = CInt(ratio * originalImg.Width)
