@@ -1,4 +1,5 @@
 Imports System.Text
+Imports System.Globalization
 
 Namespace svg
 Public Class svgElement
@@ -43,12 +44,12 @@ Public Class svgElement
         doctypestr = "<!DOCTYPE svg PUBLIC ""-//W3C//DTD SVG 1.1//EN"" ""http://www.w3.org/Graphics/SVG/1.1/DTD/svg11.dtd"">"
         ' SVG reads the four viewBox numbers as min-x, min-y, width and height, so x2 and y2 fill
         ' the width and height slots, not a second corner. For 0, 0, 800, 600 the attribute is
-        ' viewBox="0px 0px 800px 600px ". Double.ToString follows the current culture, so where
+        ' viewBox="0 0 800 600". Double.ToString follows the current culture, so where
         ' the decimal separator is a comma, fractional values are written with commas.
-        viewBox = "<svg viewBox=""" & x1.ToString & "px " & _
-                                      y1.ToString & "px " & _
-                                      x2.ToString & "px " & _
-                                      y2.ToString & "px " & _
+        viewBox = "<svg viewBox=""" & x1.ToString & " " & _
+                                      y1.ToString & " " & _
+                                      x2.ToString & " " & _
+                                      y2.ToString & _
                                       """ xmlns=""http://www.w3.org/2000/svg"">"
         g.Append(xmlstr & vbCrLf)
         g.Append(typestr & vbCrLf)
@@ -63,10 +64,10 @@ Public Class svgElement
         ' preserveAspectRatio="none" lets the viewer stretch the drawing unevenly to fill the
         ' viewport, and zoomAndPan="disable" turns off user zoom and pan. Only the start tag is
         ' returned, and it must later be closed with footer.
-        viewBox = "<svg viewBox=""" & x1.ToString & "px " & _
-                              y1.ToString & "px " & _
-                              x2.ToString & "px " & _
-                              y2.ToString & "px " & _
+        viewBox = "<svg viewBox=""" & x1.ToString & " " & _
+                              y1.ToString & " " & _
+                              x2.ToString & " " & _
+                              y2.ToString & _
                               """ xmlns=""http://www.w3.org/2000/svg""" & _
                               "  preserveAspectRatio=""none""  zoomAndPan=""disable"">"
         g.Append(viewBox & vbCrLf)
@@ -119,7 +120,7 @@ Public Class svgElement
         cornerX = " x=" & Chr(34) & x & Chr(34)
         cornerY = " y=" & Chr(34) & y & Chr(34)
         ' rx and ry are always written, and the default of 0 gives square corners. Numbers are
-        ' converted to text with the current culture, as with every number in this class.
+        ' converted to text with the current culture, as with most numbers in this class.
         roundX = " rx=" & Chr(34) & rx & Chr(34)
         roundY = " ry=" & Chr(34) & ry & Chr(34)
         widthstr = " width=" & Chr(34) & width & Chr(34)
@@ -304,8 +305,8 @@ Public Class svgElement
 
         ' Points are written as "x,y" pairs separated by spaces. For (0,0) and (10,5) the list is
         ' "0,0 10,5". The other polyline overloads use the same format with more points.
-        xy1 = x1 & "," & y1
-        xy2 = x2 & "," & y2
+        xy1 = x1.ToString(CultureInfo.InvariantCulture) & "," & y1.ToString(CultureInfo.InvariantCulture)
+        xy2 = x2.ToString(CultureInfo.InvariantCulture) & "," & y2.ToString(CultureInfo.InvariantCulture)
         xyset = xy1 & " " & xy2
 
         g.Append("<polyline" & fillstr & strokestr & widthstr & " points=" & Chr(34) & xyset & Chr(34) & " />" & vbCrLf)
@@ -362,11 +363,11 @@ Public Class svgElement
     End Function
 
     Shared Function group(ByRef id As String, ByVal x As Double, ByVal y As Double) As String
-        Dim frag As String
-        id = " id=" & Chr(34) & id & Chr(34)
+        Dim frag, idstr As String
+        idstr = " id=" & Chr(34) & id & Chr(34)
         frag = Chr(34) & "translate(" & x & "," & y & ")" & Chr(34) & "> "
         g = New StringBuilder
-        g.Append("<g" & id & " transform=" & frag & vbCrLf)
+        g.Append("<g" & idstr & " transform=" & frag & vbCrLf)
         Return g.ToString
     End Function
     Shared Function group(ByVal x As Double, ByVal y As Double) As String
@@ -556,9 +557,13 @@ Public Class svgElement
                            ByVal x6 As Double, ByVal y6 As Double, _
                            ByVal x7 As Double, ByVal y7 As Double, _
                            ByVal x8 As Double, ByVal y8 As Double) As String
-        Dim xy1, xy2, xy3, xy4, xy5, xy6, xy7, xy8, xyset As String
+        Dim fillstr, strokestr, widthstr, xy1, xy2, xy3, xy4, xy5, xy6, xy7, xy8, xyset As String
 
         g = New StringBuilder
+
+        fillstr = " fill=" & Chr(34) & fill.ToString & Chr(34)
+        strokestr = " stroke=" & Chr(34) & stroke.ToString & Chr(34)
+        widthstr = " stroke-width=" & Chr(34) & stroke_width & Chr(34)
 
         xy1 = x1 & "," & y1
         xy2 = x2 & "," & y2
@@ -571,9 +576,8 @@ Public Class svgElement
         xy8 = x8 & "," & y8
         xyset = xy1 & " " & xy2 & " " & xy3 & " " & xy4 & " " & xy5 & " " & xy6 & " " & xy7 & " " & xy8
 
-        ' No fill, stroke or class is written, so SVG defaults apply unless a stylesheet rule
-        ' matches polyline: a black fill and no stroke.
-        g.Append("<polyline points=" & Chr(34) & xyset & Chr(34) & " />" & vbCrLf)
+        ' The passed fill, stroke and stroke width are written as attributes; no class is written.
+        g.Append("<polyline" & fillstr & strokestr & widthstr & " points=" & Chr(34) & xyset & Chr(34) & " />" & vbCrLf)
         Return g.ToString
     End Function
 
@@ -587,10 +591,10 @@ Public Class svgElement
 
         g = New StringBuilder
 
-        xy1 = x1 & "," & y1
-        xy2 = x2 & "," & y2
-        xy3 = x3 & "," & y3
-        xy4 = x4 & "," & y4
+        xy1 = x1.ToString(CultureInfo.InvariantCulture) & "," & y1.ToString(CultureInfo.InvariantCulture)
+        xy2 = x2.ToString(CultureInfo.InvariantCulture) & "," & y2.ToString(CultureInfo.InvariantCulture)
+        xy3 = x3.ToString(CultureInfo.InvariantCulture) & "," & y3.ToString(CultureInfo.InvariantCulture)
+        xy4 = x4.ToString(CultureInfo.InvariantCulture) & "," & y4.ToString(CultureInfo.InvariantCulture)
 
 
         ' Draws four points as one polyline styled by class. For an elbow from a parent at (0,0)
