@@ -16,7 +16,7 @@ Namespace Graph
         Public Shared Function allpersons() As DataTable
             Dim sdttable_1 As DataTable
 			sdttable_1 = dvIndividual.Table
-            For i As Int16 = 0 To sdttable_1.Rows.Count - 1
+            For i As Integer = 0 To sdttable_1.Rows.Count - 1
                 AgeofDeathEvent(CInt(sdttable_1.Rows(i)("IndividualRecordID")))
             Next
             Return dtTable
