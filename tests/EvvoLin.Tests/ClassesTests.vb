@@ -59,6 +59,51 @@ Public Class ClassesTests
     End Sub
 
     ''' <summary>
+    ''' Duration of marriage counts each of a person's marriages with its own dates: his first
+    ''' marriage (1950, divorced 1960) is counted at ten years, his second (1970, not ended) not.
+    ''' </summary>
+    <Fact>
+    Public Sub DurationOfMarriageCountsEachMarriageWithItsOwnDates()
+        TestFamily.Open("Statistics")
+        Dim john As Integer = TestFamily.AddPerson("John", "Smith", "Male")
+        MainWindow.Exec("INSERT INTO tbl_FamilyRecords (HUSBID, MARRDATE, DIVDATE) VALUES (@h, @m, @d)", john, "01 JUN 1950", "01 JUN 1960")
+        MainWindow.Exec("INSERT INTO tbl_FamilyRecords (HUSBID, MARRDATE) VALUES (@h, @m)", john, "01 JUN 1970")
+
+        Dim dt As DataTable = Includes.populate(Options.Graph_DurationOfMarriage, Include.Descendant, john, False)
+        Assert.Equal(1, CInt(dt.Rows(0)("2")))
+    End Sub
+
+    ''' <summary>
+    ''' Age at first marriage is counted in whole years: born 20 Dec 1990 and married 10 Jan 2015,
+    ''' he is 24, in the band 20-24.
+    ''' </summary>
+    <Fact>
+    Public Sub AgeAtFirstMarriageCountsWholeYears()
+        TestFamily.Open("Statistics")
+        Dim tom As Integer = TestFamily.AddPerson("Tom", "Hill", "Male")
+        Dim ann As Integer = TestFamily.AddPerson("Ann", "Hill")
+        MainWindow.Exec("UPDATE tbl_IndividualRecords SET BIRTDATE = @d WHERE IndividualRecordID = @id", "20 DEC 1990", tom)
+        Dim family As Integer = MainWindow.Exec("INSERT INTO tbl_FamilyRecords (HUSBID, WIFEID, MARRDATE) VALUES (@h, @w, @d)", tom, ann, "10 JAN 2015")
+        businessDB.tblSpouseToFamilyLink.AddParent(tom, Tags.HUSB, family)
+        businessDB.tblSpouseToFamilyLink.AddParent(ann, Tags.WIFE, family)
+
+        Dim dt As DataTable = Includes.populate(Options.Graph_AgeAtFirstMarriage, Include.Descendant, tom, False)
+        Assert.Equal(1, CInt(dt.Rows(0)("M4")))
+        Assert.Equal(0, CInt(dt.Rows(0)("M5")))
+    End Sub
+
+    ''' <summary>A marriage with a date but no place gives its date and an empty place for the charts.</summary>
+    <Fact>
+    Public Sub MarriageWithoutPlaceGivesItsDate()
+        TestFamily.Open("Statistics")
+        Dim family As Integer = MainWindow.Exec("INSERT INTO tbl_FamilyRecords (MARRDATE) VALUES (@d)", "10 JUN 1970")
+
+        Dim info As MarrDetailsInfo = MarrDetails.getMarrDetails(businessDB.tblFamilyRecords.MarriageDetails().Tables(0), CStr(family))
+        Assert.Equal("10 JUN 1970", info.MARRDATE)
+        Assert.Equal("", info.MARRADDR)
+    End Sub
+
+    ''' <summary>
     ''' ANSEL writes the mark before its letter (E2 acute, E8 umlaut); A2 is the letter Ø.
     ''' </summary>
     <Fact>
