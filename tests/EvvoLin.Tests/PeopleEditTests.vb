@@ -77,6 +77,30 @@ Public Class PeopleEditTests
     End Sub
 
     ''' <summary>
+    ''' An address added through the person screen's address panel stays chosen, so Save Record
+    ''' stores it with the person.
+    ''' </summary>
+    <Fact>
+    Public Sub AddressAddedOnThePersonScreenIsStoredWithThePerson()
+        TestFamily.Open("PersonAddress")
+        businessDB.tblAddresses.add(New businessInfo.tblAddresses With {.Address = "Akersgata 2"})
+        Dim id As Integer = TestFamily.AddPerson("Ada", "Lovell")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            Dim person As frmIndividualRec = OpenPerson(f, id)
+            Raise(person.btnAddress, "OnClick", EventArgs.Empty)
+            person.frmAddAddress.txtAddress.Text = "Storgata 1"
+            person.frmAddAddress.btnSave.PerformClick()
+            person.btnSave.PerformClick()
+
+            Dim address As Object = MainWindow.Scalar("SELECT AddressID FROM tbl_Addresses WHERE Address = @a", "Storgata 1")
+            Assert.Equal(address, MainWindow.Scalar("SELECT AddressID FROM tbl_IndividualRecords WHERE IndividualRecordID = @id", id))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' P12: Data > Compare loads two people without notes (no error box), and Merge, answered Yes,
     ''' copies the source's ticked alternate name to the destination.
     ''' </summary>
