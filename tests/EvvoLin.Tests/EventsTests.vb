@@ -107,6 +107,20 @@ Public Class EventsTests
         End Try
     End Sub
 
+    ''' <summary>A type added under a description the list has already is refused with a message (E1).</summary>
+    <Fact>
+    Public Sub EventTypeIsNotAddedTwice()
+        TestFamily.Open("TypeTwice")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            AddEventType(f, "mnuIndividualEvent", "Apprenticeship")
+            AddEventType(f, "mnuIndividualEvent", "Apprenticeship")
+            Assert.Equal(1, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_Events WHERE Description = @d", "Apprenticeship"))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' An event type with no description is not saved; an edit to the description another type has
     ''' is refused with a message (E1–E3's rules).
