@@ -181,6 +181,28 @@ Public Class PeopleTests
     End Sub
 
     ''' <summary>
+    ''' Data > Common ancestors in a family file whose family records are numbered past 32767: two
+    ''' siblings' common ancestor is still their father (P13).
+    ''' </summary>
+    <Fact>
+    Public Sub CommonAncestorIsFoundPastFamilyRecord32767()
+        TestFamily.Open("LargeAncestor")
+        MainWindow.Exec("INSERT INTO tbl_FamilyRecords (FamilyRecordID) VALUES (40000)")
+        Dim ids() As Integer = MakeFamily()
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            MainWindow.Click(f, "mnuData2", "mnuCommonAncestors")
+            Dim search As frmCommonAncestor = MainWindow.Child(Of frmCommonAncestor)(f)
+            SelectRow(search.lstIndividual1, ids(2))
+            SelectRow(search.lstIndividual2, ids(3))
+            search.btnSearch.PerformClick()
+            Assert.Equal("Hans Roth (" & ids(0) & ")", search.cboCommonAnc.Text)
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Save Record on a new person without any name stores nothing; a name the
     ''' family already has opens frmDuplicateRecord, whose Cancel stores nothing and whose "add this
     ''' name" stores a second person (P2's rules).
