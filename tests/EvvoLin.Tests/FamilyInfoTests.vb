@@ -48,6 +48,32 @@ Public Class FamilyInfoTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' SR3: Add note on a new family citation with no master source chosen stores no note, since
+    ''' the citation it would belong to is not stored.
+    ''' </summary>
+    <Fact>
+    Public Sub NoteOfAnUnsavedFamilyCitationIsNotStored()
+        Couple("CitationNote")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            Dim info As frmFamilyInfo = OpenFamilyInfo(f)
+            Raise(info.lnkInd_AddSource, "OnClick")
+            MainWindow.Respond = Function(box)
+                                     Dim editor As frmNotesEditor = TryCast(box, frmNotesEditor)
+                                     If editor Is Nothing Then Return False
+                                     editor.rtfNote.Text = "Banns read"
+                                     MainWindow.ToolItem(editor, "btnClose").PerformClick()
+                                     Return True
+                                 End Function
+            Raise(info.frmFamilySourceCitation.lnkInd_AddNote, "OnClick")
+
+            Assert.Equal(0, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_Notes WHERE Del = 0"))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
     ''' <summary>N1: Add note on the panel, text typed in the note editor, Close: the family's note is stored and listed.</summary>
     <Fact>
     Public Sub FamilyNoteIsStoredWhenTheNoteEditorCloses()
