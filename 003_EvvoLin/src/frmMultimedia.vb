@@ -180,8 +180,8 @@ Public Class frmMultimedia
 
             '/ validation
             '/----------------------------------------------------------------
-            If .txtTitle.Text.Trim = "" Then .errProvider.SetIconAlignment(.txtTitle, ErrorIconAlignment.MiddleLeft)
-            If .txtFileName.Text.Trim = "" Then .errProvider.SetIconAlignment(.txtFileName, ErrorIconAlignment.MiddleLeft)
+            If .txtTitle.Text.Trim = "" Then .errProvider.SetIconAlignment(.txtTitle, ErrorIconAlignment.MiddleLeft) : .errProvider.SetError(.txtTitle, "Multimedia Title required")
+            If .txtFileName.Text.Trim = "" Then .errProvider.SetIconAlignment(.txtFileName, ErrorIconAlignment.MiddleLeft) : .errProvider.SetError(.txtFileName, "Filename required")
 
             ' If either required field is empty, nothing is saved and the form stays open. This
             ' also applies when Cancel answers Yes.
