@@ -142,9 +142,11 @@ Public Class frmMultimediaSource
             errProvider.SetError(txtFileName, Nothing)
             If txtTitle.Text.Trim = "" Then
                 errProvider.SetIconAlignment(txtTitle, ErrorIconAlignment.MiddleLeft)
+                errProvider.SetError(txtTitle, "Multimedia Title required")
             End If
             If txtFileName.Text.Trim = "" Then
                 errProvider.SetIconAlignment(txtFileName, ErrorIconAlignment.MiddleLeft)
+                errProvider.SetError(txtFileName, "Filename required")
             End If
             ' A blank title or file name stops the save, so nothing is written and the form stays
             ' open.
