@@ -245,4 +245,43 @@ Public Class GedcomTests
         End Try
     End Sub
 
+    ''' <summary>Imports the records, between a header and a trailer, with "Add to Family" into the open family.</summary>
+    Private Shared Sub ImportIntoTheFamily(ByVal ParamArray records() As String)
+        Dim ged As String = Path.Combine(Path.GetTempPath(), "evvolin-" & Guid.NewGuid.ToString("N") & ".ged")
+        File.WriteAllText(ged, String.Join(vbCrLf, {"0 HEAD", "1 SOUR TEST", "1 CHAR UTF-8"}.Concat(records).Concat({"0 TRLR"})) & vbCrLf)
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            MainWindow.Click(f, "mnuFile", "mnuGedcom")
+            Dim window As frmImportExport = MainWindow.Child(Of frmImportExport)(f)
+            window.optAddToFamily.Checked = True
+            MainWindow.Respond = Function(box) Answer(box, ged, "")
+            MainWindow.Find(Of Button)(window, "btnImport").PerformClick()
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A name whose surname lacks its closing slash is stored with that surname, and the age is
+    ''' counted in whole years lived (a June birthday not yet reached at a death in March).
+    ''' </summary>
+    <Fact>
+    Public Sub ImportStoresANameWithoutItsClosingSlashAndTheAgeAtDeath()
+        TestFamily.Open("GedName")
+        ImportIntoTheFamily("0 @I1@ INDI", "1 NAME Rosa /Vega", "1 SEX F", "1 BIRT", "2 DATE 10 JUN 1900", "1 DEAT", "2 DATE 5 MAR 1950")
+
+        Assert.Equal(1, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_PersonalName WHERE GivenName = @given AND Surname = @surname", "Rosa", "Vega"))
+        Assert.Equal(49, CInt(MainWindow.Scalar("SELECT Age FROM tbl_IndividualRecords WHERE del = 0")))
+    End Sub
+
+    ''' <summary>A blank line after a tag the import skips does not stop it: the person after it comes in too.</summary>
+    <Fact>
+    Public Sub ImportGoesOnPastABlankLineAfterASkippedTag()
+        TestFamily.Open("GedBlank")
+        ImportIntoTheFamily("0 @I1@ INDI", "1 NAME Rosa /Vega/", "1 _UID 4F2A", "", "0 @I2@ INDI", "1 NAME Pablo /Vega/")
+
+        Assert.Equal(2, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_PersonalName WHERE Surname = @surname", "Vega"))
+        Assert.DoesNotContain(MainWindow.Seen, Function(s) s.Contains("Error details"))
+    End Sub
+
 End Class
