@@ -155,6 +155,37 @@ Public Class PeopleTests
     End Sub
 
     ''' <summary>
+    ''' A person without an address, opened through Data > Search while a person with one is
+    ''' shown, is saved without the address of the person shown before.
+    ''' </summary>
+    <Fact>
+    Public Sub PersonOpenedFromSearchDoesNotTakeTheAddressShownBefore()
+        TestFamily.Open("SearchAddress")
+        Dim address As Integer = MainWindow.Exec("INSERT INTO tbl_Addresses (Address, City) VALUES (@a, @c)", "1 Main St", "Boston")
+        Dim ada As Integer = TestFamily.AddPerson("Ada", "Lovell", addressID:=address)
+        Dim ben As Integer = TestFamily.AddPerson("Ben", "Hart", "Male")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            Dim person As frmIndividualRec = OpenPerson(f, ada)
+            ModalDialog.Use(Of frmSearch)(Sub() MainWindow.Click(f, "mnuData2", "mnuSearch2"),
+                                          Sub(search)
+                                              search.cboSearchFor1.Text = "Ben"
+                                              search.chkNames.Checked = True
+                                              search.btnSearch.PerformClick()
+                                              search.lstIndividual.Items(0).Selected = True
+                                              search.btnShowData.PerformClick()
+                                          End Sub)
+            Assert.Equal("Ben", person.txtIndFName.Text)
+            person.txtIndSurname.Text = "Harte"
+            MainWindow.Find(Of Button)(person, "btnSave").PerformClick()
+            Assert.Equal("Harte", MainWindow.Scalar("SELECT Surname FROM tbl_PersonalName WHERE IndividualRecordID = @id", ben))
+            Assert.Equal(0, CInt(MainWindow.Scalar("SELECT AddressID FROM tbl_IndividualRecords WHERE IndividualRecordID = @id", ben)))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Data > Common ancestors: two siblings' common ancestor is their father, shown with the line
     ''' down to each; searches after it in the same window find again (P13).
     ''' </summary>
