@@ -76,6 +76,26 @@ Public Class PeopleEditTests
         End Try
     End Sub
 
+    ''' <summary>A name added with a suffix keeps the suffix as its suffix and no name prefix.</summary>
+    <Fact>
+    Public Sub AddedNameKeepsItsSuffixOutOfThePrefix()
+        TestFamily.Open("NameSuffix")
+        Dim id As Integer = TestFamily.AddPerson("Ada", "Lovell")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            Dim person As frmIndividualRec = OpenPerson(f, id)
+            ClickLink(person.lnkInd_AddNames)
+            person.frmPersonalName.txtNames_GivenName.Text = "Ralph"
+            person.frmPersonalName.txtNames_Surname.Text = "Milbanke"
+            person.frmPersonalName.txtNames_NameSuffix.Text = "Jr."
+            person.frmPersonalName.btnSave.PerformClick()
+
+            Assert.Equal("Jr.|", MainWindow.Scalar("SELECT NameSuffix || '|' || IFNULL(NamePrefix, '') FROM tbl_PersonalName WHERE Surname = @surname", "Milbanke"))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' An address added through the person screen's address panel stays chosen, so Save Record
     ''' stores it with the person.
