@@ -266,6 +266,21 @@ Public Class PrintoutTests
         End Try
     End Sub
 
+    ''' <summary>R2: a note of a person with no partner is listed under the notes label, not as a child.</summary>
+    <Fact>
+    Public Sub PersonListLabelsANoteAsANote()
+        Dim ids() As Integer = MakeFamily()
+        MainWindow.Exec("INSERT INTO tbl_Notes (SubmitterText, SubmitterTextTemp, OwnerID, OwnerType) VALUES (@r, @t, @o, 'IndRec')", "Farmer", "Farmer", ids(2))
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            Dim reports As frmReports = OpenPrintouts(f)
+            Dim note As String = Show(reports, reports.rdbList, 0, ids(2)).Single(Function(r) r.Contains("Farmer"))
+            Assert.Contains("|Notes|", note)
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' R15 from Tools > Validation Rules: "not married before 22" reports Mary, married at 20,
     ''' and "not married after 21" reports Carl, married at 22; the ages are those at marriage.
@@ -294,6 +309,40 @@ Public Class PrintoutTests
             Assert.Equal(2, rows.Count)
             Assert.Contains(rows, Function(r) r.Contains("Baker, Mary") AndAlso r.EndsWith(":   20"))
             Assert.Contains(rows, Function(r) r.Contains("Adams, Carl") AndAlso r.EndsWith(":   22"))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' R15: "no children before 200" reports Carl, a father of two, once, and not Mary, whose
+    ''' record is deleted.
+    ''' </summary>
+    <Fact>
+    Public Sub ValidationReportsAParentOnceAndNoDeletedPerson()
+        Dim ids() As Integer = MakeFamily()
+        Dim ann As Integer = TestFamily.AddPerson("Ann", "Adams")
+        MainWindow.Exec("UPDATE tbl_IndividualRecords SET BIRTDATE = @d WHERE IndividualRecordID = @id", "03 Mar 1977", ann)
+        MainWindow.Exec("INSERT INTO tbl_ChildToFamilyLink (IndividualRecordID, FamilyRecordID, LinkageType, [LineNo], isFamilyDefault) VALUES (@i, @f, 'Birth', 2, 1)", ann, ids(3))
+        MainWindow.Exec("UPDATE tbl_IndividualRecords SET Del = 1 WHERE IndividualRecordID = @id", ids(1))
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            Dim asked As Boolean = False
+            MainWindow.Respond = Function(box)
+                                     If TypeOf box Is frmReportPreview Then Return True
+                                     Dim rules As frmValidation = TryCast(box, frmValidation)
+                                     If rules Is Nothing OrElse asked Then Return rules IsNot Nothing
+                                     asked = True
+                                     For Each check As CheckBox In MainWindow.AllControls(rules).OfType(Of CheckBox)()
+                                         check.Checked = check Is rules.chkPersonNotHaveChildrenB4
+                                     Next
+                                     rules.txtPersonNotHaveChildrenB4.Text = "200"
+                                     rules.BeginInvoke(New Action(AddressOf rules.btnOk.PerformClick))
+                                     Return True
+                                 End Function
+            Dim rows As List(Of String) = MainWindow.ReportRows(Sub() MainWindow.Click(f, "mnuTools2", "mnuValidationRules"))
+            Assert.Equal(1, rows.Count)
+            Assert.Contains("Adams, Carl", rows(0))
         Finally
             MainWindow.Close(f)
         End Try
