@@ -147,4 +147,23 @@ Public Class SourcesTests
         End Try
     End Sub
 
+    ''' <summary>Data > Master source: a source saved with the notes box left empty stores no note (SR1).</summary>
+    <Fact>
+    Public Sub MasterSourceWithoutNotesStoresNoNote()
+        TestFamily.Open("SourceNotes")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            ModalDialog.Use(Of frmMasterSource)(Sub() MainWindow.Click(f, "mnuData2", "mnuMasterSouce"),
+                                                Sub(sources)
+                                                    sources.btnAdd.PerformClick()
+                                                    sources.frmSourceEntry.txtTitle.Text = "Census 1900"
+                                                    sources.frmSourceEntry.btnSave.PerformClick()
+                                                End Sub)
+            Assert.Equal(1, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_SourceRecords WHERE Title = @title", "Census 1900"))
+            Assert.Equal(0, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_Notes WHERE OwnerType = @type", "SouRec"))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
 End Class
