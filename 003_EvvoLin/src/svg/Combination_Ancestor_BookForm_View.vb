@@ -59,6 +59,14 @@ Public Class Combination_Ancestor_BookForm_View
             ' Rows with LevelID 0 or below get no box, but their details are still drawn below.
             If dr("LevelID") > 0 Then
                 If dr("LevelID") > recordIndex Then
+                    If isOutofPaperHeight(h + page_gutter, posY) = True Then
+                        pageY = getCurrentPage(h + page_gutter, posY)
+                        If pageY = 0 Then
+                            insertNewPage()
+                            pageY = getCurrentPage(h + page_gutter, posY)
+                        End If
+                        posY = pageY + page_gutter
+                    End If
                     dataBuilder.Append(svgElement.rect(x, posY, w, h, fill.none, stroke.black, 1, 0, 0))
                     UpdateCurrentRowLevel(dr("LevelID"), posY, True)
                 ElseIf dr("LevelID") = recordIndex Or dr("LevelID") < recordIndex Then
@@ -71,11 +79,14 @@ Public Class Combination_Ancestor_BookForm_View
                         posY = getRowLevel(dr("LevelID"))
                     End If
 
-                    ' No page row spans this box vertically, so one more row of pages is added and
-                    ' the box moves to the page top plus the gutter.
+                    ' No page row spans this box vertically, so it moves to the next lower page row,
+                    ' added first when there is none, at the page top plus the gutter.
                     If isOutofPaperHeight(h + page_gutter, posY) = True Then
-                        insertNewPage()
                         pageY = getCurrentPage(h + page_gutter, posY)
+                        If pageY = 0 Then
+                            insertNewPage()
+                            pageY = getCurrentPage(h + page_gutter, posY)
+                        End If
                         posY = pageY + page_gutter
                         hasNewPage = True
                     End If
