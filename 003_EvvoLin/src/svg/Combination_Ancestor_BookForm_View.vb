@@ -1,4 +1,5 @@
 Imports System.Text
+Imports System.Globalization
 
 Namespace svg
 Public Class Combination_Ancestor_BookForm_View
@@ -201,7 +202,7 @@ Public Class Combination_Ancestor_BookForm_View
         If isnextpage = True Then
             ' Only a page that wholly contains the marker is used. If there is none, the function
             ' returns Nothing and no label is drawn.
-            dr = dtPages.Select(" x <= " & x & " and x + width >= " & x + width & " and y <= " & y & " and y + height >= " & y + height)
+            dr = dtPages.Select(" x <= " & x.ToString(CultureInfo.InvariantCulture) & " and x + width >= " & (x + width).ToString(CultureInfo.InvariantCulture) & " and y <= " & y.ToString(CultureInfo.InvariantCulture) & " and y + height >= " & (y + height).ToString(CultureInfo.InvariantCulture))
 
             For Pg As Int16 = 0 To dr.Length - 1
                 pageNumberStr = svgElement.text(x + 1, y + 3, "arial", 2, fill.red, dr(Pg)("pageno") & postFix)
@@ -209,7 +210,7 @@ Public Class Combination_Ancestor_BookForm_View
                 Return pageNumberStr
             Next
         Else
-            dr2 = dtPages.Select(" x <= " & x & " and x + width >= " & x + width & " and y <= " & y & " and y + height >= " & y + height)
+            dr2 = dtPages.Select(" x <= " & x.ToString(CultureInfo.InvariantCulture) & " and x + width >= " & (x + width).ToString(CultureInfo.InvariantCulture) & " and y <= " & y.ToString(CultureInfo.InvariantCulture) & " and y + height >= " & (y + height).ToString(CultureInfo.InvariantCulture))
 
             For Pg As Int16 = 0 To dr2.Length - 1
                 pageNumberStr = svgElement.text(x + 1, y + 2, "arial", 2, fill.red, dr2(Pg)("pageno") & postFix)
@@ -399,7 +400,7 @@ Public Class Combination_Ancestor_BookForm_View
     End Function
     Private Function isOutofPaperHeight(ByVal h As Double, ByVal y As Double) As Boolean
         Dim dr() As DataRow
-        dr = dtPages.Select("y <= " & y & " And y + height >= " & h + y)
+        dr = dtPages.Select("y <= " & y.ToString(CultureInfo.InvariantCulture) & " And y + height >= " & (h + y).ToString(CultureInfo.InvariantCulture))
         For i As Int32 = 0 To dr.Length - 1
             Return False
         Next
@@ -448,7 +449,7 @@ Public Class Combination_Ancestor_BookForm_View
     Private Function getCurrentPage(ByVal h As Double, ByVal y As Double) As Double
         Dim dr() As DataRow
         Dim index As Double = 0
-        dr = dtPages.Select("y >= " & y & " or y + height >= " & h + y)
+        dr = dtPages.Select("y >= " & y.ToString(CultureInfo.InvariantCulture) & " or y + height >= " & (h + y).ToString(CultureInfo.InvariantCulture))
         For i As Int32 = 0 To dr.Length - 1
             index = dr(i)("y")
             Return index
@@ -614,7 +615,7 @@ Public Class Combination_Ancestor_BookForm_View
     ''' one marker. New rows go into the table the caller passed in.
     ''' </summary>
     Private Shared Sub updateBookForm(ByVal x As Double, ByVal y As Double, ByVal height As Double, ByVal width As Double, ByVal isnextpage As Boolean)
-        Dim dr() As DataRow = dtBookForm.Select(" x = " & x & " and y = " & y & " and height = " & height & " and width = " & width)
+        Dim dr() As DataRow = dtBookForm.Select(" x = " & x.ToString(CultureInfo.InvariantCulture) & " and y = " & y.ToString(CultureInfo.InvariantCulture) & " and height = " & height.ToString(CultureInfo.InvariantCulture) & " and width = " & width.ToString(CultureInfo.InvariantCulture))
         For i As Int16 = 0 To dr.Length - 1
             Exit Sub
         Next
@@ -623,7 +624,7 @@ Public Class Combination_Ancestor_BookForm_View
     Private Function getPageNo(ByVal x As Double, ByVal y As Double) As Int32
         Dim dr() As DataRow
         Dim pageNo As Int32
-        dr = dtPages.Select(" x < " & x & " And x + width >= " & x & " And y <= " & y & " And y + height >= " & y)
+        dr = dtPages.Select(" x < " & x.ToString(CultureInfo.InvariantCulture) & " And x + width >= " & x.ToString(CultureInfo.InvariantCulture) & " And y <= " & y.ToString(CultureInfo.InvariantCulture) & " And y + height >= " & y.ToString(CultureInfo.InvariantCulture))
         pageNo = 0
         For i As Int16 = 0 To dr.Length - 1
             Return dr(i)("pageNo")
