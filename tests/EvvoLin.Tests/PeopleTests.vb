@@ -154,6 +154,35 @@ Public Class PeopleTests
         End Try
     End Sub
 
+    ''' <summary>Data > Search in dates does not list a birth that was deleted from the person screen.</summary>
+    <Fact>
+    Public Sub SearchInDatesSkipsADeletedEvent()
+        TestFamily.Open("DeletedEvent")
+        Dim ids() As Integer = MakeFamily()
+        Dim birth As Integer = MainWindow.Scalar("SELECT EventID FROM tbl_Events WHERE Tag = 'BIRT'")
+        Dim events As New List(Of Integer)
+        For Each id As Integer In {ids(2), ids(3)}
+            Dim detail As Integer = businessDB.tblEventDetails.add(New businessInfo.tblEventDetails With {.EventID = birth, .EventDate = "12 MAR 1870"})
+            events.Add(businessDB.tblIndividualEvents.add(New businessInfo.tblIndividualEvents With {.EventDescription = "BIRT", .IndividualRecordID = id, .EventDetailID = detail}))
+        Next
+        BusinessRules.isDeleted("tbl_IndividualEvents", "IndividualEventID", events(1), False, "BIRT", ids(3))
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            Dim found As List(Of String) = Nothing
+            ModalDialog.Use(Of frmSearch)(Sub() MainWindow.Click(f, "mnuData2", "mnuSearch2"),
+                                          Sub(search)
+                                              search.cboSearchFor1.Text = "1870"
+                                              search.chkDates.Checked = True
+                                              search.btnSearch.PerformClick()
+                                              found = MainWindow.Rows(search.lstIndividual)
+                                          End Sub)
+            Assert.Single(found)
+            Assert.StartsWith(ids(2) & "|", found(0))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' A person without an address, opened through Data > Search while a person with one is
     ''' shown, is saved without the address of the person shown before.
