@@ -97,6 +97,23 @@ Public Class StatisticsTests
         End Try
     End Sub
 
+    ''' <summary>G1: a child taken out of a family is no longer counted for that marriage.</summary>
+    <Fact>
+    Public Sub ChildrenPerMarriageSkipsARemovedChild()
+        MakeFamilies()
+        Dim family As Integer = MainWindow.Scalar("SELECT MAX(FamilyRecordID) FROM tbl_FamilyRecords")
+        Dim child As Integer = MainWindow.Scalar("SELECT IndividualRecordID FROM tbl_ChildToFamilyLink WHERE FamilyRecordID = @f AND [LineNo] = 2", family)
+        businessDB.tblChildToFamilyLink.disconnect(child, family)
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            Dim statistics As frmStatistics = OpenStatistics(f)
+            statistics.optChildrenPerMarriage.Checked = True
+            Assert.Equal({"Red|2|1", "Red|1|2"}, Graph(statistics, New List(Of String)))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
     ''' <summary>G3: the graph's print preview shows the graph's picture and its legend.</summary>
     <Fact>
     Public Sub GraphPrintPreviewShowsThePictureAndLegend()
