@@ -97,6 +97,15 @@ Public Class FamilyInfoTests
         End Try
     End Sub
 
+    ''' <summary>An ended partnership's date is stored in the family record's END columns, where the family list reads it.</summary>
+    <Fact>
+    Public Sub EndedPartnershipDateIsStoredOnTheFamilyRecord()
+        Dim family As Integer = Couple("Ended")
+        businessDB.tblFamilyRecords.update_Event(family, 0, "ENDD", "1 Mar 1950", "", "")
+        Dim row As DataRow = businessDB.tblFamilyRecords.Familysel().Tables(0).Select("FamilyRecordID = " & family)(0)
+        Assert.Equal("1 Mar 1950", row("ENDDATE"))
+    End Sub
+
     ''' <summary>A new family with a husband and a wife, linked as the family view links them; returns the family's id.</summary>
     Private Function Couple(ByVal name As String) As Integer
         TestFamily.Open(name)
