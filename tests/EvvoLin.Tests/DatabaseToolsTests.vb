@@ -34,7 +34,7 @@ Public Class DatabaseToolsTests
         list.GetType().GetMethod("Select", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, {GetType(Integer), GetType(Integer), GetType(Keys)}, Nothing).Invoke(list, New Object() {row, 0, Keys.None})
     End Sub
 
-    ''' <summary>D1: File > Database shows the family's counts and file; Close saves owner and information to dbinfo.txt.</summary>
+    ''' <summary>File > Database shows the family's counts and file; Close saves owner and information to dbinfo.txt.</summary>
     <Fact>
     Public Sub DatabaseInformationShowsTheCountsAndCloseSavesTheOwner()
         TestFamily.Open("Info")
@@ -56,7 +56,7 @@ Public Class DatabaseToolsTests
     End Sub
 
     ''' <summary>
-    ''' D2 and D3: Backup zips the family file and its files folder into the backup folder and lists
+    ''' Backup zips the family file and its files folder into the backup folder and lists
     ''' the backup; Restore of that row brings back a file deleted since.
     ''' </summary>
     <Fact>
@@ -88,7 +88,7 @@ Public Class DatabaseToolsTests
         End Try
     End Sub
 
-    ''' <summary>D4: Compact and repair writes the family file anew without the space of deleted rows, and keeps its people.</summary>
+    ''' <summary>Compact and repair writes the family file anew without the space of deleted rows, and keeps its people.</summary>
     <Fact>
     Public Sub CompactShrinksTheFamilyFileAndKeepsItsPeople()
         Dim familyFile As String = TestFamily.Open("Compact")
@@ -111,7 +111,7 @@ Public Class DatabaseToolsTests
     End Sub
 
     ''' <summary>
-    ''' D5: Start merge of another family of the list (answered Yes) adds its people to the open family,
+    ''' Start merge of another family of the list (answered Yes) adds its people to the open family,
     ''' each event of theirs on its own person with its own date, and leaves the open family's events as they were.
     ''' </summary>
     <Fact>
@@ -147,7 +147,7 @@ Public Class DatabaseToolsTests
     End Sub
 
     ''' <summary>
-    ''' D7: Tools > Calendar lists the family's events of the picked day and month (any year), in
+    ''' Tools > Calendar lists the family's events of the picked day and month (any year), in
     ''' the date format of the options, and marks the days that have events.
     ''' </summary>
     <Fact>
@@ -176,7 +176,7 @@ Public Class DatabaseToolsTests
     End Sub
 
     ''' <summary>
-    ''' D6: Tools > Convert date turns Julian day 2451544.5 (midnight) back into 1 Jan 2000 at
+    ''' Tools > Convert date turns Julian day 2451544.5 (midnight) back into 1 Jan 2000 at
     ''' midnight, and 2451545 (noon) into 12:00 (Gregorian to Julian is FormsTests' ConvertDate test).
     ''' </summary>
     <Fact>

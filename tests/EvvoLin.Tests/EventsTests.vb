@@ -40,7 +40,7 @@ Public Class EventsTests
         Return CStr(MainWindow.Scalar("SELECT Tag || ' ' || CAST(isIndividual AS INTEGER) || CAST(isFamily AS INTEGER) || CAST(isAttribute AS INTEGER) FROM tbl_Events WHERE Description = @d", name))
     End Function
 
-    ''' <summary>Data > Individual event definition: a new type is an individual EVEN (E1).</summary>
+    ''' <summary>Data > Individual event definition: a new type is an individual EVEN.</summary>
     <Fact>
     Public Sub IndividualEventTypeIsAdded()
         TestFamily.Open("IndType")
@@ -54,7 +54,7 @@ Public Class EventsTests
         End Try
     End Sub
 
-    ''' <summary>Data > Family event definition: a new type is a family EVEN (E2).</summary>
+    ''' <summary>Data > Family event definition: a new type is a family EVEN.</summary>
     <Fact>
     Public Sub FamilyEventTypeIsAdded()
         TestFamily.Open("FamType")
@@ -68,7 +68,7 @@ Public Class EventsTests
         End Try
     End Sub
 
-    ''' <summary>Data > Individual attribute definition: a new type is an attribute EVEN (E3).</summary>
+    ''' <summary>Data > Individual attribute definition: a new type is an attribute EVEN.</summary>
     <Fact>
     Public Sub AttributeTypeIsAdded()
         TestFamily.Open("AttrType")
@@ -123,7 +123,7 @@ Public Class EventsTests
 
     ''' <summary>
     ''' An event type with no description is not saved; an edit to the description another type has
-    ''' is refused with a message (E1–E3's rules).
+    ''' is refused with a message.
     ''' </summary>
     <Fact>
     Public Sub EventTypeNeedsADescriptionOfItsOwn()
@@ -159,7 +159,7 @@ Public Class EventsTests
 
     ''' <summary>
     ''' A person's event is not saved without an event type, nor with a date that does not exist
-    ''' (marked on the date box); an approximate date is taken (E4's rules).
+    ''' (marked on the date box); an approximate date is taken.
     ''' </summary>
     <Fact>
     Public Sub PersonEventNeedsATypeAndARealDate()

@@ -2,7 +2,7 @@ Imports System.IO
 Imports Xunit
 
 ''' <summary>
-''' The File menu's family jobs (FD1–FD4): a family is a folder holding a .ge7 file of its name.
+''' The File menu's family jobs: a family is a folder holding a .ge7 file of its name.
 ''' </summary>
 Public Class FamilyFilesTests
 

@@ -7,7 +7,7 @@ Imports Xunit
 ''' </summary>
 Public Class FamilyInfoTests
 
-    ''' <summary>E5: Add event on the panel, Marriage with a date, Save: the family event is stored and listed.</summary>
+    ''' <summary>Add event on the panel, Marriage with a date, Save: the family event is stored and listed.</summary>
     <Fact>
     Public Sub MarriageEventIsStoredThroughTheFamilyInformationPanel()
         Dim family As Integer = Couple("Marriage")
@@ -27,7 +27,7 @@ Public Class FamilyInfoTests
         End Try
     End Sub
 
-    ''' <summary>SR3: Add source citation on the panel, a master source and a page, no date, Save: the family's citation is stored with its date empty and listed.</summary>
+    ''' <summary>Add source citation on the panel, a master source and a page, no date, Save: the family's citation is stored with its date empty and listed.</summary>
     <Fact>
     Public Sub FamilyCitationIsStoredThroughTheFamilyInformationPanel()
         Dim family As Integer = Couple("Citation")
@@ -49,7 +49,7 @@ Public Class FamilyInfoTests
     End Sub
 
     ''' <summary>
-    ''' SR3: Add note on a new family citation with no master source chosen stores no note, since
+    ''' Add note on a new family citation with no master source chosen stores no note, since
     ''' the citation it would belong to is not stored.
     ''' </summary>
     <Fact>
@@ -74,7 +74,7 @@ Public Class FamilyInfoTests
         End Try
     End Sub
 
-    ''' <summary>N1: Add note on the panel, text typed in the note editor, Close: the family's note is stored and listed.</summary>
+    ''' <summary>Add note on the panel, text typed in the note editor, Close: the family's note is stored and listed.</summary>
     <Fact>
     Public Sub FamilyNoteIsStoredWhenTheNoteEditorCloses()
         Dim family As Integer = Couple("Notes")

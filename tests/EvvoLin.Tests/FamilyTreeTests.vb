@@ -1,7 +1,7 @@
 Imports System.IO
 Imports Xunit
 
-''' <summary>View > Family Tree (T1): the whole family as GEDCOM for the external tree viewer.</summary>
+''' <summary>View > Family Tree: the whole family as GEDCOM for the external tree viewer.</summary>
 Public Class FamilyTreeTests
 
     <Fact>

@@ -3,11 +3,11 @@ Imports GlacialComponents.Controls
 
 ''' <summary>
 ''' The family view (Data > Family Records) behind the licence check, on a family of the test's
-''' making: one test a job (F1–F9 of the jobs survey).
+''' making: one test a job.
 ''' </summary>
 Public Class FamilyViewTests
 
-    ''' <summary>F1: Data > Family Records on a person shows the parents, grandparents, partner and children.</summary>
+    ''' <summary>Data > Family Records on a person shows the parents, grandparents, partner and children.</summary>
     <Fact>
     Public Sub TheFamilyViewShowsThePersonsRelatives()
         TestFamily.Open("View")
@@ -32,7 +32,7 @@ Public Class FamilyViewTests
         End Try
     End Sub
 
-    ''' <summary>F2: a person dragged from the register onto the partner list becomes the person's partner; a second drop of the same person is refused.</summary>
+    ''' <summary>A person dragged from the register onto the partner list becomes the person's partner; a second drop of the same person is refused.</summary>
     <Fact>
     Public Sub APersonDroppedOnThePartnerListIsLinkedAsPartner()
         TestFamily.Open("Drop")
@@ -53,7 +53,7 @@ Public Class FamilyViewTests
         End Try
     End Sub
 
-    ''' <summary>F3: a partner added with the family view's Add button and saved on the person screen is linked to the person.</summary>
+    ''' <summary>A partner added with the family view's Add button and saved on the person screen is linked to the person.</summary>
     <Fact>
     Public Sub APartnerAddedFromTheFamilyViewIsLinkedToThePerson()
         TestFamily.Open("AddRelative")
@@ -83,7 +83,7 @@ Public Class FamilyViewTests
     End Sub
 
     ''' <summary>
-    ''' F3's other flags: a child of a person with a partner is linked to the couple picked in the
+    ''' The family view's other add flags: a child of a person with a partner is linked to the couple picked in the
     ''' partner chooser (frmPartnersAdd), as Adopted; a child of a person whose family has one parent
     ''' joins that family, offered as "(1) ?"; a father joins the family of the person's mother.
     ''' </summary>
@@ -123,7 +123,7 @@ Public Class FamilyViewTests
         End Try
     End Sub
 
-    ''' <summary>F4: the partner's Edit button opens the person screen on the partner.</summary>
+    ''' <summary>The partner's Edit button opens the person screen on the partner.</summary>
     <Fact>
     Public Sub EditPartnerOpensThePersonScreenOnThePartner()
         TestFamily.Open("EditRelative")
@@ -142,7 +142,7 @@ Public Class FamilyViewTests
         End Try
     End Sub
 
-    ''' <summary>F5: Disconnect on a partner, answered Yes, unlinks the couple and removes their childless family.</summary>
+    ''' <summary>Disconnect on a partner, answered Yes, unlinks the couple and removes their childless family.</summary>
     <Fact>
     Public Sub DisconnectPartnerUnlinksTheCouple()
         TestFamily.Open("Disconnect")
@@ -162,7 +162,7 @@ Public Class FamilyViewTests
         End Try
     End Sub
 
-    ''' <summary>F6: Parents link on the father's box changes the person's link to the parents to Adopted.</summary>
+    ''' <summary>Parents link on the father's box changes the person's link to the parents to Adopted.</summary>
     <Fact>
     Public Sub ParentsLinkChangesTheLinkageType()
         TestFamily.Open("ParentsLink")
@@ -187,7 +187,7 @@ Public Class FamilyViewTests
         End Try
     End Sub
 
-    ''' <summary>F7: "Move One Step Up" on the second partner makes that partner the first.</summary>
+    ''' <summary>"Move One Step Up" on the second partner makes that partner the first.</summary>
     <Fact>
     Public Sub MoveUpMakesTheSecondPartnerTheFirst()
         TestFamily.Open("Reorder")
@@ -208,7 +208,7 @@ Public Class FamilyViewTests
         End Try
     End Sub
 
-    ''' <summary>F8: the family information tab lists the person's partner for the marriage details.</summary>
+    ''' <summary>The family information tab lists the person's partner for the marriage details.</summary>
     <Fact>
     Public Sub FamilyInformationTabListsThePartner()
         TestFamily.Open("FamilyInfo")
@@ -225,7 +225,7 @@ Public Class FamilyViewTests
         End Try
     End Sub
 
-    ''' <summary>F9: the family view's Printout shows the person's family group in the report viewer.</summary>
+    ''' <summary>The family view's Printout shows the person's family group in the report viewer.</summary>
     <Fact>
     Public Sub PrintoutShowsTheFamilyGroup()
         TestFamily.Open("Printout")

@@ -3,7 +3,7 @@ Imports System.Reflection
 Imports Xunit
 
 ''' <summary>
-''' The Help menu's jobs (H1–H4, H6) behind the licence check. H5 (Help > About) is
+''' The Help menu's jobs behind the licence check. Help > About is
 ''' MainWindowTests.SaveRecordStoresANewPersonAndAboutOpensFrmAbout.
 ''' </summary>
 Public Class HelpTests

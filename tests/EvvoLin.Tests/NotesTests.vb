@@ -4,11 +4,11 @@ Imports GlacialComponents.Controls
 
 ''' <summary>
 ''' The notes editor behind the licence check, opened for a person of a family of the test's
-''' making: N2 (note text loaded from a file) and N3 (shared notes).
+''' making: the note text loaded from a file and the shared notes.
 ''' </summary>
 Public Class NotesTests
 
-    ''' <summary>N2: Open in the notes editor loads a text file into the note, which Close saves for the person.</summary>
+    ''' <summary>Open in the notes editor loads a text file into the note, which Close saves for the person.</summary>
     <Fact>
     Public Sub OpenLoadsATextFileIntoTheNote()
         Dim familyFile As String = TestFamily.Open("NoteFile")
@@ -49,7 +49,7 @@ Public Class NotesTests
         End Try
     End Sub
 
-    ''' <summary>N3: the editor's "Search Shared Notes..." link opens frmSharedNotes for the note's person, and the shared note picked there becomes the person's.</summary>
+    ''' <summary>The editor's "Search Shared Notes..." link opens frmSharedNotes for the note's person, and the shared note picked there becomes the person's.</summary>
     <Fact>
     Public Sub SharedNotesLinkOpensTheSharedNotesForTheOwner()
         TestFamily.Open("SharedNote")

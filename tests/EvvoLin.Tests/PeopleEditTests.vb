@@ -9,7 +9,7 @@ Imports Xunit
 Public Class PeopleEditTests
 
     ''' <summary>
-    ''' P6: an attribute stored with a place and then edited keeps its place; a residence whose
+    ''' An attribute stored with a place and then edited keeps its place; a residence whose
     ''' address is added through its own Add address panel is stored with that address.
     ''' </summary>
     <Fact>
@@ -51,7 +51,7 @@ Public Class PeopleEditTests
     End Sub
 
     ''' <summary>
-    ''' P5: a name added through Add name and made the default with Set default is stored as the
+    ''' A name added through Add name and made the default with Set default is stored as the
     ''' default, and the person list's row shows it in its given name and surname columns.
     ''' </summary>
     <Fact>
@@ -121,7 +121,7 @@ Public Class PeopleEditTests
     End Sub
 
     ''' <summary>
-    ''' P12: Data > Compare loads two people without notes (no error box), and Merge, answered Yes,
+    ''' Data > Compare loads two people without notes (no error box), and Merge, answered Yes,
     ''' copies the source's ticked alternate name to the destination.
     ''' </summary>
     <Fact>

@@ -41,7 +41,7 @@ Public Class PeopleTests
         Return person
     End Function
 
-    ''' <summary>A person's edited surname is saved by Save Record over the old one (P3).</summary>
+    ''' <summary>A person's edited surname is saved by Save Record over the old one.</summary>
     <Fact>
     Public Sub EditedSurnameIsSaved()
         TestFamily.Open("Edit")
@@ -59,7 +59,7 @@ Public Class PeopleTests
         End Try
     End Sub
 
-    ''' <summary>Delete, answered Yes, marks the person deleted and takes them off the register (P4).</summary>
+    ''' <summary>Delete, answered Yes, marks the person deleted and takes them off the register.</summary>
     <Fact>
     Public Sub DeletedPersonLeavesTheRegister()
         TestFamily.Open("Delete")
@@ -79,7 +79,7 @@ Public Class PeopleTests
         End Try
     End Sub
 
-    ''' <summary>The person's Family button opens the family view on that person's family (P8).</summary>
+    ''' <summary>The person's Family button opens the family view on that person's family.</summary>
     <Fact>
     Public Sub FamilyButtonOpensThePersonsFamily()
         TestFamily.Open("Family")
@@ -95,7 +95,7 @@ Public Class PeopleTests
         End Try
     End Sub
 
-    ''' <summary>The person's Print button shows the person's data sheet in the report viewer (P9).</summary>
+    ''' <summary>The person's Print button shows the person's data sheet in the report viewer.</summary>
     <Fact>
     Public Sub PrintButtonShowsThePersonsDataSheet()
         TestFamily.Open("Print")
@@ -112,7 +112,7 @@ Public Class PeopleTests
         End Try
     End Sub
 
-    ''' <summary>Tools > Swap names swaps the given name and surname of the checked name (P10).</summary>
+    ''' <summary>Tools > Swap names swaps the given name and surname of the checked name.</summary>
     <Fact>
     Public Sub SwapNamesSwapsTheCheckedName()
         TestFamily.Open("Swap")
@@ -133,7 +133,7 @@ Public Class PeopleTests
         End Try
     End Sub
 
-    ''' <summary>Data > Search for a given name in names lists that person (P11).</summary>
+    ''' <summary>Data > Search for a given name in names lists that person.</summary>
     <Fact>
     Public Sub SearchListsThePersonNamed()
         TestFamily.Open("Search")
@@ -216,7 +216,7 @@ Public Class PeopleTests
 
     ''' <summary>
     ''' Data > Common ancestors: two siblings' common ancestor is their father, shown with the line
-    ''' down to each; searches after it in the same window find again (P13).
+    ''' down to each; searches after it in the same window find again.
     ''' </summary>
     <Fact>
     Public Sub CommonAncestorOfTwoSiblingsIsTheirParent()
@@ -265,7 +265,7 @@ Public Class PeopleTests
     ''' <summary>
     ''' Save Record on a new person without any name stores nothing; a name the
     ''' family already has opens frmDuplicateRecord, whose Cancel stores nothing and whose "add this
-    ''' name" stores a second person (P2's rules).
+    ''' name" stores a second person.
     ''' </summary>
     <Fact>
     Public Sub NewPersonNeedsANameAndAsksOnADuplicate()
@@ -304,7 +304,7 @@ Public Class PeopleTests
     ''' <summary>
     ''' Data > Common ancestors: the same person twice asks for another; two people with no shared
     ''' forebear, or the two parents, give no ancestor; two siblings searched after these still find
-    ''' their father; the window closed opens again (P13's rules).
+    ''' their father; the window closed opens again.
     ''' </summary>
     <Fact>
     Public Sub CommonAncestorNeedsTwoRelatedPeople()
@@ -337,7 +337,7 @@ Public Class PeopleTests
         End Try
     End Sub
 
-    ''' <summary>Data > Search with no text, or with nothing to search in, says so and lists nothing (P11's rules).</summary>
+    ''' <summary>Data > Search with no text, or with nothing to search in, says so and lists nothing.</summary>
     <Fact>
     Public Sub SearchNeedsTextAndAPlaceToSearch()
         TestFamily.Open("NoSearch")

@@ -81,8 +81,8 @@ Public Class PrintoutTests
     End Sub
 
     ''' <summary>
-    ''' R1 index of persons, R2 list of person data, R3 person data sheets, R4 filled worksheet and
-    ''' R5 blank worksheet: each lists the chosen persons with what the family holds of them.
+    ''' Index of persons, list of person data, person data sheets, filled worksheet and
+    ''' blank worksheet: each lists the chosen persons with what the family holds of them.
     ''' </summary>
     <Fact>
     Public Sub PersonReportsListTheChosenPersons()
@@ -110,7 +110,7 @@ Public Class PrintoutTests
         End Try
     End Sub
 
-    ''' <summary>R14: the sort chosen on the Page setup tab is saved and orders the index of persons by given name.</summary>
+    ''' <summary>The sort chosen on the Page setup tab is saved and orders the index of persons by given name.</summary>
     <Fact>
     Public Sub PageSetupSortOrdersTheReport()
         MakeFamily()
@@ -127,7 +127,7 @@ Public Class PrintoutTests
         End Try
     End Sub
 
-    ''' <summary>R6: each place once, numbered, with the IDs of the persons living there.</summary>
+    ''' <summary>Each place once, numbered, with the IDs of the persons living there.</summary>
     <Fact>
     Public Sub PlacesListNumbersEachPlaceWithItsPersons()
         Dim ids() As Integer = MakeFamily()
@@ -144,7 +144,7 @@ Public Class PrintoutTests
         End Try
     End Sub
 
-    ''' <summary>R7: the overview of all names keeps to the saved name range (B to B), and lists all names when All is saved.</summary>
+    ''' <summary>The overview of all names keeps to the saved name range (B to B), and lists all names when All is saved.</summary>
     <Fact>
     Public Sub OverviewOfNamesKeepsToItsRange()
         MakeFamily()
@@ -170,7 +170,7 @@ Public Class PrintoutTests
     End Sub
 
     ''' <summary>
-    ''' R8 descendant chart, R10 family group sheet and R12 fix book of Carl: his wife and son are
+    ''' Descendant chart, family group sheet and fix book of Carl: his wife and son are
     ''' shown with him.
     ''' </summary>
     <Fact>
@@ -194,7 +194,7 @@ Public Class PrintoutTests
         End Try
     End Sub
 
-    ''' <summary>R9: missing data for all persons, then for one person under that person's own title.</summary>
+    ''' <summary>Missing data for all persons, then for one person under that person's own title.</summary>
     <Fact>
     Public Sub MissingDataOfOnePersonHasItsOwnTitle()
         Dim ids() As Integer = MakeFamily()
@@ -212,7 +212,7 @@ Public Class PrintoutTests
     End Sub
 
     ''' <summary>
-    ''' R11 shared data and R14's option panel: places in detail by default; Notes and Overview
+    ''' Shared data and the page setup's option panel: places in detail by default; Notes and Overview
     ''' chosen on the panel are saved and give the shared notes with ID and title only.
     ''' </summary>
     <Fact>
@@ -237,7 +237,7 @@ Public Class PrintoutTests
     End Sub
 
     ''' <summary>
-    ''' R13 picture mosaic of Carl: his two pictures and the wedding picture of his family, each
+    ''' Picture mosaic of Carl: his two pictures and the wedding picture of his family, each
     ''' once, in the thumbnail layout (one row of five slots) and two to a page (two rows).
     ''' </summary>
     <Fact>
@@ -266,7 +266,7 @@ Public Class PrintoutTests
         End Try
     End Sub
 
-    ''' <summary>R2: a note of a person with no partner is listed under the notes label, not as a child.</summary>
+    ''' <summary>A note of a person with no partner is listed under the notes label, not as a child.</summary>
     <Fact>
     Public Sub PersonListLabelsANoteAsANote()
         Dim ids() As Integer = MakeFamily()
@@ -282,7 +282,7 @@ Public Class PrintoutTests
     End Sub
 
     ''' <summary>
-    ''' R15 from Tools > Validation Rules: "not married before 22" reports Mary, married at 20,
+    ''' Tools > Validation Rules: "not married before 22" reports Mary, married at 20,
     ''' and "not married after 21" reports Carl, married at 22; the ages are those at marriage.
     ''' </summary>
     <Fact>

@@ -34,7 +34,7 @@ Public Class SourcesTests
     End Sub
 
 
-    ''' <summary>Data > Master source: Add, a title and agency, Save, twice, gives two sources listed (SR1).</summary>
+    ''' <summary>Data > Master source: Add, a title and agency, Save, twice, gives two sources listed.</summary>
     <Fact>
     Public Sub MasterSourceListAddsSources()
         TestFamily.Open("Sources")
@@ -58,7 +58,7 @@ Public Class SourcesTests
         End Try
     End Sub
 
-    ''' <summary>A person's add-source link: a source, a page, Save stores the citation and lists it (SR2).</summary>
+    ''' <summary>A person's add-source link: a source, a page, Save stores the citation and lists it.</summary>
     <Fact>
     Public Sub PersonSourceCitationIsSaved()
         TestFamily.Open("Citation")
@@ -80,7 +80,7 @@ Public Class SourcesTests
 
     ''' <summary>
     ''' Data > Master source: a source without a title is not saved; deleting a source a citation
-    ''' uses asks first and No keeps it; a source nobody cites is deleted once confirmed (SR1's rules).
+    ''' uses asks first and No keeps it; a source nobody cites is deleted once confirmed.
     ''' </summary>
     <Fact>
     Public Sub MasterSourceNeedsATitleAndAsksBeforeDeletingACitedOne()
@@ -121,7 +121,7 @@ Public Class SourcesTests
 
     ''' <summary>
     ''' A person's citation is not saved without a source, nor with a date that does not exist; with
-    ''' a year it is (SR2's rules).
+    ''' a year it is.
     ''' </summary>
     <Fact>
     Public Sub CitationNeedsASourceAndARealDate()

@@ -1,13 +1,13 @@
 Imports Xunit
 
 ''' <summary>
-''' Start-up jobs: the first start (S1, S2) and, behind the licence check, the main window's (S4–S7). S3 (the window loads the
-''' family and lists its people) is MainWindowTests.MainWindowOpensOnTheFamilyAndListsItsPeople.
+''' Start-up jobs: the first start and, behind the licence check, the main window's. The window loading the
+''' family and listing its people is MainWindowTests.MainWindowOpensOnTheFamilyAndListsItsPeople.
 ''' </summary>
 Public Class StartupTests
 
     ''' <summary>
-    ''' The first start (S1, S2), as the README starts the program, in a home of its own: the store
+    ''' The first start, as the README starts the program, in a home of its own: the store
     ''' and its config are made from configdef, winconfig.ge7 and the demo family are copied in,
     ''' the family setting names the demo family, and before the first-run Options dialog the
     ''' demo family's shared tables are linked again (under the names the first-run relink gives).

@@ -69,7 +69,7 @@ Public Class StatisticsTests
     End Function
 
     ''' <summary>
-    ''' G1 and G2: View > Statistics opens the window; children per marriage counts each marriage
+    ''' View > Statistics opens the window; children per marriage counts each marriage
     ''' once (one with 1 child, two with 2); age at first marriage by year of birth counts the
     ''' marriages in 30-year bands; in the age graph the red bars count the men (Carl alone at
     ''' 20-24), the blue the women (Mary and Anna), as the legend says.
@@ -97,7 +97,7 @@ Public Class StatisticsTests
         End Try
     End Sub
 
-    ''' <summary>G1: a child taken out of a family is no longer counted for that marriage.</summary>
+    ''' <summary>A child taken out of a family is no longer counted for that marriage.</summary>
     <Fact>
     Public Sub ChildrenPerMarriageSkipsARemovedChild()
         MakeFamilies()
@@ -114,7 +114,7 @@ Public Class StatisticsTests
         End Try
     End Sub
 
-    ''' <summary>G3: the graph's print preview shows the graph's picture and its legend.</summary>
+    ''' <summary>The graph's print preview shows the graph's picture and its legend.</summary>
     <Fact>
     Public Sub GraphPrintPreviewShowsThePictureAndLegend()
         MakeFamilies()
@@ -150,7 +150,7 @@ Public Class StatisticsTests
         End Try
     End Sub
 
-    ''' <summary>G4: the time lines list every person with the years of birth and death.</summary>
+    ''' <summary>The time lines list every person with the years of birth and death.</summary>
     <Fact>
     Public Sub TimeLinesListEachPersonsYears()
         MakeFamilies()

@@ -57,7 +57,7 @@ Public Class WebsiteTests
         MainWindow.Respond = Nothing
     End Sub
 
-    ''' <summary>W1: View > Web-Pages opens the designer with the family's people listed.</summary>
+    ''' <summary>View > Web-Pages opens the designer with the family's people listed.</summary>
     <Fact>
     Public Sub WebPagesOpensTheDesignerListingThePeople()
         Dim f As frmMain = OpenMain()
@@ -70,7 +70,7 @@ Public Class WebsiteTests
     End Sub
 
     ''' <summary>
-    ''' W2: Build website writes the pages, copies the logo and the person's picture (scaled) with
+    ''' Build website writes the pages, copies the logo and the person's picture (scaled) with
     ''' no error box; a second build writes the same style sheet and footer again.
     ''' </summary>
     <Fact>
@@ -104,7 +104,7 @@ Public Class WebsiteTests
         End Try
     End Sub
 
-    ''' <summary>W3: Build style sheet writes scripts\style.css with the page font, and again the same.</summary>
+    ''' <summary>Build style sheet writes scripts\style.css with the page font, and again the same.</summary>
     <Fact>
     Public Sub BuildStyleSheetWritesTheSameStyleSheetEachTime()
         Dim f As frmMain = OpenMain()
@@ -122,7 +122,7 @@ Public Class WebsiteTests
     End Sub
 
     ''' <summary>
-    ''' W4: a background picture picked with the page background's Browse button is copied under
+    ''' A background picture picked with the page background's Browse button is copied under
     ''' its own name and named by the style sheet.
     ''' </summary>
     <Fact>
@@ -150,7 +150,7 @@ Public Class WebsiteTests
     End Sub
 
     ''' <summary>
-    ''' W5: the settings are saved to website.xml when the designer closes and shown when it opens
+    ''' The settings are saved to website.xml when the designer closes and shown when it opens
     ''' again; Build css then names the restored background picture and copies it.
     ''' </summary>
     <Fact>
