@@ -16,8 +16,7 @@ namespace B35
             int result = 0;
             // The copy is UTF-16 with a closing zero, so ctr is a zero-based code-unit
             // index and ctr equal to the length gives 0.
-            IntPtr IntPtrMyData = Marshal.StringToHGlobalUni(Mystr);
-            IntPtr MyData = IntPtrMyData;
+            IntPtr MyData = Marshal.StringToHGlobalUni(Mystr);
             try
             {
                 // For example, ToAsc("AB", 1) returns 66.
@@ -28,8 +27,7 @@ namespace B35
                 // Freed in finally so the unmanaged copy is released even if the read throws.
                 Marshal.FreeHGlobal(MyData);
             }
-            int myintres2 = result;
-            return myintres2;
+            return result;
         }
         public unsafe string Value
         {
@@ -38,8 +36,7 @@ namespace B35
                 // d yields a null pointer, which String(char*) turns into an empty string; each
                 // read replaces what the setter stored.
                 _Value = (new String((char*)Module.d(ntv)));
-                string myresult = (string)_Value;
-                return myresult;
+                return _Value;
             }
             set
             {
@@ -63,22 +60,19 @@ namespace B35
         public static unsafe UInt16* d(B3Nem.B3_native* h)
         {
             UInt16* result = default(UInt16*);
-            UInt16* myresult = (UInt16*)result;
-            return myresult;
+            return result;
         }
         public static unsafe int e(B3Nem.B3_native* h, UInt16* Data, int mctr)
         {
             int result = 0;
             result = Data[mctr];
-            int myresult = (int)result;
-            return myresult;
+            return result;
         }
         public static unsafe UInt16* f(B3Nem.B3_native* h, UInt16* Data, int mctr)
         {
             // The cast keeps only the low 16 bits, so 65601 is stored as 65.
             Data[0] = (UInt16)((mctr));
-            UInt16* result = (UInt16*)Data;
-            return result;
+            return Data;
         }
     }
 }

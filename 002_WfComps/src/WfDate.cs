@@ -192,64 +192,49 @@ namespace WfComps
               return '\0';
          }
          public SByte ToSByte(IFormatProvider provider) {
-              SByte ret=0;
-              return ret;
+              return 0;
          }
          public Byte ToByte(IFormatProvider provider) {
-              Byte ret=0;
-              return ret;
+              return 0;
          }
          public Int16 ToInt16(IFormatProvider provider) {
-              Int16 ret=0;
-              return ret;
+              return 0;
          }
          public Int32 ToInt32(IFormatProvider provider) {
-              Int32 ret=0;
-              return ret;
+              return 0;
          }
          public Int64 ToInt64(IFormatProvider provider) {
-              Int64 ret=0;
-              return ret;
+              return 0;
          }
          public UInt16 ToUInt16(IFormatProvider provider) {
-              UInt16 ret=0;
-              return ret;
+              return 0;
    
          }
          public UInt32 ToUInt32(IFormatProvider provider) {
-              UInt32 ret=0;
-              return ret;;
+              return 0;
          }
          public UInt64 ToUInt64(IFormatProvider provider) {
-              UInt64 ret=0;
-              return ret;;
+              return 0;
          }
          public Single ToSingle(IFormatProvider provider) {
-              Single ret=0;
-              return ret;;
+              return 0;
          }
          public Double ToDouble(IFormatProvider provider) {
-              Double ret = 0;
-              return ret;;
+              return 0;
          }
          public Decimal ToDecimal(IFormatProvider provider) {
-              int y=0;
-              Decimal ret=(Decimal) y;
-              return ret;;
+              return 0;
          }
          public DateTime ToDateTime(IFormatProvider provider) {
-              DateTime dt =parsedate(fdate);
-              return dt;
+              return parsedate(fdate);
          }
          public String ToString(IFormatProvider provider) {
               // Uses the stored text as it is, without parsing it as a date.
-              String ret = fdate.ToString(provider);
-              return ret; ;
+              return fdate.ToString(provider);
          }
          public override String ToString() 
          {
-              String ret = fdate;
-              return ret; 
+              return fdate;
          }
          public Object ToType(Type conversionType, IFormatProvider provider) {
               return null;
