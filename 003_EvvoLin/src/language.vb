@@ -26,9 +26,7 @@ Public Class language
     ''' </summary>
     Public Shared Function helpFile()
         Dim lang As String = appSettings.f("language")
-        Dim destination As String = Globals.WFAppPath & "\language\" & lang & "\help\General.rtf"
-
-        Return destination
+        Return Globals.WFAppPath & "\language\" & lang & "\help\General.rtf"
 
     End Function
 

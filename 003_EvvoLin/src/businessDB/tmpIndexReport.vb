@@ -45,9 +45,7 @@ Public Class tmpIndexReport
         End Try
     End Sub
     Public Shared Function sel(ByVal strSQL As String) As DataSet
-        Dim ds As DataSet
-        ds = OleDbProvider.ExecuteDataset(strSQL, False)
-        Return ds
+        Return OleDbProvider.ExecuteDataset(strSQL, False)
     End Function
 
     ''' <summary>

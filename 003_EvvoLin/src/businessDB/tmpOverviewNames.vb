@@ -7,9 +7,7 @@ Namespace businessDB
 Public Class tmpOverviewNames
     Private Shared strSQL As String
     Public Shared Function sel(ByVal strSQL As String) As DataSet
-        Dim ds As DataSet
-        ds = OleDbProvider.ExecuteDataset(strSQL, False)
-        Return ds
+        Return OleDbProvider.ExecuteDataset(strSQL, False)
     End Function
     ''' <summary>
     ''' IndividualID 0 copies all rows. Any other value copies only matching rows. The single ind
