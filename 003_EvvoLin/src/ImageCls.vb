@@ -184,7 +184,7 @@ Public Class ImageCls
             Exit Function
         End If
 
-        Dim Rstio As Single
+        Dim Ratio As Single
         Dim H As Integer
         Dim W As Integer
 
@@ -200,14 +200,14 @@ Public Class ImageCls
         If Img.Width / MaxWidth > Img.Height / MaxHeight Then
             ' The wider side sets the scale: 400x200 into 140x140 gives 2.86 > 1.43, so W = 140
             ' and H = 140 / 2 = 70.
-            Rstio = Img.Width / Img.Height
+            Ratio = Img.Width / Img.Height
             W = CType(Img.Width / (Img.Width / MaxWidth), Integer)
-            H = CType(W / Rstio, Integer)
+            H = CType(W / Ratio, Integer)
         Else
             ' Portrait and square images land here; 200x400 gives H = 140 and W = 70.
-            Rstio = Img.Height / Img.Width
+            Ratio = Img.Height / Img.Width
             H = CType(Img.Height / (Img.Height / MaxHeight), Integer)
-            W = CType(H / Rstio, Integer)
+            W = CType(H / Ratio, Integer)
         End If
 
         ' we simply use the built-in GDI+ GetThumbnailImage() function
@@ -225,7 +225,7 @@ Public Class ImageCls
 
         ' Same largest-side fit as CalculateThumbnailSize, using MaxWidth x MaxHeight as the
         ' bounds.
-        Dim rstio As Single
+        Dim ratio As Single
         Dim H As Integer
         Dim W As Integer
 
@@ -239,13 +239,13 @@ Public Class ImageCls
 
         ' use the Ratio and Proportion rule
         If Img.Width / MaxWidth > Img.Height / MaxHeight Then
-            rstio = Img.Width / Img.Height
+            ratio = Img.Width / Img.Height
             W = CType(Img.Width / (Img.Width / MaxWidth), Integer)
-            H = CType(W / rstio, Integer)
+            H = CType(W / ratio, Integer)
         Else
-            rstio = Img.Height / Img.Width
+            ratio = Img.Height / Img.Width
             H = CType(Img.Height / (Img.Height / MaxHeight), Integer)
-            W = CType(H / rstio, Integer)
+            W = CType(H / ratio, Integer)
         End If
 
         ' we simply use the build-in GDI+ GetThumbnailImage() function 
