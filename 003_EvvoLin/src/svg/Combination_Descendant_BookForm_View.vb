@@ -482,12 +482,12 @@ Public Class Combination_Descendant_BookForm_View
             'FIRST NEXT CHILDREN ICDATA
             If i = 0 Then
                 textPosY -= 1
-                Dim tttt As Double
+                Dim pageOffset As Double
                 ' Zero only when the box sits at a page's left edge after a wrap, where x = page
                 ' left + widthPadding + page_gutter. The child line stub is then 18 long instead
                 ' of 17.
-                tttt = (x - page_gutter - widthPadding) Mod 170
-                If tttt = 0 Then
+                pageOffset = (x - page_gutter - widthPadding) Mod 170
+                If pageOffset = 0 Then
                     ' Mid(..., 2) drops the reference's first character. Child coordinates are
                     ' stored as Integer, so the rest must be numeric.
                     updateChildCoordinate(Mid(drs(i).Item("xRefNo2").trim, 2), x, textPosY + line_spacing, True)
@@ -670,7 +670,7 @@ Public Class Combination_Descendant_BookForm_View
         Dim drs As DataRow()
 
         For Each dr As DataRow In dtParentCoordinate.Rows
-            Dim xxx As String = dr.Item("xRefNo1")
+            Dim parentRefNo As String = dr.Item("xRefNo1")
             ' Joins parent and child ends by reference number, one connector per child.
             drs = dtChildCoordinate.Select(" xRefNo2 = " & dr.Item("xRefNo1"))
             For i As Int16 = 0 To drs.Length - 1
