@@ -230,10 +230,10 @@ Partial Public Class frmImportExportDetails
             ' the SQL. It must then name exactly iParamCnt more columns, in the same order as
             ' stData.
             Dim param((iParamCnt - 1)) As OleDb.OleDbParameter
-            Dim stSchmirt As String
+            Dim stValues As String
             For iCnt As Int16 = 0 To iParamCnt - 1
-                ' stSchmirt starts as Nothing, which &= treats as an empty string.
-                stSchmirt &= ",@Field" & iCnt
+                ' stValues starts as Nothing, which &= treats as an empty string.
+                stValues &= ",@Field" & iCnt
                 param(iCnt) = New OleDb.OleDbParameter("@Field" & iCnt, stData(iCnt))
             Next
             timelogf("count")
@@ -242,7 +242,7 @@ Partial Public Class frmImportExportDetails
             Dim isDefault As Boolean = Not PersonesNameExist(iID)
             timelogf("insert")
             ' The Boolean becomes the literal True or False in the SQL text.
-            OleDbProvider.ExecuteOleDbCommand("INSERT INTO tbl_PersonalName(" & stFields & ",isDefault)VALUES(" & iID & stSchmirt & "," & isDefault & ")", param, False)
+            OleDbProvider.ExecuteOleDbCommand("INSERT INTO tbl_PersonalName(" & stFields & ",isDefault)VALUES(" & iID & stValues & "," & isDefault & ")", param, False)
             timelogf("insert done")
         Catch ex As Exception
             ErrorLog.Log(ex)
