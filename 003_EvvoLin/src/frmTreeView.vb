@@ -12,7 +12,7 @@ Public Class frmTreeView
     Friend DiagramGrid As GridLayout
     Friend DiagramLayered As LayeredLayout
     Friend DiagramOrthogonal As OrthogonalLayout
-    Friend DiagramOrghogonalRouter As OrthogonalRouter
+    Friend DiagramOrthogonalRouter As OrthogonalRouter
     Friend DiagramSpring As SpringLayout
     Friend DiagramSwim As SwimlaneLayout
     Friend DiagramTopological As TopologicalLayout
@@ -272,10 +272,10 @@ Public Class frmTreeView
                 DiagramOrthogonal.Arrange(Me.DiagramView.Diagram)
 
             Case "OrthogonalRouter"
-                DiagramOrghogonalRouter = New OrthogonalRouter
-                DiagramOrghogonalRouter.Progress = AddressOf OnProgress
-                DiagramOrghogonalRouter.KeepGroupLayout = True
-                DiagramOrghogonalRouter.Arrange(Me.DiagramView.Diagram)
+                DiagramOrthogonalRouter = New OrthogonalRouter
+                DiagramOrthogonalRouter.Progress = AddressOf OnProgress
+                DiagramOrthogonalRouter.KeepGroupLayout = True
+                DiagramOrthogonalRouter.Arrange(Me.DiagramView.Diagram)
 
             Case "SpringLayout"
                 DiagramSpring = New SpringLayout
