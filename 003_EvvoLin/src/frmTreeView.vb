@@ -209,22 +209,22 @@ Public Class frmTreeView
 
     Private Sub DiagramView_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DiagramView.MouseDoubleClick
 
-        ' ssalt is true only between an Alt keydown and the next keyup on DiagramView. Alt plus
+        ' altPressed is true only between an Alt keydown and the next keyup on DiagramView. Alt plus
         ' double-click zooms out.
-        If ssalt Then
+        If altPressed Then
             Me.DiagramView.ZoomOut()
         Else
             Me.DiagramView.ZoomIn()
         End If
 
     End Sub
-    Dim ssalt As Boolean
+    Dim altPressed As Boolean
     Private Sub DiagramView_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DiagramView.KeyDown
 
-        ssalt = e.Alt
+        altPressed = e.Alt
     End Sub
     Private Sub DiagramView_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DiagramView.KeyUp
-        ssalt = False
+        altPressed = False
     End Sub
 
     ''' <summary>
