@@ -1169,16 +1169,16 @@ Public Class frmExportWaitingTree
     ''' is cited.
     ''' </summary>
     Private Function LookSource(ByVal iID As Integer) As Boolean
-        Dim Boo As Boolean = False
+        Dim boFound As Boolean = False
         Dim drRows() As DataRow = dtSource.Select("SourceRecordID=" & iID)
         Dim iRows As Integer
 
         For iRows = 0 To drRows.Length - 1
-            Boo = True
+            boFound = True
             Exit For
         Next
 
-        Return Boo
+        Return boFound
     End Function
 
     ''' <summary>
