@@ -845,7 +845,7 @@ Public Class frmWebsiteDialog
             Dim imax As Integer
             Dim cIndex As String
             imax = 1
-            Dim usapin As Boolean = False
+            Dim bolPageStarted As Boolean = False
             Dim bolAddress As Boolean = False
             Dim strIndexPage As String
             Dim strLastPlace As String
@@ -889,7 +889,7 @@ Public Class frmWebsiteDialog
                         ' B, C give person_index1.htm to person_index3.htm with header links A, B
                         ' and C.
                         If drIndex("index") <> cIndex Then
-                            If usapin = True Then
+                            If bolPageStarted = True Then
                                 strIndexPage = "person_index" & ctr & ".htm"
                                 Me.strPersonIndex &= "</table></td>" & Environment.NewLine & _
                                 "</tr>" & Environment.NewLine & _
@@ -924,7 +924,7 @@ Public Class frmWebsiteDialog
                                                 "<th><strong>" & index_of_Person_lang & " " & HtmlText(drIndex("index")) & "</strong></th>" & Environment.NewLine & _
                                                 "</tr>" & Environment.NewLine & _
                                                 ""
-                            usapin = True
+                            bolPageStarted = True
                         End If
                         ' Index pages live in the header folder, so person pages are reached
                         ' through ../person/ and open in the frame named "body".
@@ -994,7 +994,7 @@ Public Class frmWebsiteDialog
             If ds.Length > 0 Then
                 ctr = 1
                 cIndex = "noindexyet"
-                usapin = False
+                bolPageStarted = False
                 strPlaceIndex = ""
                 strHeaderPlaceIndex = "<td class=""index""  align=""right""><strong> " & language.d(lang, langType.app, "places") & " : </strong></td><td>"
                 Dim allPlace As String = "<!DOCTYPE HTML PUBLIC ""-//W3C//DTD HTML 4.01 Transitional//EN"">" & Environment.NewLine & _
@@ -1023,7 +1023,7 @@ Public Class frmWebsiteDialog
                 For Each drPlace As DataRow In dtIndex2.Select("index_place <> ''", "index_place ASC, place ASC, fullname ASC")
                     If drPlace("index_place") <> cIndex Then
 
-                        If usapin = True Then
+                        If bolPageStarted = True Then
                             strIndexPage = "place_index" & ctr & ".htm"
                             Me.strPlaceIndex &= "</table></td>" & Environment.NewLine & _
                                             "</tr>" & Environment.NewLine & _
@@ -1058,7 +1058,7 @@ Public Class frmWebsiteDialog
                             "<tr>" & Environment.NewLine & _
                             "<td valign=""top""><table width=""100%""  border=""0"" align=""center"" cellpadding=""5"" cellspacing=""0"" class=""Events"">" & Environment.NewLine
 
-                        usapin = True
+                        bolPageStarted = True
                     End If
 
                     If Not IsDBNull(drPlace("place")) Then
