@@ -66,7 +66,7 @@ Public Class frmWebsiteDialog
     Dim tblBirth, tblDeath, tblEvent As businessInfo.tblEventDetails
     Dim bolFather, bolMother, bolSpouse, bolChildren As Boolean
     Dim perPerson As New businessInfo.Person
-    Dim mamot As businessInfo.Person
+    Dim loadedPerson As businessInfo.Person
     Private tbl_attribute As New personAttribute
     Private tbl_event As New personEvent
     Private tbl_note As New personNote
@@ -338,19 +338,19 @@ Public Class frmWebsiteDialog
 
     ''' <summary>
     ''' Loads a person with everything createPerson shows and, with a table of contents, adds the
-    ''' person's rows to dtIndex2. Works on the class fields mamot, ROW and DrEvent, so calls must
+    ''' person's rows to dtIndex2. Works on the class fields loadedPerson, ROW and DrEvent, so calls must
     ''' not overlap. Returns an empty Person when the ID has no row.
     ''' </summary>
     Public Function getPerson(ByVal ID As Integer) As businessInfo.Person
 
 
         Try
-            mamot = New businessInfo.Person
+            loadedPerson = New businessInfo.Person
             dtc = dsall.Tables
             If dtc("tbl_person").Select(" individualRecordId = " & ID).Length > 0 Then
                 ROW = dtc("tbl_person").Select(" individualRecordId = " & ID)(0)
             Else
-                Return mamot
+                Return loadedPerson
             End If
 
             If dtc("tbl_events").Select("IndividualRecordID=" & ID & " and Tag ='BIRT'").Length _
@@ -358,44 +358,44 @@ Public Class frmWebsiteDialog
                 DrEvent = dtc("tbl_events").Select("IndividualRecordID=" & ID & " and Tag ='BIRT'")(0)
             End If
 
-            mamot.AddressID = ROW("AddressID")
-            mamot.Alive = ROW("Alive")
-            mamot.Fullname = ROW("Fullname").ToString
-            mamot.Picture = ROW("picture").ToString
-            mamot.GivenName = ROW("GivenName").ToString
-            mamot.GivenNamePrefix = ROW("GivenNamePrefix").ToString
-            mamot.IndividualRecordID = ROW("individualrecordid")
-            mamot.IndividualRecordIDRef = ROW("IndividualRecordIDRef").ToString
-            mamot.NamePrefix = ROW("NamePrefix").ToString
-            mamot.NameSuffix = ROW("NameSuffix").ToString
-            mamot.Nickname = ROW("Nickname").ToString
-            mamot.Sex = ROW("Sex").ToString
-            mamot.Surname = ROW("Surname").ToString
-            mamot.SurnamePrefix = ROW("SurnamePrefix").ToString
+            loadedPerson.AddressID = ROW("AddressID")
+            loadedPerson.Alive = ROW("Alive")
+            loadedPerson.Fullname = ROW("Fullname").ToString
+            loadedPerson.Picture = ROW("picture").ToString
+            loadedPerson.GivenName = ROW("GivenName").ToString
+            loadedPerson.GivenNamePrefix = ROW("GivenNamePrefix").ToString
+            loadedPerson.IndividualRecordID = ROW("individualrecordid")
+            loadedPerson.IndividualRecordIDRef = ROW("IndividualRecordIDRef").ToString
+            loadedPerson.NamePrefix = ROW("NamePrefix").ToString
+            loadedPerson.NameSuffix = ROW("NameSuffix").ToString
+            loadedPerson.Nickname = ROW("Nickname").ToString
+            loadedPerson.Sex = ROW("Sex").ToString
+            loadedPerson.Surname = ROW("Surname").ToString
+            loadedPerson.SurnamePrefix = ROW("SurnamePrefix").ToString
             ' And binds tighter than Or, so this reads (bolLimitData And Not Alive) Or Not
             ' bolLimitData: full details unless data is limited and the person is alive.
-            If bolLimitData And Not mamot.Alive Or Not bolLimitData Then
-                mamot.Age = DateFormater.GetAge(ROW("BirtDate"), ROW("DeatDate"))
+            If bolLimitData And Not loadedPerson.Alive Or Not bolLimitData Then
+                loadedPerson.Age = DateFormater.GetAge(ROW("BirtDate"), ROW("DeatDate"))
                 If DrEvent IsNot Nothing Then
                     If Not IsDBNull(DrEvent("Address")) Then
-                        mamot.Address = DrEvent("Address").ToString
+                        loadedPerson.Address = DrEvent("Address").ToString
                     End If
                 End If
 
 
                 If Not IsDBNull(ROW("birtDate")) Then
-                    mamot.birtDate = DateFormater.getCurrentSystemDate(ROW("BirtDate"))
+                    loadedPerson.birtDate = DateFormater.getCurrentSystemDate(ROW("BirtDate"))
                 End If
                 If Not IsDBNull(ROW("deatDate")) Then
-                    mamot.deatDate = DateFormater.getCurrentSystemDate(ROW("DeatDate"))
+                    loadedPerson.deatDate = DateFormater.getCurrentSystemDate(ROW("DeatDate"))
                 End If
             End If
 
-            mamot.Age = DateFormater.GetAge(ROW("BirtDate"), ROW("DeatDate"))
+            loadedPerson.Age = DateFormater.GetAge(ROW("BirtDate"), ROW("DeatDate"))
 
             'build the filename
-            Dim strx As String() = {mamot.NamePrefix, mamot.GivenNamePrefix, mamot.GivenName, mamot.SurnamePrefix, _
-                mamot.Surname, mamot.NameSuffix}
+            Dim strx As String() = {loadedPerson.NamePrefix, loadedPerson.GivenNamePrefix, loadedPerson.GivenName, loadedPerson.SurnamePrefix, _
+                loadedPerson.Surname, loadedPerson.NameSuffix}
             ' Builds the page name from the name parts joined with no separator, lowercased, with
             ' slashes dropped and every other character outside a to z turned into "_", then the
             ' record ID appended. Example: GivenName "Anna", Surname "Berg-Lund", ID 12 gives
@@ -408,9 +408,9 @@ Public Class frmWebsiteDialog
             ' being the position. If the person has several dtIndex rows, the last one wins.
             If bolMultiple Then
                 For Each drx As DataRow In dtIndex.Select("individualrecordid=" & ID)
-                    mamot.AddressID = drx("intPage")
-                    mamot.PersonalNameID = drx("intPosition")
-                    mamot.getFileName = "person" & mamot.AddressID & ".htm#" & mamot.PersonalNameID
+                    loadedPerson.AddressID = drx("intPage")
+                    loadedPerson.PersonalNameID = drx("intPosition")
+                    loadedPerson.getFileName = "person" & loadedPerson.AddressID & ".htm#" & loadedPerson.PersonalNameID
                 Next
             Else
                 Dim i As Integer
@@ -423,93 +423,93 @@ Public Class frmWebsiteDialog
                         Case Else
                             ch = "_"c
                     End Select
-                    mamot.getFileName &= ch
+                    loadedPerson.getFileName &= ch
                 Next
-                mamot.getFileName += ID & ".htm"
+                loadedPerson.getFileName += ID & ".htm"
             End If
-            If bolLimitData And Not mamot.Alive Or Not bolLimitData Then
+            If bolLimitData And Not loadedPerson.Alive Or Not bolLimitData Then
                 'NOTES
                 For Each ROW In dtc("tbl_notes").Select("individualrecordid = " & ID)
                     tbl_note = selPersonNote(ROW)
-                    mamot._Notes.Add(tbl_note)
+                    loadedPerson._Notes.Add(tbl_note)
                 Next
                 tbl_note = Nothing
 
                 'EVENTS
                 For Each ROW In dtc("tbl_events").Select("individualrecordid = " & ID)
                     tbl_event = selPersonEvent(ROW)
-                    mamot._Events.Add(tbl_event)
+                    loadedPerson._Events.Add(tbl_event)
                 Next
                 tbl_event = Nothing
 
                 'ATTRIBUTES
                 For Each ROW In dtc("tbl_attributes").Select("individualrecordid = " & ID)
                     tbl_attribute = selPersonAttribute(ROW)
-                    mamot._Attributes.Add(tbl_attribute)
+                    loadedPerson._Attributes.Add(tbl_attribute)
                 Next
                 tbl_attribute = Nothing
 
                 For Each ROW In dtc("tbl_family").Select("ParentID=" & ID)
-                    mamot._Children.Add(ROW("childid"))
+                    loadedPerson._Children.Add(ROW("childid"))
                 Next
                 For Each ROW In dtc("tbl_spouses").Select("individualRecordID=" & ID)
-                    mamot._Spouses.Add(ROW("spouseID"))
+                    loadedPerson._Spouses.Add(ROW("spouseID"))
                 Next
 
             Else
                 'NOTES
                 For Each ROW In dtc("tbl_notes").Select("individualrecordid = " & ID & " and alive = " & True)
                     tbl_note = selPersonNote(ROW)
-                    mamot._Notes.Add(tbl_note)
+                    loadedPerson._Notes.Add(tbl_note)
                 Next
                 tbl_note = Nothing
 
                 'EVENTS
                 For Each ROW In dtc("tbl_events").Select("individualrecordid = " & ID & " and alive = " & True)
                     tbl_event = selPersonEvent(ROW)
-                    mamot._Events.Add(tbl_event)
+                    loadedPerson._Events.Add(tbl_event)
                 Next
                 tbl_event = Nothing
 
                 'ATTRIBUTES
                 For Each ROW In dtc("tbl_attributes").Select("individualrecordid = " & ID & " and alive = " & True)
                     tbl_attribute = selPersonAttribute(ROW)
-                    mamot._Attributes.Add(tbl_attribute)
+                    loadedPerson._Attributes.Add(tbl_attribute)
                 Next
                 tbl_attribute = Nothing
 
                 For Each ROW In dtc("tbl_family").Select("ParentID=" & ID)
-                    mamot._Children.Add(ROW("childid"))
+                    loadedPerson._Children.Add(ROW("childid"))
                 Next
                 For Each ROW In dtc("tbl_spouses").Select("individualRecordID=" & ID)
-                    mamot._Spouses.Add(ROW("spouseID"))
+                    loadedPerson._Spouses.Add(ROW("spouseID"))
                 Next
 
             End If
-            mamot.getAge = mamot.Age.ToString
+            loadedPerson.getAge = loadedPerson.Age.ToString
 
-            mamot.getGenderClass = IIf(mamot.Sex = "Male", "men", "women")
+            loadedPerson.getGenderClass = IIf(loadedPerson.Sex = "Male", "men", "women")
 
             'get the RecordID of the parents
             For Each ROW In dtc("tbl_family").Select("childID=" & ID)
                 ' _Parents takes every parent link, while _FatherID and _MotherID, which feed the
                 ' tree, take only Birth links.
-                mamot._Parents.Add(ROW("ParentId"))
+                loadedPerson._Parents.Add(ROW("ParentId"))
                 'fatherid
                 If ROW("ParentDescription") = "HUSB" And ROW("ChildLinkType") = "Birth" Then
-                    mamot._FatherID = ROW("ParentId")
+                    loadedPerson._FatherID = ROW("ParentId")
                 ElseIf ROW("ParentDescription") = "WIFE" And ROW("ChildLinkType") = "Birth" Then
-                    mamot._MotherID = ROW("ParentID")
+                    loadedPerson._MotherID = ROW("ParentID")
                 End If
             Next
 
             If frmWebsite.chkTableOfContents.Checked Then
                 ' Fullname must not be empty here, because Chars(0) needs a first character.
-                Me.index_person = UCase(mamot.Fullname.Chars(0).ToString)
+                Me.index_person = UCase(loadedPerson.Fullname.Chars(0).ToString)
 
                 index_place = ""
-                If mamot.Address.Length > 0 Then
-                    Me.index_place = UCase(mamot.Address.Chars(0).ToString)
+                If loadedPerson.Address.Length > 0 Then
+                    Me.index_place = UCase(loadedPerson.Address.Chars(0).ToString)
                 End If
 
                 ' n is the text shown and sorted in the indexes. Example: GivenName "Anna",
@@ -517,19 +517,19 @@ Public Class frmWebsiteDialog
                 ' otherwise; Trim at the row add removes the leading space left when the first
                 ' part is empty.
                 If frmWebsite.optSortByFirstName.Checked Then
-                    n = IIf(mamot.NamePrefix.Length > 0, mamot.NamePrefix.ToString, "") & _
-                        IIf(mamot.GivenNamePrefix.Length > 0, " " & mamot.GivenNamePrefix.ToString, "") & _
-                        IIf(mamot.GivenName.Length > 0, " " & mamot.GivenName.ToString, "") & _
-                        IIf(mamot.SurnamePrefix.Length > 0, " " & mamot.SurnamePrefix.ToString, "") & _
-                        IIf(mamot.Surname.Length > 0, " " & mamot.Surname.ToString, "") & _
-                        IIf(mamot.NameSuffix.Length > 0, " " & mamot.NameSuffix.ToString, "")
+                    n = IIf(loadedPerson.NamePrefix.Length > 0, loadedPerson.NamePrefix.ToString, "") & _
+                        IIf(loadedPerson.GivenNamePrefix.Length > 0, " " & loadedPerson.GivenNamePrefix.ToString, "") & _
+                        IIf(loadedPerson.GivenName.Length > 0, " " & loadedPerson.GivenName.ToString, "") & _
+                        IIf(loadedPerson.SurnamePrefix.Length > 0, " " & loadedPerson.SurnamePrefix.ToString, "") & _
+                        IIf(loadedPerson.Surname.Length > 0, " " & loadedPerson.Surname.ToString, "") & _
+                        IIf(loadedPerson.NameSuffix.Length > 0, " " & loadedPerson.NameSuffix.ToString, "")
                 Else
-                    n = IIf(mamot.SurnamePrefix.Length > 0, mamot.SurnamePrefix.ToString, "") & _
-                        IIf(mamot.Surname.Length > 0, " " & mamot.Surname.ToString, "") & _
-                        IIf(mamot.NameSuffix.Length > 0, " " & mamot.NameSuffix.ToString, "") & _
-                        IIf(mamot.NamePrefix.Length > 0, " " & mamot.NamePrefix.ToString, "") & _
-                        IIf(mamot.GivenNamePrefix.Length > 0, " " & mamot.GivenNamePrefix.ToString, "") & _
-                        IIf(mamot.GivenName.Length > 0, " " & mamot.GivenName.ToString, "")
+                    n = IIf(loadedPerson.SurnamePrefix.Length > 0, loadedPerson.SurnamePrefix.ToString, "") & _
+                        IIf(loadedPerson.Surname.Length > 0, " " & loadedPerson.Surname.ToString, "") & _
+                        IIf(loadedPerson.NameSuffix.Length > 0, " " & loadedPerson.NameSuffix.ToString, "") & _
+                        IIf(loadedPerson.NamePrefix.Length > 0, " " & loadedPerson.NamePrefix.ToString, "") & _
+                        IIf(loadedPerson.GivenNamePrefix.Length > 0, " " & loadedPerson.GivenNamePrefix.ToString, "") & _
+                        IIf(loadedPerson.GivenName.Length > 0, " " & loadedPerson.GivenName.ToString, "")
                 End If
                 ' Reset for each person; here it holds the addresses already written for this
                 ' person, so each distinct address gives one index row.
@@ -549,7 +549,7 @@ Public Class frmWebsiteDialog
                         ' initialize: index, index_place, filename, fullname, birtDate, deatDate,
                         ' place, individualID. The fullname column receives the sort text n, not
                         ' Fullname.
-                        dtIndex2.Rows.Add(index_person, index_place, mamot.getFileName, Trim(n), mamot.birtDate, mamot.deatDate, drEvt("Address"), ID)
+                        dtIndex2.Rows.Add(index_person, index_place, loadedPerson.getFileName, Trim(n), loadedPerson.birtDate, loadedPerson.deatDate, drEvt("Address"), ID)
                         IndiCol1.Add(drEvt("Address"))
                     End If
                 Next
@@ -557,7 +557,7 @@ Public Class frmWebsiteDialog
                 If dtc("tbl_events").Select("IndividualRecordID=" & ID).Length <= 0 Then
                     index_place = ""
                     If Not CheckIndividualRec1(ID) Then
-                        dtIndex2.Rows.Add(index_person, index_place, mamot.getFileName, Trim(n), mamot.birtDate, mamot.deatDate, "", ID)
+                        dtIndex2.Rows.Add(index_person, index_place, loadedPerson.getFileName, Trim(n), loadedPerson.birtDate, loadedPerson.deatDate, "", ID)
                         IndiCol1.Add(ID)
                     End If
 
@@ -567,7 +567,7 @@ Public Class frmWebsiteDialog
             End If
             index_person = String.Empty
             index_place = String.Empty
-            Return mamot
+            Return loadedPerson
         Catch ex As Exception
             ErrorLog.Log(ex)
         End Try
@@ -1215,7 +1215,7 @@ Public Class frmWebsiteDialog
             'anchor of the person on a page with several persons
             If bolMultiple Then
                 ' The anchor is the position on the page, matching the "#position" part of links.
-                strHTML &= "<a name=""" & mamot.PersonalNameID & """ id=""" & mamot.PersonalNameID & """></a>"
+                strHTML &= "<a name=""" & loadedPerson.PersonalNameID & """ id=""" & loadedPerson.PersonalNameID & """></a>"
             End If
             ' The stored path is used when that file exists; otherwise the picture is looked up in
             ' the family's images folder. copyImage returns the file name placed under ../images/.
