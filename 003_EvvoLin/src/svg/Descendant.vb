@@ -624,16 +624,16 @@ Namespace svg
             ' 2 and grandchildren 3.
             For a As Short = 0 To dtIndividualDetails.Rows.Count - 1
                 If Not dtIndividualDetails.Rows(a)("xRefNo1").trim = "" Then
-                    Dim able() As String = Regex.Split(dtIndividualDetails.Rows(a)("xRefNo1").trim, "~")
-                    For b As Short = 0 To able.Length - 1
-                        If Not able(b).Trim = "" Then
-                            columnLevel = getcolumnLevel(Mid(able(b).Trim, 2), a)
+                    Dim familyTags() As String = Regex.Split(dtIndividualDetails.Rows(a)("xRefNo1").trim, "~")
+                    For b As Short = 0 To familyTags.Length - 1
+                        If Not familyTags(b).Trim = "" Then
+                            columnLevel = getcolumnLevel(Mid(familyTags(b).Trim, 2), a)
                             If columnLevel > 0 Then
                                 ' GenID is one more than the highest GenID in the table, so the
                                 ' first family with matched children gets 2, the next 3, and so
                                 ' on. A family with no children assigns nothing, so the next
                                 ' family reuses the same number.
-                                updatecolumnLevelChild(Mid(able(b).Trim, 2), columnLevel, getGenID() + 1)
+                                updatecolumnLevelChild(Mid(familyTags(b).Trim, 2), columnLevel, getGenID() + 1)
                             End If
 
                         End If
@@ -669,13 +669,13 @@ Namespace svg
             dtIndividualDetails.Select(" columnLevel > 0 and trim(xRefNo1) <> '' ")
 
             For a As Short = 0 To dtIndividualDetails.Rows.Count - 1
-                Dim bble() As String = Regex.Split(dtIndividualDetails.Rows(a)("xRefNo1"), "~")
+                Dim familyTags() As String = Regex.Split(dtIndividualDetails.Rows(a)("xRefNo1"), "~")
 
-                For b As Short = 0 To bble.Length - 1
-                    If Not bble(b).Trim = "" Then
-                        columnlevel = getcolumnLevel(Mid(bble(b).Trim, 2), a)
+                For b As Short = 0 To familyTags.Length - 1
+                    If Not familyTags(b).Trim = "" Then
+                        columnlevel = getcolumnLevel(Mid(familyTags(b).Trim, 2), a)
                         If columnlevel > 0 Then
-                            updatecolumnLevelSpouse(bble(b).Trim, columnlevel, Mid(bble(b).Trim, 1, 1))
+                            updatecolumnLevelSpouse(familyTags(b).Trim, columnlevel, Mid(familyTags(b).Trim, 1, 1))
                         End If
                     End If
                 Next
@@ -777,10 +777,10 @@ Namespace svg
                     dtIndividualDetails.Rows(a).EndEdit()
                 End If
                 If Not dtIndividualDetails.Rows(a)("xRefNo1").trim = "" Then
-                    Dim able() As String = Regex.Split(dtIndividualDetails.Rows(a)("xRefNo1").trim, "~")
-                    For b As Short = 0 To able.Length - 1
-                        If Not able(b).Trim = "" Then
-                            updateLineNo(Mid(able(b).Trim, 2), dtIndividualDetails.Rows(a)("lineno"))
+                    Dim familyTags() As String = Regex.Split(dtIndividualDetails.Rows(a)("xRefNo1").trim, "~")
+                    For b As Short = 0 To familyTags.Length - 1
+                        If Not familyTags(b).Trim = "" Then
+                            updateLineNo(Mid(familyTags(b).Trim, 2), dtIndividualDetails.Rows(a)("lineno"))
                         End If
                     Next
 
@@ -1002,11 +1002,11 @@ Namespace svg
 
             For a As Short = 0 To dtIndividualDetails.Rows.Count - 1
                 If Not dtIndividualDetails.Rows(a)("xRefNo1").trim = "" Then
-                    Dim able() As String = Regex.Split(dtIndividualDetails.Rows(a)("xRefNo1").trim, "~")
-                    For b As Short = 0 To able.Length - 1
-                        If Not able(b).Trim = "" Then
+                    Dim familyTags() As String = Regex.Split(dtIndividualDetails.Rows(a)("xRefNo1").trim, "~")
+                    For b As Short = 0 To familyTags.Length - 1
+                        If Not familyTags(b).Trim = "" Then
                             ' Used to just search until a person has children
-                            If hasChild(Mid(able(b).Trim, 2)) Then
+                            If hasChild(Mid(familyTags(b).Trim, 2)) Then
                                 updatehasChild(dtIndividualDetails.Rows(a)("columnLevel") _
                                                , dtIndividualDetails.Rows(a)("lineNo") _
                                                , dtIndividualDetails.Rows(a)("rowLevel"))
