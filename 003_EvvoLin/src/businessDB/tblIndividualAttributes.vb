@@ -19,11 +19,11 @@ Public Class tblIndividualAttributes
 
             ' OleDb binds parameters by position, not by name, so the array order must match the
             ' placeholder order in the SQL.
-            Dim ardy(2) As OleDbParameter
-            ardy(0) = New OleDbParameter("@AttrDescription", e.AttrDescription)
-            ardy(1) = New OleDbParameter("@EventDetailID", e.EventDetailID)
-            ardy(2) = New OleDbParameter("@IndividualRecordID", e.IndividualRecordID)
-            Return OleDbProvider.ExecuteOleDbCommand(strSQL, ardy, True)
+            Dim prmArray(2) As OleDbParameter
+            prmArray(0) = New OleDbParameter("@AttrDescription", e.AttrDescription)
+            prmArray(1) = New OleDbParameter("@EventDetailID", e.EventDetailID)
+            prmArray(2) = New OleDbParameter("@IndividualRecordID", e.IndividualRecordID)
+            Return OleDbProvider.ExecuteOleDbCommand(strSQL, prmArray, True)
         Catch ex As Exception
             ' When the insert throws, the error is logged and the function ends without Return, so
             ' the caller gets 0.
@@ -36,12 +36,12 @@ Public Class tblIndividualAttributes
         Try
             ' The key parameter goes last because @IndividualAttributeID is the last placeholder,
             ' in the WHERE clause.
-            Dim ardy(3) As OleDbParameter
-            ardy(0) = New OleDbParameter("@AttrDescription", e.AttrDescription)
-            ardy(1) = New OleDbParameter("@EventDetailID", e.EventDetailID)
-            ardy(2) = New OleDbParameter("@IndividualRecordID", e.IndividualRecordID)
-            ardy(3) = New OleDbParameter("@IndividualAttributeID", e.IndividualAttributeID)
-            OleDbProvider.ExecuteOleDbCommand(strSQL, ardy, False)
+            Dim prmArray(3) As OleDbParameter
+            prmArray(0) = New OleDbParameter("@AttrDescription", e.AttrDescription)
+            prmArray(1) = New OleDbParameter("@EventDetailID", e.EventDetailID)
+            prmArray(2) = New OleDbParameter("@IndividualRecordID", e.IndividualRecordID)
+            prmArray(3) = New OleDbParameter("@IndividualAttributeID", e.IndividualAttributeID)
+            OleDbProvider.ExecuteOleDbCommand(strSQL, prmArray, False)
         Catch ex As Exception
             ErrorLog.Log(ex)
         End Try
