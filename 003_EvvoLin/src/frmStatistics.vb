@@ -87,8 +87,8 @@ Public Class frmStatistics
             Dim T4 As Integer
             Dim d As DataRow() = DT.Select("YearStart<>0", "YearStart")
             Dim start As Integer
-            Dim neD As DataRow() = DT.Select("", "YearEnd DESC")
-            Dim neg As Int32
+            Dim byEnd As DataRow() = DT.Select("", "YearEnd DESC")
+            Dim finish As Int32
             Dim OCtable As New DataTable
             OCtable.Columns.Add("IndividualID", GetType(Integer))
             OCtable.Columns.Add("Name", GetType(String))
@@ -98,7 +98,7 @@ Public Class frmStatistics
             OCtable.Columns.Add("Dateline2", GetType(String))
             OCtable.Columns.Add("Dateline3", GetType(String))
             OCtable.Columns.Add("Dateline4", GetType(String))
-            ' With an empty DT, start and neg both stay 0, it is 0, and an empty table is
+            ' With an empty DT, start and finish both stay 0, it is 0, and an empty table is
             ' returned.
             If d.Length <> 0 Then
                 ' Rows are read by position here, so DT's third and fourth columns must be
@@ -108,34 +108,34 @@ Public Class frmStatistics
                     start = d(0)(2)
                 End If
             End If
-            ' neg ends the chart ten years after the latest year found. Sorting by YearEnd
+            ' finish ends the chart ten years after the latest year found. Sorting by YearEnd
             ' descending puts the latest end first, and if the latest start is later than that,
             ' the latest start is used instead. Example: latest end 1990 and latest start 1995
-            ' give neg 2005. When the top YearEnd is DBNull, only start years set neg.
-            If neD.Length <> 0 Then
-                If Not IsDBNull(neD(0)(3)) Then
-                    neg = neD(0)(3)
+            ' give finish 2005. When the top YearEnd is DBNull, only start years set finish.
+            If byEnd.Length <> 0 Then
+                If Not IsDBNull(byEnd(0)(3)) Then
+                    finish = byEnd(0)(3)
                     d = DT.Select("", "YearStart DESC")
-                    If d(0)(2) > neg Then
-                        neg = CInt(d(0)(2)) + 10
+                    If d(0)(2) > finish Then
+                        finish = CInt(d(0)(2)) + 10
                     Else
-                        neg += 10
+                        finish += 10
                     End If
 
                 Else
                     d = DT.Select("", "YearStart DESC")
-                    neg = CInt(d(0)(2)) + 10
+                    finish = CInt(d(0)(2)) + 10
                 End If
             End If
-            ' The range from start to neg is cut into four spans of width it. T4 is set to neg
+            ' The range from start to finish is cut into four spans of width it. T4 is set to finish
             ' rather than T3 + it, so the last span absorbs any rounding. Math.Round rounds halves
-            ' to even: start 1800 and neg 2002 give 202 / 4 = 50.5, so it = 50 and the boundaries
+            ' to even: start 1800 and finish 2002 give 202 / 4 = 50.5, so it = 50 and the boundaries
             ' are 1850, 1900, 1950 and 2002.
-            Dim it As Int32 = Math.Round((Val(neg - start) / 4)) 'inc.
+            Dim it As Int32 = Math.Round((Val(finish - start) / 4)) 'inc.
             T1 = start + it
             T2 = T1 + it
             T3 = T2 + it
-            T4 = neg
+            T4 = finish
             iInterval = it
             ' statDates holds the four boundaries joined by "|", for example
             ' "1850|1900|1950|2002". btnGenerateGraph adds it to the report title after this runs.
