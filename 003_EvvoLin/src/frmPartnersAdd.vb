@@ -61,7 +61,7 @@ Public Class frmPartnersAdd
     End Sub
 
     Private Sub frmPartners_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim ho As Integer
+        Dim iRow As Integer
         Dim sqlGetSpouse As DataSet = New DataSet
         Dim sqlds As DataSet = New DataSet
         Try
@@ -75,27 +75,27 @@ Public Class frmPartnersAdd
                 ' then clears the IDs on frmFamilies instead of filling frmIndividualRec.
                 .Items.Add(New MTGCComboBoxItem("?", 0, 0, 0))
                 sqlGetSpouse = businessDB.tblSpouseToFamilyLink.GetSpouse(frmIndividualRec.HusbWifeId, True)
-                Dim husb2 As Integer
-                For ho = 0 To sqlGetSpouse.Tables(0).Rows.Count - 1
-                    husb2 = sqlGetSpouse.Tables(0).Rows(ho)("LineNo")
+                Dim iLineNo As Integer
+                For iRow = 0 To sqlGetSpouse.Tables(0).Rows.Count - 1
+                    iLineNo = sqlGetSpouse.Tables(0).Rows(iRow)("LineNo")
                     ' Columns are display text, SpouseID (col2), SpouseFamRecID (col3) and line
                     ' number (col4). ColumnWidth "70;0;0;0" hides all but the text.
-                    .Items.Add(New MTGCComboBoxItem("(" & CType(husb2, String) & ")" & sqlGetSpouse.Tables(0).Rows(ho)("Name"), _
-                                                     sqlGetSpouse.Tables(0).Rows(ho)("SpouseID"), _
-                                                     sqlGetSpouse.Tables(0).Rows(ho)("SpouseFamRecID"), _
-                                                     CType(husb2, String)))
+                    .Items.Add(New MTGCComboBoxItem("(" & CType(iLineNo, String) & ")" & sqlGetSpouse.Tables(0).Rows(iRow)("Name"), _
+                                                     sqlGetSpouse.Tables(0).Rows(iRow)("SpouseID"), _
+                                                     sqlGetSpouse.Tables(0).Rows(iRow)("SpouseFamRecID"), _
+                                                     CType(iLineNo, String)))
                 Next
                 sqlds = businessDB.tblSpouseToFamilyLink.FamilyRecordID_Sel(Me.spouID)
-                For ho = 0 To sqlds.Tables(0).Rows.Count - 1
+                For iRow = 0 To sqlds.Tables(0).Rows.Count - 1
                     ' Only single-parent family records are added here, shown as "(line) ?" with
                     ' spouse 0.
-                    Dim bo As Boolean = businessDB.tblSpouseToFamilyLink.isSingleParentRec(sqlds.Tables(0).Rows(ho)("FamilyRecordID"))
+                    Dim bo As Boolean = businessDB.tblSpouseToFamilyLink.isSingleParentRec(sqlds.Tables(0).Rows(iRow)("FamilyRecordID"))
                     If bo = True Then
-                        husb2 = sqlds.Tables(0).Rows(ho)("LineNo")
-                        .Items.Add(New MTGCComboBoxItem("(" & CType(husb2, String) & ")" & " ?", _
+                        iLineNo = sqlds.Tables(0).Rows(iRow)("LineNo")
+                        .Items.Add(New MTGCComboBoxItem("(" & CType(iLineNo, String) & ")" & " ?", _
                                                                 0 _
-                                                                , sqlds.Tables(0).Rows(ho)("FamilyRecordID") _
-                                                                 , CType(husb2, String)))
+                                                                , sqlds.Tables(0).Rows(iRow)("FamilyRecordID") _
+                                                                 , CType(iLineNo, String)))
                     End If
                 Next
                 ' SelectedIndex is set after sorting, so index 0 is the first item in sorted
