@@ -250,9 +250,9 @@ Public Class frmImportExport
             If Not stPrevFamily Is Nothing Then
                 ' The database file is named after its folder: a folder "...\Family1" gives
                 ' "...\Family1\Family1.ldb".
-                Dim objfbv As Object = New IO.DirectoryInfo(stPrevFamily)
-                If Not File.Exists(stPrevFamily & "\" & objfbv.Name & ".ldb") Then
-                    compactRepairDB.compactdb(stPrevFamily & "\" & objfbv.Name & Extension)
+                Dim objFolder As Object = New IO.DirectoryInfo(stPrevFamily)
+                If Not File.Exists(stPrevFamily & "\" & objFolder.Name & ".ldb") Then
+                    compactRepairDB.compactdb(stPrevFamily & "\" & objFolder.Name & Extension)
                 End If
             End If
         End Try
