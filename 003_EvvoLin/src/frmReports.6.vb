@@ -79,7 +79,7 @@ Partial Public Class frmReports
         Dim intLevelCount As Integer = 0
         Dim strSort As String
         Dim CurrID As String
-        Dim tmage As Byte()
+        Dim imageData As Byte()
 
         strSort = String.Empty
         CurrID = String.Empty
@@ -141,19 +141,19 @@ Partial Public Class frmReports
                 For Each row As DataRow In fileds.Tables(0).Rows
                     If IsDBNull(row.Item("Filename")) Then
                     ElseIf File.Exists(row.Item("Filename")) Then
-                        tmage = GetImageData(row.Item("Filename"))
+                        imageData = GetImageData(row.Item("Filename"))
                         ' k = 1 flags that image data was read for this row. The stored path is
                         ' tried first, then the same name under the family images folder.
                         k = 1
                     ElseIf File.Exists(Globals.glbfamily & "\images\" & row.Item("Filename").ToString) Then
-                        tmage = GetImageData(Globals.glbfamily & "\images\" & row.Item("Filename").ToString)
+                        imageData = GetImageData(Globals.glbfamily & "\images\" & row.Item("Filename").ToString)
                         k = 1
                     End If
                 Next
 
                 ' Row type 0 is the person's main row and carries the image. Event rows use 1 and
                 ' the other detail rows use 2.
-                DTList.Rows.Add(IndID, CurrID, strGivenName, strBirthDate, strSex, StrAge, "", "", "", "", "", 0, intLevelCount, strSort, "", tmage, k)
+                DTList.Rows.Add(IndID, CurrID, strGivenName, strBirthDate, strSex, StrAge, "", "", "", "", "", 0, intLevelCount, strSort, "", imageData, k)
 
                 If RestrictedOptions.Altname Then
                     For Each rowAltName As DataRow In DTAltNames.Select("IndividualRecordID=" & IndID)
