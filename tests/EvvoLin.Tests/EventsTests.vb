@@ -107,7 +107,7 @@ Public Class EventsTests
         End Try
     End Sub
 
-    ''' <summary>A type added under a description the list has already is refused with a message (E1).</summary>
+    ''' <summary>A type added under a description the list has already is refused with a message.</summary>
     <Fact>
     Public Sub EventTypeIsNotAddedTwice()
         TestFamily.Open("TypeTwice")

@@ -242,7 +242,7 @@ Public Class PeopleTests
 
     ''' <summary>
     ''' Data > Common ancestors in a family file whose family records are numbered past 32767: two
-    ''' siblings' common ancestor is still their father (P13).
+    ''' siblings' common ancestor is still their father.
     ''' </summary>
     <Fact>
     Public Sub CommonAncestorIsFoundPastFamilyRecord32767()

@@ -315,7 +315,7 @@ Public Class PrintoutTests
     End Sub
 
     ''' <summary>
-    ''' R15: "no children before 200" reports Carl, a father of two, once, and not Mary, whose
+    ''' "no children before 200" reports Carl, a father of two, once, and not Mary, whose
     ''' record is deleted.
     ''' </summary>
     <Fact>

@@ -147,7 +147,7 @@ Public Class SourcesTests
         End Try
     End Sub
 
-    ''' <summary>Data > Master source: a source saved with the notes box left empty stores no note (SR1).</summary>
+    ''' <summary>Data > Master source: a source saved with the notes box left empty stores no note.</summary>
     <Fact>
     Public Sub MasterSourceWithoutNotesStoresNoNote()
         TestFamily.Open("SourceNotes")
