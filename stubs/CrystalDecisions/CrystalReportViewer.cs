@@ -2,7 +2,7 @@
 // It shows the report it is given plainly: the parameter values above a read-only grid of the report's
 // first table in sort-field order. Its Print and Export buttons print, or write to the file asked for,
 // the report's plain text form (parameter values and every table's rows). Its namespace is not
-// Crystal's CrystalDecisions.Windows.Forms: frmMain.4.vb imports CrystalDecisions and names
+// Crystal's CrystalDecisions.Windows.Forms: frmMain.LoadAndFileMenu.vb imports CrystalDecisions and names
 // System.Windows.Forms as Windows.Forms, which such a namespace would hide.
 using System;
 using System.Drawing;
