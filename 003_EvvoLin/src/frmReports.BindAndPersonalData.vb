@@ -9,6 +9,7 @@ Partial Public Class frmReports
         objreader = New OleDb.OleDbDataAdapter(strSQL, OleDbProvider.ExecuteOleDbConnection())
         objset = New DataSet
         Dim Worksheet As rptWorksheet = Nothing
+        Dim crReportDocument As CrystalDecisions.CrystalReports.Engine.ReportDocument = Nothing
         Try
             Select Case rptCrystal
                 Case "Worksheet"
@@ -22,6 +23,30 @@ Partial Public Class frmReports
                     Worksheet.Refresh()
                     WorksheetMultilingual(Worksheet, sTitle + " (" + sPersonName + ")")
                     Report.crviewer.ReportSource = PageOption(Worksheet)
+                ' The index, overview and places reports take the captions that IndexReport,
+                ' BindOverviewtoReport and tmpAddress give them; the rows keep the order of strSQL.
+                Case "IndexReport"
+                    crReportDocument = New IndexReport
+                    objreader.Fill(objset, "tmpIndexReport")
+                    crReportDocument.SetDataSource(objset)
+                    crReportDocument.Refresh()
+                    LoadMultilingualReport(crReportDocument, sTitle & " (" & sPersonName & ")|" & LangConvert("num") & "|" & LangConvert("Fullname") & "|" & LangConvert("father") & _
+                           "|" & LangConvert("mother") & "|" & LangConvert("spouses") & "|" & LangConvert("children") & "|")
+                    Report.crviewer.ReportSource = PageOption(crReportDocument)
+                Case "OverviewNames"
+                    crReportDocument = New OverviewName
+                    objreader.Fill(objset, "tmpOverviewNames")
+                    crReportDocument.SetDataSource(objset)
+                    crReportDocument.Refresh()
+                    LoadMultilingualReport(crReportDocument, sTitle & " (" & sPersonName & ")|" & LangConvert("fullname") & "|" & LangConvert("individual"))
+                    Report.crviewer.ReportSource = PageOption(crReportDocument)
+                Case "Address"
+                    crReportDocument = New AddressReport
+                    objreader.Fill(objset, "tmpAddress")
+                    crReportDocument.SetDataSource(objset)
+                    crReportDocument.Refresh()
+                    LoadMultilingualReport(crReportDocument, LangConvert("place_to_person") & "|" & LangConvert("address") & "|" & LangConvert("individual") & " " & LangConvert("id"))
+                    Report.crviewer.ReportSource = PageOption(crReportDocument)
             End Select
             ' Lets pending paint messages run before the modal preview blocks the form.
             Application.DoEvents()
@@ -31,6 +56,7 @@ Partial Public Class frmReports
         Finally
             Report.Dispose()
             If Worksheet IsNot Nothing Then Worksheet.Dispose()
+            If crReportDocument IsNot Nothing Then crReportDocument.Dispose()
             objset.Dispose()
             objreader.Dispose()
         End Try
