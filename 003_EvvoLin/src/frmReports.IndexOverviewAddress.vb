@@ -288,8 +288,9 @@ Partial Public Class frmReports
             End If
             lngNum = lngNum + 1
         Next
-        ' The last buffered row is added only when both its given name and surname are non-blank.
-        If ReportOverviewNames.Givenname.ToString.Trim <> "" And ReportOverviewNames.Surname.ToString.Trim <> "" Then
+        ' The last buffered row is still held after the loop and is written here. It is skipped
+        ' when no row was buffered.
+        If ReportOverviewNames.IndividualID <> String.Empty Then
             DTable.Rows.Add(ReportOverviewNames.IndividualID, ReportOverviewNames.Givenname, _
                      ReportOverviewNames.Surname, ReportOverviewNames.LevelID)
         End If

@@ -169,6 +169,23 @@ Public Class PrintoutTests
         End Try
     End Sub
 
+    ''' <summary>The overview of all names keeps the last person in surname order, one without a given name.</summary>
+    <Fact>
+    Public Sub OverviewOfNamesKeepsTheLastPersonWithoutGivenName()
+        MakeFamily()
+        Dim young As Integer = TestFamily.AddPerson("", "Young")
+        main.loadIndividualRecord()
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            Dim reports As frmReports = OpenPrintouts(f)
+            Dim names As List(Of String) = Show(reports, reports.rdbOverview, 1)
+            Assert.Equal(4, names.Count)
+            Assert.Equal(young & "||Young|4", names.Last())
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' Descendant chart, family group sheet and fix book of Carl: his wife and son are
     ''' shown with him.
