@@ -212,7 +212,7 @@ Public Class frmStatistics
                     If iBirth = 0 Then
                         If iDeath > iStart And iDeath > iEnd Then
 
-                        ElseIf iDeath >= iStart And iDeath < iEnd Then
+                        ElseIf iDeath >= iStart And iDeath <= iEnd Then
                             ' d1 is the years from death to the span end and d2 the years from the
                             ' span start to death. d1 > d2 means the death falls in the first half
                             ' of the span.
@@ -275,7 +275,7 @@ Public Class frmStatistics
                                 End If
                             End If
                         End If
-                    ElseIf iBirth >= iStart And iDeath < iEnd Then
+                    ElseIf iBirth >= iStart And iDeath <= iEnd Then
                         If iBirth = iStart Then
                             a1 = 10
                             a3 = str.PadLeft(a1, sign)
@@ -445,7 +445,7 @@ Public Class frmStatistics
                                 End If
                             End If
                         End If
-                    ElseIf iBirth < iStart And iDeath < iEnd Then
+                    ElseIf iBirth < iStart And iDeath <= iEnd Then
                         ' After a death before the span has been seen (isEnd is set below), this
                         ' branch returns Nothing at once until GraphTimeline clears the flag.
                         If isEnd = True Then

@@ -168,4 +168,30 @@ Public Class StatisticsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Time lines from 1900 to 2000 have the spans 1900-1925, 1925-1950, 1950-1975 and 1975-2000:
+    ''' Adam (1900-1950) and Ruth (1930-1950), who died in the boundary year 1950, are drawn in the
+    ''' span that ends then.
+    ''' </summary>
+    <Fact>
+    Public Sub TimeLinesDrawADeathInTheSpansLastYear()
+        TestFamily.Open("TimeLines")
+        Dim adam As Integer = Born("Adam", "Hill", "Male", "01 Mar 1900")
+        Dim ruth As Integer = Born("Ruth", "Hill", "Female", "01 Mar 1930")
+        Born("Lea", "Hill", "Female", "01 Mar 1990")
+        MainWindow.Exec("UPDATE tbl_IndividualRecords SET DEATDATE = @d WHERE IndividualRecordID IN (@a, @r)", "01 Jun 1950", adam, ruth)
+        main.loadIndividualRecord()
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            Dim statistics As frmStatistics = OpenStatistics(f)
+            statistics.optTimeLines.Checked = True
+            MainWindow.Respond = Function(box) TypeOf box Is frmReportPreview
+            Dim rows As List(Of String) = MainWindow.ReportRows(Sub() MainWindow.ToolItem(statistics, "btnGenerateGraph").PerformClick())
+            Assert.Equal("3333333   ", rows.Single(Function(r) r.StartsWith(adam & "|Adam Hill|1900|1950|")).Split("|"c)(5))
+            Assert.Equal("   333333", rows.Single(Function(r) r.StartsWith(ruth & "|Ruth Hill|1930|1950|")).Split("|"c)(5))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
 End Class
