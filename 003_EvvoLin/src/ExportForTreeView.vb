@@ -395,8 +395,8 @@ Public Class ExportForTreeView
         End Try
     End Function
     ''' <summary>
-    ''' MultiMediaLinkOwnerType is not used. The path always comes from the Filename of the
-    ''' individual with this ID.
+    ''' Only an individual's entry, passed with OwnerType.None, gets a path: the Filename of the
+    ''' individual with this ID. A family has no stored filename, so it gets no OBJE.
     ''' </summary>
     Private Function ExportMultiMediaLinkTree(MultiMediaLinkOwnerType As OwnerType, MultiMediaLinkOwnerID As Integer, stLevel As String) As String
         Dim stSQL, strPath As String
@@ -405,7 +405,7 @@ Public Class ExportForTreeView
         Try
             stSQL = "SELECT Filename FROM tbl_IndividualRecords WHERE IndividualRecordID = " & MultiMediaLinkOwnerID
             Dim obj = OleDbProvider.ExecuteOleDbScalar(stSQL)
-            If Not IsDBNull(obj) Then
+            If MultiMediaLinkOwnerType = OwnerType.None AndAlso Not IsDBNull(obj) Then
                 strPath = obj.ToString
                 ' A stored path that does not exist as given is treated as relative to the
                 ' multimedia folder for its extension. The combined path is not checked again.
@@ -415,8 +415,8 @@ Public Class ExportForTreeView
                 End If
 
             End If
-            ' When Filename is DBNull, strPath stays Nothing, which VB compares equal to "", so no
-            ' OBJE is written.
+            ' When Filename is DBNull, or the entry is a family's, strPath stays Nothing, which VB
+            ' compares equal to "", so no OBJE is written.
             If strPath <> "" Then
                 strRecord.Append(TaggingTree(stLevel, Tags.OBJE.ToString, "", True))
                 strRecord.Append(TaggingTree(Val(stLevel) + 1, Tags.FILE.ToString, strPath, True))

@@ -19,4 +19,27 @@ Public Class FamilyTreeTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The tree view export gives a family no person's picture: a family whose ID is that of a
+    ''' person with a stored picture gets no OBJE line.
+    ''' </summary>
+    <Fact>
+    Public Sub TreeViewFamilyGetsNoPersonsPicture()
+        TestFamily.Open("TreeObje")
+        Dim person As Integer = TestFamily.AddPerson("John", "Miller", "Male")
+        Dim family As Integer = businessDB.tblFamilyRecords.addfam(New businessInfo.tblFamilyRecords With {.HUSBID = person})
+        While person < family
+            person = TestFamily.AddPerson("Mary", "Baker")
+        End While
+        businessDB.tblIndividualRecords.edit(family, "john.png")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            Dim text As String = New ExportForTreeView().ExportFamilyTree("SELECT * FROM tbl_FamilyRecords WHERE Del=0", 0)
+            Assert.Contains("0 @" & family & "@ FAM", text)
+            Assert.DoesNotContain("OBJE", text)
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
 End Class
