@@ -55,11 +55,14 @@ Public Class ExportForTreeView
             wOutput.Write(vbCrLf)
             wOutput.Write(Tagging("0", Tags.TRLR.ToString, ""))
             ErrorLog.DoWrite = True
-            ' Close flushes the buffered text and also closes fsOutput. Both this and the DoWrite
-            ' reset above run only when nothing reached the Catch.
+            ' Close flushes the buffered text and also closes fsOutput. After a failure the Catch
+            ' switches the log back on and the Finally closes the file.
             wOutput.Close()
         Catch ex As Exception
+            ErrorLog.DoWrite = True
             ErrorLog.Log(ex)
+        Finally
+            If wOutput IsNot Nothing Then wOutput.Close()
         End Try
 
     End Sub

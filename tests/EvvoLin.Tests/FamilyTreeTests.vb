@@ -42,4 +42,27 @@ Public Class FamilyTreeTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A tree view export that fails once the file is open (an event row without its person)
+    ''' closes the file and switches the error log back on, so the next export writes the file.
+    ''' </summary>
+    <Fact>
+    Public Sub TreeViewExportThatFailsClosesItsFile()
+        TestFamily.Open("TreeFail")
+        TestFamily.AddPerson("Ada", "Lovell")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            MainWindow.Exec("INSERT INTO tbl_IndividualEvents (EventDescription, IndividualRecordID) VALUES (@description, NULL)", "BIRT")
+            Dim export As New ExportForTreeView()
+            export.BuildTree()
+            Assert.True(ErrorLog.DoWrite)
+            MainWindow.Exec("DELETE FROM tbl_IndividualEvents WHERE IndividualRecordID IS NULL")
+            export.BuildTree()
+            Assert.Contains("1 NAME Ada /Lovell/", File.ReadAllText(Globals.WFStorePath & "/wintree.ged"))
+        Finally
+            ErrorLog.DoWrite = True
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
 End Class
