@@ -212,7 +212,7 @@ Public Class frmImportExport
         Dim stFolderName As String
         sSelectFile.Filter = "GEDCOM Data|*.ged"
         sSelectFile.ShowDialog()
-        ' Error-log writing is switched off while the import runs.
+        ' Error-log writing is switched off while the import runs, and back on in the Finally.
         ErrorLog.DoWrite = False
         Try
             ' A cancelled dialog leaves FileName empty, so nothing is imported.
@@ -255,8 +255,8 @@ Public Class frmImportExport
                     compactRepairDB.compactdb(stPrevFamily & "\" & objFolder.Name & Extension)
                 End If
             End If
+            ErrorLog.DoWrite = True
         End Try
-        ErrorLog.DoWrite = True
     End Sub
 
     Private Sub Import(ByVal stFileName As String, Optional ByVal stFolderName As String = "")

@@ -284,4 +284,31 @@ Public Class GedcomTests
         Assert.DoesNotContain(MainWindow.Seen, Function(s) s.Contains("Error details"))
     End Sub
 
+    ''' <summary>
+    ''' Import with "New Family" whose name box is cancelled imports nothing, stays in the open
+    ''' family and leaves the error log switched on.
+    ''' </summary>
+    <Fact>
+    Public Sub CancelledNewFamilyNameLeavesTheErrorLogOn()
+        TestFamily.Open("GedCancel")
+        Dim ged As String = WriteGedcom("UTF-8", "José", New System.Text.UTF8Encoding(False))
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            MainWindow.Click(f, "mnuFile", "mnuGedcom")
+            Dim window As frmImportExport = MainWindow.Child(Of frmImportExport)(f)
+            window.optNewDB.Checked = True
+            ' the input box is closed unanswered, as its Cancel button leaves it
+            MainWindow.Respond = Function(box) Not TypeOf box Is frmInputBox AndAlso Answer(box, ged, "")
+            MainWindow.Find(Of Button)(window, "btnImport").PerformClick()
+
+            Assert.Contains(MainWindow.Seen, Function(s) s.StartsWith("frmInputBox"))
+            Assert.Equal("GedCancel", Globals.familyname)
+            Assert.Equal(0, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_IndividualRecords"))
+            Assert.True(ErrorLog.DoWrite)
+        Finally
+            ErrorLog.DoWrite = True
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
 End Class
