@@ -383,7 +383,7 @@ Partial Public Class frmWebsite
             MsgBox(stEmailAddress, vbInformation, stDataIncomplete)
             Return False
         End If
-        If chkIncludePictures.Enabled Then
+        If chkIncludePictures.Checked Then
             If Len(txtPictureWidth.Text) = 0 Then
                 MsgBox(stEnterPicture, vbInformation, stDataIncomplete)
                 Return False

@@ -175,4 +175,21 @@ Public Class WebsiteTests
         End Try
     End Sub
 
+    ''' <summary>With Include Pictures unticked and no picture width, Build website still builds the pages.</summary>
+    <Fact>
+    Public Sub BuildWithoutPicturesNeedsNoPictureWidth()
+        Dim f As frmMain = OpenMain()
+        Try
+            Dim web As frmWebsite = OpenDesigner(f)
+            web.chkIncludePictures.Checked = False
+            web.txtPictureWidth.Text = ""
+            MainWindow.Seen.Clear()
+            Build(web)
+            Assert.True(File.Exists(web.txtFolderDestination.Text & "/index.htm"))
+            Assert.DoesNotContain(MainWindow.Seen, Function(s) s.StartsWith("MessageBox"))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
 End Class
