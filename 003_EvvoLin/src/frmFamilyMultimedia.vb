@@ -262,9 +262,9 @@ Public Class frmFamilyMultimedia
 
                     If _MultimediaLinkID > 0 Then
                         Call businessDB.tblMultimediaLinks.edit(tbl)
+                    Else
+                        Call businessDB.tblMultimediaLinks.add(tbl)
                     End If
-
-                    Call businessDB.tblMultimediaLinks.add(tbl)
 
                 Else
                     tbl.MultimediaLinkID = _MultimediaLinkID

@@ -237,6 +237,42 @@ Public Class MultimediaTests
     End Sub
 
     ''' <summary>
+    ''' The family's Add multimedia, linking the same picture twice: the second save updates the
+    ''' family's one link to it rather than adding a second one.
+    ''' </summary>
+    <Fact>
+    Public Sub FamilyMultimediaAddedTwiceKeepsOneLink()
+        TestFamily.Open("FamilyMediaTwice")
+        Dim husband As Integer = TestFamily.AddPerson("John", "Smith", "Male")
+        Dim wife As Integer = TestFamily.AddPerson("Mary", "Smith")
+        Dim family As Integer = businessDB.tblFamilyRecords.add()
+        businessDB.tblSpouseToFamilyLink.AddParent(husband, Tags.HUSB, family)
+        businessDB.tblSpouseToFamilyLink.AddParent(wife, Tags.WIFE, family)
+        Dim picture As String = TempFile(".png")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            f._IndividualRecordID = husband
+            MainWindow.Click(f, "mnuData2", "mnuFamily")
+            Dim families As frmFamilies = MainWindow.Child(Of frmFamilies)(f)
+            families.tabFamilies.SelectedIndex = 1
+            Dim info As frmFamilyInfo = families.frmFamilyInfo
+            info.cboPartners.SelectedIndex = 0
+            For Each title As String In {"Wedding", "Wedding, 1850"}
+                ClickLink(info.pnlFamilyInfo, "lnkInd_AddMultimedia")
+                info.frmFamilyMultimedia.optProvideLink.Checked = True
+                info.frmFamilyMultimedia.txtTitle.Text = title
+                info.frmFamilyMultimedia.txtFileName.Text = picture
+                info.frmFamilyMultimedia.btnSave.PerformClick()
+            Next
+
+            Assert.Equal("Wedding, 1850", MainWindow.Scalar("SELECT Title FROM tbl_MultimediaRecords WHERE del = 0"))
+            Assert.Equal(1, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_MultimediaLinks WHERE OwnerType = @type AND OwnerID = @id", "FamRec", family))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Person multimedia rules: with no title nothing is saved; a file copied in a second time is
     ''' not copied again, and its one record and link are updated rather than doubled.
     ''' </summary>
