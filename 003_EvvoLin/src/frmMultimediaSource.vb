@@ -209,9 +209,9 @@ Public Class frmMultimediaSource
                     oMultimediaLink.MultimediaLinkID = _MultimediaLinkID
                     If _MultimediaLinkID > 0 Then
                         businessDB.tblMultimediaLinks.edit(oMultimediaLink)
+                    Else
+                        businessDB.tblMultimediaLinks.add(oMultimediaLink)
                     End If
-
-                    businessDB.tblMultimediaLinks.add(oMultimediaLink)
                 Else
                     oMultimediaLink.MultimediaLinkID = _MultimediaLinkID
                     businessDB.tblMultimediaLinks.edit(oMultimediaLink)

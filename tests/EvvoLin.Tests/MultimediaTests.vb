@@ -273,6 +273,41 @@ Public Class MultimediaTests
     End Sub
 
     ''' <summary>
+    ''' A source's Add multimedia, linking the same document twice: the second save updates the
+    ''' source's one link to it rather than adding a second one.
+    ''' </summary>
+    <Fact>
+    Public Sub SourceMultimediaAddedTwiceKeepsOneLink()
+        TestFamily.Open("SourceMediaTwice")
+        Dim picture As String = TempFile(".png")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            MainWindow.Respond = Function(box)
+                                     Dim sources As frmMasterSource = TryCast(box, frmMasterSource)
+                                     If sources Is Nothing OrElse sources.Tag IsNot Nothing Then Return False
+                                     sources.Tag = "answered"
+                                     sources.btnAdd.PerformClick()
+                                     sources.frmSourceEntry.txtTitle.Text = "Parish book"
+                                     For Each title As String In {"Page 12", "Page 12, margin"}
+                                         ClickLink(sources.frmSourceEntry.pnlSource, "lnkSource_AddMultimedia")
+                                         Dim media As frmMultimediaSource = sources.frmSourceEntry.frmMultimediaSource
+                                         media.optProvideLink.Checked = True
+                                         media.txtTitle.Text = title
+                                         media.txtFileName.Text = picture
+                                         media.btnSave.PerformClick()
+                                     Next
+                                     Return False
+                                 End Function
+            MainWindow.Click(f, "mnuData2", "mnuMasterSouce")
+
+            Assert.Equal("Page 12, margin", MainWindow.Scalar("SELECT Title FROM tbl_MultimediaRecords WHERE del = 0"))
+            Assert.Equal(1, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_MultimediaLinks WHERE OwnerType = @type", "SouRec"))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Person multimedia rules: with no title nothing is saved; a file copied in a second time is
     ''' not copied again, and its one record and link are updated rather than doubled.
     ''' </summary>
