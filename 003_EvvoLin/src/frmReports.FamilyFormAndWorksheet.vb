@@ -424,7 +424,8 @@ Partial Public Class frmReports
 
         ' The whole file is read in one call. Convert.ToInt32 throws OverflowException for files
         ' longer than Int32.MaxValue bytes.
-        Return (brImage.ReadBytes(Convert.ToInt32(brImage.BaseStream.Length)))
+        GetImageData = brImage.ReadBytes(Convert.ToInt32(brImage.BaseStream.Length))
+        brImage.Close()
     End Function
 
     ''' <summary>

@@ -308,6 +308,43 @@ Public Class MultimediaTests
     End Sub
 
     ''' <summary>
+    ''' Reports > Printouts, the picture mosaic of a person with a picture: the picture file is read
+    ''' for the report and then let go, so it can be opened for writing again.
+    ''' </summary>
+    <Fact>
+    Public Sub APictureReadForAReportIsLetGo()
+        TestFamily.Open("MediaReport")
+        Dim id As Integer = TestFamily.AddPerson("Ada", "Lovell")
+        Dim picture As String = Path.Combine(Globals.glbfamily, "images", "ada.jpg")
+        Using bmp As New Bitmap(8, 8)
+            bmp.Save(picture, Imaging.ImageFormat.Jpeg)
+        End Using
+        Dim item As New businessInfo.tblMultimediaLinks With {.Title = "Portrait", .File = "ada.jpg", .Format = ".jpg", .isLink = False, .OwnerID = id, .OwnerType = OwnerType.IndRec.ToString}
+        item.MultimediaRecordID = businessDB.tblMultimediaRecords.add(item)
+        businessDB.tblMultimediaLinks.add(item)
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            MainWindow.Click(f, "mnuReports2", "MnuPrintouts")
+            Dim reports As frmReports = MainWindow.Child(Of frmReports)(f)
+            reports.rdbRefMosaic.Checked = True
+            reports.cmbPerson.SelectedIndex = 0
+            reports.lstIndividual.Items.ClearSelection()
+            For i As Integer = 0 To reports.lstIndividual.Items.Count - 1
+                If CInt(reports.lstIndividual.Items(i).Tag) = id Then reports.lstIndividual.Items(i).Selected = True
+            Next
+            MainWindow.Respond = Function(box) TypeOf box Is frmReportPreview
+            Dim rows As List(Of String) = MainWindow.ReportRows(Sub() MainWindow.ToolItem(reports, "btnShowPrintOuts").PerformClick())
+            Assert.Contains(rows, Function(r) r.Contains("Ada Lovell"))
+
+            Using again As New FileStream(picture, FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+                Assert.True(again.Length > 0)
+            End Using
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Person multimedia rules: with no title nothing is saved; a file copied in a second time is
     ''' not copied again, and its one record and link are updated rather than doubled.
     ''' </summary>
