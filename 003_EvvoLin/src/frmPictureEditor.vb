@@ -249,9 +249,8 @@ L0:
     End Sub
     Private Sub frmPictureEditor_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ClearPBoxes()
-        ' The path is built by plain concatenation, so WFFamilyPath must end with a path
-        ' separator.
-        LoadImage(Globals.WFFamilyPath & Globals.glbfamily & "\images")
+        ' glbfamily holds the family's full folder, as read from the family setting.
+        LoadImage(Globals.glbfamily & "\images")
     End Sub
     Public Sub LoadImage(ByVal Dirlist As String)
         Dim DirInfo As FileInfo
@@ -391,7 +390,7 @@ L0:
         Me.picbox1.Image.Dispose()
         Me.picbox1.Image = objbitmap
         lblFilename.Text = "Filename: " & System.IO.Path.GetFileName(sender.tag)
-        lblDefaultPath.Text = "DefaultPath: " & Globals.WFFamilyPath & Globals.glbfamily & "\images"
+        lblDefaultPath.Text = "DefaultPath: " & Globals.glbfamily & "\images"
         strfilename = sender.Tag
     End Sub
 

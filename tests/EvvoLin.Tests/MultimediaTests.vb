@@ -345,6 +345,26 @@ Public Class MultimediaTests
     End Sub
 
     ''' <summary>
+    ''' The picture editor, opened on a family, reads the family's own images folder for its
+    ''' thumbnails, so no error about a missing folder is shown.
+    ''' </summary>
+    <Fact>
+    Public Sub PictureEditorReadsTheFamilyImagesFolder()
+        TestFamily.Open("PictureEditor")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            Dim shown As Integer = MainWindow.Seen.Count
+            Using editor As New frmPictureEditor(0, OwnerType.None)
+                editor.Show()
+                Application.DoEvents()
+            End Using
+            Assert.Empty(MainWindow.Seen.Skip(shown))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Person multimedia rules: with no title nothing is saved; a file copied in a second time is
     ''' not copied again, and its one record and link are updated rather than doubled.
     ''' </summary>
