@@ -303,11 +303,14 @@ Public Class frmParentsLink
                 End If
             Else ' change link
                 ' The child moves to a picked couple family. The old family record and its spouse
-                ' links are removed entirely before the new link is added.
+                ' link are removed before the new link is added, only when no child and a single
+                ' parent are left in it.
                 If iFamID <> 0 Then
                     tblChildToFamilyLink.disconnect(txtChild.Tag, iFamilyRecordID)
-                    tblSpouseToFamilyLink.disconnect(iFamilyRecordID)
-                    tblFamilyRecords.delete(iFamilyRecordID)
+                    If tblChildToFamilyLink.ChildCount(iFamilyRecordID) = 0 AndAlso tblSpouseToFamilyLink.isSingleParentRec(iFamilyRecordID) Then
+                        tblSpouseToFamilyLink.disconnect(iFamilyRecordID)
+                        tblFamilyRecords.delete(iFamilyRecordID)
+                    End If
 
                     Select Case cboLinkageType.SelectedIndex
                         Case 0 'birth

@@ -187,6 +187,39 @@ Public Class FamilyViewTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Parents link on the father's box, with his wife picked as mother, moves the person to the
+    ''' couple's family; the father's family with her brother keeps its record and its father.
+    ''' </summary>
+    <Fact>
+    Public Sub ParentsLinkToAnotherCoupleKeepsTheOldFamilyOfTheSiblings()
+        TestFamily.Open("ParentsLinkMove")
+        Dim ada As Integer = TestFamily.AddPerson("Ada", "Lovell")
+        Dim john As Integer = TestFamily.AddPerson("John", "Lovell", "Male")
+        Dim tom As Integer = TestFamily.AddPerson("Tom", "Lovell", "Male")
+        Dim old As Integer = Couple(john, 0, ada, tom)
+        Dim couple0 As Integer = Couple(john, TestFamily.AddPerson("Mary", "Hope"))
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            Dim family As frmFamilies = FamilyView(f, ada)
+            Raise(family.txtF, "OnGotFocus", EventArgs.Empty)
+            MainWindow.Respond = Function(box)
+                                     Dim link As frmParentsLink = TryCast(box, frmParentsLink)
+                                     If link Is Nothing Then Return False
+                                     link.cboMother.SelectedItem = link.cboMother.Items.Cast(Of Object)().First(Function(i) CStr(i.col1).Contains("Mary"))
+                                     link.btnOk.PerformClick()
+                                     Return True
+                                 End Function
+            MainWindow.ToolItem(family, "btnParentsLink").PerformClick()
+            Assert.Equal(1L, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_ChildToFamilyLink WHERE IndividualRecordID = @ada AND FamilyRecordID = @f AND Del = 0", ada, couple0))
+            Assert.Equal(0L, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_FamilyRecords WHERE FamilyRecordID = @f AND Del <> 0", old))
+            Assert.Equal(1L, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_SpouseToFamilyLink WHERE IndividualRecordID = @john AND FamilyRecordID = @f AND Del = 0", john, old))
+            Assert.Equal(1L, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_ChildToFamilyLink WHERE IndividualRecordID = @tom AND FamilyRecordID = @f AND Del = 0", tom, old))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
     ''' <summary>"Move One Step Up" on the second partner makes that partner the first.</summary>
     <Fact>
     Public Sub MoveUpMakesTheSecondPartnerTheFirst()
