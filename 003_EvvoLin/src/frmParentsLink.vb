@@ -418,9 +418,9 @@ Public Class frmParentsLink
                 ds.Dispose()
 
                 tblChildToFamilyLink.disconnect(txtChild.Tag, iFamilyRecordID)
-                ' And binds tighter than Or, so this is true when exactly one parent is set. A
-                ' one-parent family is deleted together with its spouse links.
-                If cboFather.Tag <> 0 And cboMother.Tag = 0 Or cboFather.Tag = 0 And cboMother.Tag <> 0 Then
+                ' And binds tighter than Or, so the bracket is true when exactly one parent is set. A
+                ' one-parent family left with no child is deleted together with its spouse link.
+                If (cboFather.Tag <> 0 And cboMother.Tag = 0 Or cboFather.Tag = 0 And cboMother.Tag <> 0) AndAlso tblChildToFamilyLink.ChildCount(iFamilyRecordID) = 0 Then
                     tblFamilyRecords.delete(iFamilyRecordID)
                     tblSpouseToFamilyLink.disconnect(iFamilyRecordID)
                 Else

@@ -220,6 +220,51 @@ Public Class FamilyViewTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Parents link's Remove, answered Yes, on the person's family with her father alone unlinks
+    ''' her from it; that family, with her brother, keeps its record and its father.
+    ''' </summary>
+    <Fact>
+    Public Sub ParentsLinkRemoveKeepsTheOneParentFamilyOfTheSiblings()
+        TestFamily.Open("ParentsLinkRemove")
+        Dim ada As Integer = TestFamily.AddPerson("Ada", "Lovell")
+        Dim john As Integer = TestFamily.AddPerson("John", "Lovell", "Male")
+        Dim tom As Integer = TestFamily.AddPerson("Tom", "Lovell", "Male")
+        Couple(TestFamily.AddPerson("Carl", "Berg", "Male"), TestFamily.AddPerson("Mary", "Hope"), ada)
+        Dim old As Integer = Couple(john, 0, ada, tom)
+        Dim picked, removed As Boolean
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            Dim family As frmFamilies = FamilyView(f, ada)
+            Raise(family.txtF, "OnGotFocus", EventArgs.Empty)
+            ' Remove is clicked after the answer returns, so its question comes to a later answer;
+            ' once it is done, the dialog is closed.
+            MainWindow.Respond = Function(box)
+                                     Dim link As frmParentsLink = TryCast(box, frmParentsLink)
+                                     If link Is Nothing Then Return MainWindow.ClickButton(box, "Yes")
+                                     If removed Then
+                                         link.btnClose.PerformClick()
+                                     ElseIf Not picked Then
+                                         picked = True
+                                         link.lstParents.Items.Cast(Of GLItem)().Single(Function(i) CInt(i.Tag) = old).Selected = True
+                                         Raise(link.lstParents, "OnDoubleClick", EventArgs.Empty)
+                                         link.BeginInvoke(Sub()
+                                                              link.btnRemove.PerformClick()
+                                                              removed = True
+                                                          End Sub)
+                                     End If
+                                     Return True
+                                 End Function
+            MainWindow.ToolItem(family, "btnParentsLink").PerformClick()
+            Assert.Equal(0L, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_ChildToFamilyLink WHERE IndividualRecordID = @ada AND FamilyRecordID = @f AND Del = 0", ada, old))
+            Assert.Equal(0L, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_FamilyRecords WHERE FamilyRecordID = @f AND Del <> 0", old))
+            Assert.Equal(1L, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_SpouseToFamilyLink WHERE IndividualRecordID = @john AND FamilyRecordID = @f AND Del = 0", john, old))
+            Assert.Equal(1L, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_ChildToFamilyLink WHERE IndividualRecordID = @tom AND FamilyRecordID = @f AND Del = 0", tom, old))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
     ''' <summary>"Move One Step Up" on the second partner makes that partner the first.</summary>
     <Fact>
     Public Sub MoveUpMakesTheSecondPartnerTheFirst()
