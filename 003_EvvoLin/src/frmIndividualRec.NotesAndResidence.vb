@@ -77,10 +77,11 @@ Partial Public Class frmIndividualRec : Inherits System.Windows.Forms.Form
             If MessageBox.Show(stDeleteCurrentRecord & vbCrLf & stAreYouSure, _
                         stDelete, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2) _
                         = Windows.Forms.DialogResult.Yes Then
-                ' The result of the name delete is ignored. Only the result of the record delete
-                ' decides whether the form is updated.
-                BusinessRules.isDeleted("tbl_PersonalName", "IndividualRecordID", _IndividualRecordID, False, "", 0)
+                ' The names are removed only once the record delete has succeeded, and the result
+                ' of the name delete is ignored. Only the result of the record delete decides
+                ' whether the form is updated.
                 If BusinessRules.isDeleted("tbl_IndividualRecords", "IndividualRecordID", _IndividualRecordID, False, "", 0) Then
+                    BusinessRules.isDeleted("tbl_PersonalName", "IndividualRecordID", _IndividualRecordID, False, "", 0)
                     ' The matching cached row is removed and AcceptChanges is called, so it is
                     ' dropped rather than kept with a Deleted state. The loop stops at the first
                     ' match.

@@ -150,6 +150,27 @@ Public Class PeopleEditTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Delete, answered Yes, on a person whose record the family file refuses to change (as a
+    ''' record locked elsewhere) leaves the person with the names.
+    ''' </summary>
+    <Fact>
+    Public Sub RefusedPersonDeleteKeepsTheNames()
+        TestFamily.Open("DeleteRefused")
+        Dim id As Integer = TestFamily.AddPerson("Ada", "Lovell")
+        MainWindow.Exec("CREATE TRIGGER locked BEFORE UPDATE OF Del ON tbl_IndividualRecords BEGIN SELECT RAISE(ABORT, 'locked'); END")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            Dim person As frmIndividualRec = OpenPerson(f, id)
+            MainWindow.Respond = Function(box) MainWindow.ClickButton(box, "Yes")
+            MainWindow.ToolItem(person, "btnDelete").PerformClick()
+            Assert.False(CBool(MainWindow.Scalar("SELECT Del FROM tbl_IndividualRecords WHERE IndividualRecordID = @id", id)))
+            Assert.Equal(1L, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_PersonalName WHERE IndividualRecordID = @id AND Del = 0", id))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
     ''' <summary>Data > Individual records, then a double-click on the person's row of the list.</summary>
     Private Function OpenPerson(ByVal f As frmMain, ByVal id As Integer) As frmIndividualRec
         MainWindow.Click(f, "mnuData2", "mnuIndividualRecords")
