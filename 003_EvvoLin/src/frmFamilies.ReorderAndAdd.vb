@@ -311,7 +311,7 @@ Partial Public Class frmFamilies
         frmMain.HUSWIFEid = txtIndividual.Tag
         frmMain.mothersid = CInt(txtM.Tag)
         frmMain.currentindi = txtIndividual.Text
-        frmMain.mothersmotherid = CInt(txtMM.Tag)
+        frmMain.mothersfatherid = CInt(txtMF.Tag)
         frmMain.AddMothersmothers = True
         frmMain.AddMothersFather = False
         frmMain.AddFathermother = False
