@@ -551,8 +551,8 @@ Partial Public Class frmMain
             CopyDirectory(glbfamily, FBrowser.SelectedPath & "\" & family)
             EditConfig(WFConfigPath & "\appsettings.config", "family", FBrowser.SelectedPath & "\" & family)
             ' The copied database keeps the old family name until this rename, which restores the
-            ' rule that the file name matches the folder name.
-            FileRename(FBrowser.SelectedPath & "\" & family, familyname & Globals.Extension, family & Globals.Extension)
+            ' rule that the file name matches the folder name. A copy under the same name (in any case) needs none.
+            If UCase(family) <> UCase(familyname) Then FileRename(FBrowser.SelectedPath & "\" & family, familyname & Globals.Extension, family & Globals.Extension)
             glbfamily = FBrowser.SelectedPath & "\" & family
             familyname = New System.IO.DirectoryInfo(glbfamily).Name
             rbddfamily.Text = family

@@ -111,4 +111,28 @@ Public Class FamilyFilesTests
         End Try
     End Sub
 
+    ''' <summary>File > Save As into another folder keeping the family's name copies it there and works on the copy.</summary>
+    <Fact>
+    Public Sub SaveAsUnderTheSameNameWorksOnTheCopy()
+        TestFamily.Open("Original")
+        TestFamily.AddPerson("Ada", "Lovell")
+        Dim target As String = Path.Combine(Path.GetTempPath(), "evvolin-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(target)
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            MainWindow.Respond = Answer(f, target, "Original")
+            MainWindow.Click(f, "mnuFile", "mnuSaveAs2")
+            Assert.Equal(target & "\Original", Globals.glbfamily)
+            Assert.Equal("Original", f.rbddfamily.Text)
+
+            TestFamily.AddPerson("Carl", "Berg", "Male")
+            OleDbProvider.disposeConnection()
+            Assert.True(File.Exists(target & "/Original/Original.ge7"))
+            Assert.Equal(1, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_PersonalName WHERE GivenName = @given", "Carl"))
+            Assert.Equal(1, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_PersonalName WHERE GivenName = @given", "Ada"))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
 End Class
