@@ -539,6 +539,8 @@ Partial Public Class frmMain
             Dim family As String
             family = InputBox("Enter for New Family Name", "New Family on " & FBrowser.SelectedPath.ToString)
             If family = "" Then Exit Sub
+            ' Saving the open family onto its own folder would delete it below, and there is nothing to copy.
+            If UCase(System.IO.Path.GetFullPath(FBrowser.SelectedPath & "\" & family)) = UCase(System.IO.Path.GetFullPath(glbfamily)) Then Exit Sub
             ' An existing folder of the same name under the chosen path is deleted with all its
             ' contents before the copy, with no further prompt.
             If System.IO.Directory.Exists(FBrowser.SelectedPath & "\" & family) Then

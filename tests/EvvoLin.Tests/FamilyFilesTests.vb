@@ -135,4 +135,22 @@ Public Class FamilyFilesTests
         End Try
     End Sub
 
+    ''' <summary>File > Save As into the family's own folder under its own name keeps the family as it is.</summary>
+    <Fact>
+    Public Sub SaveAsOntoTheFamilyItselfKeepsIt()
+        Dim familyFile As String = TestFamily.Open("Original")
+        TestFamily.AddPerson("Ada", "Lovell")
+        File.WriteAllText(Globals.glbfamily & "/files/letter.txt", "Dear Ada")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            MainWindow.Respond = Answer(f, Globals.WFFamilyPath.TrimEnd("/"c), "Original")
+            MainWindow.Click(f, "mnuFile", "mnuSaveAs2")
+            Assert.True(File.Exists(familyFile))
+            Assert.Equal("Dear Ada", File.ReadAllText(Globals.glbfamily & "/files/letter.txt"))
+            Assert.Equal(1, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_PersonalName WHERE GivenName = @given", "Ada"))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
 End Class
