@@ -3,7 +3,10 @@ Imports System.IO
 Imports DAO
 Public Class CompactRepairDB
 
-    Public Shared Sub compactdb(ByVal filename As String)
+    ''' <summary>
+    ''' Returns False when compacting fails: the error is logged and the family file is put back.
+    ''' </summary>
+    Public Shared Function compactdb(ByVal filename As String) As Boolean
         Dim daoEngine As DAO.DBEngine
         Dim filenamex As String
         filenamex = Path.GetFileNameWithoutExtension(filename)
@@ -23,9 +26,12 @@ Public Class CompactRepairDB
             daoEngine.CompactDatabase(copyfile, filename, , , ";pwd=DB_PASSWORD_PLACEHOLDER")
             originalDeleted = False
             File.Delete(copyfile)
+            Return True
         Catch ex As Exception
             If originalDeleted Then File.Copy(copyfile, filename, True)
+            ErrorLog.Log(ex)
+            Return False
         End Try
-    End Sub
+    End Function
 
 End Class

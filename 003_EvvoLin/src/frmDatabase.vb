@@ -157,11 +157,12 @@ Partial Public Class frmDatabase
         'compress Database
         disposeConnection()
         ' An .ldb lock file means the Access database is still open. In that case compacting is
-        ' skipped and no message is shown.
+        ' skipped and no message is shown; a failed compacting shows its error instead.
         If File.Exists(glbfamily & "\" & familyname & ".ldb") Then
         Else
-            CompactRepairDB.compactdb(glbfamily & "\" & familyname & Extension)
-            MessageBox.Show(stOperationComplete)
+            If CompactRepairDB.compactdb(glbfamily & "\" & familyname & Extension) Then
+                MessageBox.Show(stOperationComplete)
+            End If
         End If
     End Sub
 
