@@ -93,6 +93,8 @@ Public Class frmMergeDBDetails
 
             BusinessRules.UpdateReference(True)
 
+            ' Each step logs its error and throws it on, so a failed step ends the merge here,
+            ' without the success message.
             AddSource()
             AddNames()
             AddAddress()
@@ -182,6 +184,7 @@ Public Class frmMergeDBDetails
             Next
         Catch ex As Exception
             ErrorLog.Log(ex)
+            Throw
         End Try
 
     End Sub
@@ -206,6 +209,7 @@ Public Class frmMergeDBDetails
             Next
         Catch ex As Exception
             ErrorLog.Log(ex)
+            Throw
         End Try
 
     End Sub
@@ -224,6 +228,7 @@ Public Class frmMergeDBDetails
             Next
         Catch ex As Exception
             ErrorLog.Log(ex)
+            Throw
         End Try
 
     End Sub
@@ -248,6 +253,7 @@ Public Class frmMergeDBDetails
             UpdateEventDetailsPlace()
         Catch ex As Exception
             ErrorLog.Log(ex)
+            Throw
         End Try
 
     End Sub
@@ -293,6 +299,7 @@ Public Class frmMergeDBDetails
             UpdateSourceCitOwnerID()
         Catch ex As Exception
             ErrorLog.Log(ex)
+            Throw
         End Try
 
     End Sub
@@ -397,6 +404,7 @@ Public Class frmMergeDBDetails
             UpdateNotesOwnerID()
         Catch ex As Exception
             ErrorLog.Log(ex)
+            Throw
         End Try
     End Sub
 
@@ -505,6 +513,7 @@ Public Class frmMergeDBDetails
             Next
         Catch ex As Exception
             ErrorLog.Log(ex)
+            Throw
         End Try
 
     End Sub
@@ -527,6 +536,7 @@ Public Class frmMergeDBDetails
             UpdateMultiLinkOwnerID()
         Catch ex As Exception
             ErrorLog.Log(ex)
+            Throw
         End Try
 
     End Sub
@@ -643,6 +653,7 @@ Public Class frmMergeDBDetails
             Next
         Catch ex As Exception
             ErrorLog.Log(ex)
+            Throw
         End Try
     End Sub
 
@@ -821,6 +832,7 @@ Public Class frmMergeDBDetails
 
         Catch ex As Exception
             ErrorLog.Log(ex)
+            Throw
         End Try
 
     End Sub
@@ -962,6 +974,7 @@ Public Class frmMergeDBDetails
             Next
         Catch ex As Exception
             ErrorLog.Log(ex)
+            Throw
         End Try
 
     End Sub
@@ -993,6 +1006,7 @@ Public Class frmMergeDBDetails
             Next
         Catch ex As Exception
             ErrorLog.Log(ex)
+            Throw
         End Try
     End Sub
 
@@ -1059,6 +1073,7 @@ Public Class frmMergeDBDetails
             Next
         Catch ex As Exception
             ErrorLog.Log(ex)
+            Throw
         End Try
     End Sub
 
@@ -1171,6 +1186,7 @@ Public Class frmMergeDBDetails
             UpdateAllIndiAttr()
         Catch ex As Exception
             ErrorLog.Log(ex)
+            Throw
         End Try
 
     End Sub

@@ -147,6 +147,44 @@ Public Class DatabaseToolsTests
     End Sub
 
     ''' <summary>
+    ''' Start merge of a family one of whose people has an empty address number (a row of an older
+    ''' file) fails at adding the people: it shows the error and does not say the merge succeeded.
+    ''' </summary>
+    <Fact>
+    Public Sub MergeThatFailsDoesNotSayItSucceeded()
+        TestFamily.Open("Other")
+        Dim ann As Integer = TestFamily.AddPerson("Ann", "Other")
+        MainWindow.Exec("UPDATE tbl_IndividualRecords SET AddressID = NULL WHERE IndividualRecordID = @id", ann)
+        OleDbProvider.disposeConnection()
+        Dim other As String = Globals.glbfamily
+        TestFamily.Open("Main")
+        TestFamily.AddPerson("John", "Miller", "Male")
+        My.Computer.FileSystem.CopyDirectory(other, Globals.WFFamilyPath & "Other")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            Dim db As frmDatabase = OpenDatabase(f)
+            Dim started As Boolean = False
+            MainWindow.Respond = Function(box)
+                                     If Not TypeOf box Is frmMergeDBDetails Then Return False
+                                     If Not started Then box.BeginInvoke(Sub()
+                                                                             CType(box, frmMergeDBDetails).btnYes.PerformClick()
+                                                                             CType(box, frmMergeDBDetails).btnNo.PerformClick()
+                                                                         End Sub)
+                                     started = True
+                                     Return True
+                                 End Function
+            Reveal(db.btnStartMerge)
+            PickRow(db.lstDatabaselist, MainWindow.Rows(db.lstDatabaselist).IndexOf("Other"))
+            MainWindow.Seen.Clear()
+            db.btnStartMerge.PerformClick()
+            Assert.Contains(MainWindow.Seen, Function(s) s.StartsWith("MessageBoxForm"))
+            Assert.DoesNotContain(MainWindow.Seen, Function(s) s.Contains("Successfully merged"))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Tools > Calendar lists the family's events of the picked day and month (any year), in
     ''' the date format of the options, and marks the days that have events.
     ''' </summary>
