@@ -2,7 +2,10 @@ Imports System.IO
 Imports System.Net
 
 Public Class Webconnect
-    Public Shared Sub Downloadhttp(ByVal strweblink As String, ByVal strDestination As String)
+    ''' <summary>
+    ''' Returns False when the download fails; the error is logged.
+    ''' </summary>
+    Public Shared Function Downloadhttp(ByVal strweblink As String, ByVal strDestination As String) As Boolean
         Dim strReceive As Integer
         Dim arrbytData(2046) As Byte
         Dim strOutput As Stream = Nothing
@@ -33,13 +36,15 @@ Public Class Webconnect
             Loop
             strInput.Close()
             strOutput.Close()
+            Return True
         Catch ex As Exception
             ErrorLog.Log(ex)
+            Return False
         Finally
             If strInput IsNot Nothing Then strInput.Close()
             If strOutput IsNot Nothing Then strOutput.Close()
         End Try
-    End Sub
+    End Function
     Public Shared Function IsConnectionAvailable() As Boolean
         Dim objUri As New Uri("http://www.ralnoria.com")
         Dim objWebReq As WebRequest = WebRequest.Create(objUri)

@@ -22,7 +22,7 @@ Partial Public Class frmMain
 #Region "Declarations"
     Private Sub checkupdate()
         Dim ver As String
-        Webconnect.Downloadhttp("http://download.example/ver2009.txt", WFStorePath & "\ver.txt")
+        If Not Webconnect.Downloadhttp("http://download.example/ver2009.txt", WFStorePath & "\ver.txt") Then Exit Sub
         Dim installed As Integer = Integer.Parse(Application.ProductVersion.Trim.Replace(".", ""))
         ' The downloaded file must hold a dotted version made only of digits. Any other text makes
         ' Integer.Parse throw.

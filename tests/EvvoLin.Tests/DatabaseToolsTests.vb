@@ -239,4 +239,23 @@ Public Class DatabaseToolsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The update check whose download fails (no server to reach) ends there: the version file of
+    ''' an earlier check is not read as the new version.
+    ''' </summary>
+    <Fact>
+    Public Sub UpdateCheckWhoseDownloadFailsDoesNotReadAnOldVersion()
+        TestFamily.Open("Update")
+        File.WriteAllText(Globals.WFStorePath & "/ver.txt", "9.9.9")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            MainWindow.Seen.Clear()
+            GetType(frmMain).GetMethod("checkupdate", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, Nothing)
+            Assert.NotEmpty(MainWindow.Seen)
+            Assert.DoesNotContain(MainWindow.Seen, Function(s) s.Contains("new version"))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
 End Class
