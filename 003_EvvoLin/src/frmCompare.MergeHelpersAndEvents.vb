@@ -102,29 +102,32 @@ Partial Public Class frmCompare
             ds = OleDbProvider.ExecuteDataset(stSQL, False)
             With ds.Tables(0)
                 For iCount = 0 To .Rows.Count - 1
-                    ' The three shared source IDs are concatenated as numbers. The free-text
-                    ' fields go through parameters.
+                    ' Every field goes through a parameter, so a NULL shared source ID stays NULL.
                     stSQL = "UPDATE tbl_Notes" & _
                             " SET SubmitterText=@SubmitterText," & _
                             "SubmitterTextTemp=@SubmitterTextTemp," & _
                             "PrivateText=@PrivateText," & _
                             "PrivateTextTemp=@PrivateTextTemp," & _
-                            "Shared1SourceID=" & .Rows(iCount).Item("Shared1SourceID") & "," & _
-                            "Shared2SourceID=" & .Rows(iCount).Item("Shared2SourceID") & "," & _
-                            "Shared3SourceID=" & .Rows(iCount).Item("Shared3SourceID") & "," & _
+                            "Shared1SourceID=@Shared1SourceID," & _
+                            "Shared2SourceID=@Shared2SourceID," & _
+                            "Shared3SourceID=@Shared3SourceID," & _
                             "ImportLogs=@ImportLogs"
 
                     stSQL = stSQL & " WHERE NoteID=" & iDNoteID
 
                     'handle special characters
-                    ReDim myParams(4)
+                    ReDim myParams(7)
                     ' ToString turns a DBNull column into an empty string, so a missing value
                     ' becomes "" rather than NULL in the destination.
                     myParams(0) = New OleDbParameter("@SubmitterText", .Rows(iCount).Item("SubmitterText").ToString)
                     myParams(1) = New OleDbParameter("@SubmitterTextTemp", .Rows(iCount).Item("SubmitterTextTemp").ToString)
                     myParams(2) = New OleDbParameter("@PrivateText", .Rows(iCount).Item("PrivateText").ToString)
                     myParams(3) = New OleDbParameter("@PrivateTextTemp", .Rows(iCount).Item("PrivateTextTemp").ToString)
-                    myParams(4) = New OleDbParameter("@ImportLogs", .Rows(iCount).Item("ImportLogs").ToString)
+                    ' OLE DB binds by position: the shared IDs come before ImportLogs, as in the SQL.
+                    myParams(4) = New OleDbParameter("@Shared1SourceID", .Rows(iCount).Item("Shared1SourceID"))
+                    myParams(5) = New OleDbParameter("@Shared2SourceID", .Rows(iCount).Item("Shared2SourceID"))
+                    myParams(6) = New OleDbParameter("@Shared3SourceID", .Rows(iCount).Item("Shared3SourceID"))
+                    myParams(7) = New OleDbParameter("@ImportLogs", .Rows(iCount).Item("ImportLogs").ToString)
                     OleDbProvider.ExecuteOleDbCommand(stSQL, myParams, True)
                 Next
             End With

@@ -258,4 +258,39 @@ Public Class DatabaseToolsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Data > Compare and merge with "include notes", both people having a note and the source's
+    ''' note without shared source numbers (a row of an older file): the destination's note takes the source's text.
+    ''' </summary>
+    <Fact>
+    Public Sub CompareMergeCopiesANoteWithoutSharedSourcesOntoTheDestinationsNote()
+        TestFamily.Open("CompareNotes")
+        Dim source As Integer = TestFamily.AddPerson("Ada", "Lovell")
+        Dim destination As Integer = TestFamily.AddPerson("Augusta", "Byron")
+        Dim sourceNote As Integer = businessDB.tblNotes.addNote(New businessInfo.tblNotes With {.SubmitterText = "{\rtf1 Engine notes}", .SubmitterTextTemp = "Engine notes", .OwnerID = source, .OwnerType = "IndRec"})
+        businessDB.tblNotes.addNote(New businessInfo.tblNotes With {.SubmitterText = "{\rtf1 Poems}", .SubmitterTextTemp = "Poems", .OwnerID = destination, .OwnerType = "IndRec"})
+        MainWindow.Exec("UPDATE tbl_Notes SET Shared1SourceID = NULL, Shared2SourceID = NULL, Shared3SourceID = NULL WHERE NoteID = @id", sourceNote)
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            MainWindow.Click(f, "mnuData2", "mnuCompare2")
+            Dim compare As frmCompare = f.frmCompare
+            compare.optAllPerson.Checked = True
+            Dim loadPerson As ToolStripDropDownButton = CType(MainWindow.ToolItem(compare, "mnuLoadPerson"), ToolStripDropDownButton)
+            For Each side As String() In {({"Lovell", "mnuOnSource"}), ({"Byron", "mnuOnDestination"})}
+                Dim rows As List(Of String) = MainWindow.Rows(compare.lstSearch)
+                For i As Integer = 0 To rows.Count - 1
+                    compare.lstSearch.Items(i).Selected = rows(i).Contains(side(0))
+                Next
+                loadPerson.DropDownItems(side(1)).PerformClick()
+            Next
+            compare.chkSNotes.Checked = True
+            MainWindow.Respond = Function(box) MainWindow.ClickButton(box, "Yes")
+            MainWindow.Seen.Clear()
+            MainWindow.ToolItem(compare, "btnMerge").PerformClick()
+            Assert.Equal("Engine notes", MainWindow.Scalar("SELECT SubmitterTextTemp FROM tbl_Notes WHERE OwnerID = @id AND Del = 0", destination))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
 End Class
