@@ -236,7 +236,7 @@ Public Class frmImportExport
                     ' The current family is remembered before the new one is created, so the
                     ' Finally block compacts the database that was in use before the import.
                     stPrevFamily = glbfamily
-                    Me.frmMain.CreateNewFamily(stFolderName.Trim)
+                    If Me.frmMain.CreateNewFamily(stFolderName.Trim) Is Nothing Then Exit Sub
                     Import(sSelectFile.FileName.Trim, stFolderName.Trim)
                 Else 'Add to existing family
                     UpdateReference(False)

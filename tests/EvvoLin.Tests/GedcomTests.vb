@@ -108,6 +108,30 @@ Public Class GedcomTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Import with "New Family" under the open family's own name shows that its file exists and
+    ''' imports nothing, into the open family neither.
+    ''' </summary>
+    <Fact>
+    Public Sub ImportIntoANewFamilyThatExistsImportsNothing()
+        TestFamily.Open("GedOld")
+        Dim ged As String = WriteGedcom("UTF-8", "José", New System.Text.UTF8Encoding(False))
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            MainWindow.Click(f, "mnuFile", "mnuGedcom")
+            Dim window As frmImportExport = MainWindow.Child(Of frmImportExport)(f)
+            window.optNewDB.Checked = True
+            MainWindow.Respond = Function(box) Answer(box, ged, "GedOld")
+            MainWindow.Find(Of Button)(window, "btnImport").PerformClick()
+
+            Assert.Contains(MainWindow.Seen, Function(s) s.Contains("exists"))
+            Assert.DoesNotContain(MainWindow.Seen, Function(s) s.Contains("Successfully imported"))
+            Assert.Equal(0, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_IndividualRecords"))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
     ''' <summary>File > Import/Export opens the GEDCOM window listing the family's people, ready to export.</summary>
     <Fact>
     Public Sub GedcomWindowListsTheFamilysPeople()
