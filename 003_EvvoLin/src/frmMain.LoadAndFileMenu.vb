@@ -550,7 +550,8 @@ Partial Public Class frmMain
             ' The whole current family folder is copied, subfolders included, after the connection
             ' to the old family's file is released.
             disposeConnection()
-            CopyDirectory(glbfamily, FBrowser.SelectedPath & "\" & family)
+            ' A failed copy has shown its error and leaves the program on the old family.
+            If Not CopyDirectory(glbfamily, FBrowser.SelectedPath & "\" & family) Then Exit Sub
             EditConfig(WFConfigPath & "\appsettings.config", "family", FBrowser.SelectedPath & "\" & family)
             ' The copied database keeps the old family name until this rename, which restores the
             ' rule that the file name matches the folder name. A copy under the same name (in any case) needs none.
@@ -572,9 +573,9 @@ Partial Public Class frmMain
     End Sub
     ''' <summary>
     ''' Recurses into subfolders and overwrites files of the same name in Dst. An exception stops
-    ''' the copy where it is and is only logged, so entries already copied remain.
+    ''' the copy where it is, is logged and shown, and False is returned; entries already copied remain.
     ''' </summary>
-    Public Sub CopyDirectory(ByVal Src As String, ByVal Dst As String)
+    Public Function CopyDirectory(ByVal Src As String, ByVal Dst As String) As Boolean
 
         Me.Cursor = Cursors.WaitCursor
         Dim fse As String
@@ -583,16 +584,18 @@ Partial Public Class frmMain
             If Not System.IO.Directory.Exists(Dst) Then System.IO.Directory.CreateDirectory(Dst)
             For Each fse In System.IO.Directory.GetFileSystemEntries(Src)
                 If System.IO.Directory.Exists(fse) Then
-                    CopyDirectory(fse, Dst & System.IO.Path.GetFileName(fse))
+                    If Not CopyDirectory(fse, Dst & System.IO.Path.GetFileName(fse)) Then Return False
                 Else
                     System.IO.File.Copy(fse, Dst & System.IO.Path.GetFileName(fse), True)
                 End If
             Next
             Me.Cursor = Cursors.Default
+            Return True
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
             ErrorLog.Log(ex)
         End Try
-    End Sub
+    End Function
 #End Region
 
     Private Sub mnuImportLogs_Activate(ByVal sender As Object, ByVal e As EventArgs) Handles mnuImportLogs2.Click

@@ -153,4 +153,25 @@ Public Class FamilyFilesTests
         End Try
     End Sub
 
+    ''' <summary>File > Save As of a family holding a file that cannot be read shows the error and stays on the family.</summary>
+    <Fact>
+    Public Sub SaveAsThatCannotCopyAFileStaysOnTheFamily()
+        TestFamily.Open("Original")
+        Dim target As String = Path.Combine(Path.GetTempPath(), "evvolin-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(target)
+        Dim f As frmMain = MainWindow.Open()
+        ' a letter held open by another program, which lets nothing else read it meanwhile
+        Using letter As New FileStream(Globals.glbfamily & "/files/letter.txt", FileMode.Create, FileAccess.ReadWrite, FileShare.None)
+            Try
+                MainWindow.Respond = Answer(f, target, "Copy")
+                MainWindow.Click(f, "mnuFile", "mnuSaveAs2")
+                Assert.Contains(MainWindow.Seen, Function(s) s.Contains("Sharing violation"))
+                Assert.Equal(Globals.WFFamilyPath & "Original", Globals.glbfamily)
+                Assert.Equal(Cursors.Default, f.Cursor)
+            Finally
+                MainWindow.Close(f)
+            End Try
+        End Using
+    End Sub
+
 End Class
