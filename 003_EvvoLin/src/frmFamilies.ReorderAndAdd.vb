@@ -157,8 +157,10 @@ Partial Public Class frmFamilies
     End Sub
 
     Private Sub btnAddIndividual_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddIndividual.Click
-        ' Opens the record screen with no relationship set up.
+        ' Opens the record screen with no relationship set up: an Add flag left by an earlier
+        ' add (its record left unsaved) is reset first.
         frmMain._IndividualRecordID = Nothing
+        frmMain.ClearAddRelationeFamily()
         frmMain.mnuIndRecord_Activate(sender, e)
     End Sub
     'Create Partner's Record

@@ -83,6 +83,31 @@ Public Class FamilyViewTests
     End Sub
 
     ''' <summary>
+    ''' Add Individual after an Add partner left unsaved (the family view opened again from the
+    ''' menu) adds a person of no family: the earlier add's flag is not reused.
+    ''' </summary>
+    <Fact>
+    Public Sub AddIndividualAfterAnUnsavedAddPartnerLinksNobody()
+        TestFamily.Open("AddPlain")
+        Dim ada As Integer = TestFamily.AddPerson("Ada", "Lovell")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            MainWindow.Find(Of Button)(FamilyView(f, ada), "btnAdPartner").PerformClick()
+            MainWindow.Click(f, "mnuData2", "mnuFamily")
+            MainWindow.Find(Of Button)(MainWindow.Child(Of frmFamilies)(f), "btnAddIndividual").PerformClick()
+            Dim person As frmIndividualRec = MainWindow.Child(Of frmIndividualRec)(f)
+            person.txtIndFName.Text = "Edward"
+            person.txtIndSurname.Text = "Stone"
+            person.cboInd_Sex.SelectedIndex = 0
+            MainWindow.Find(Of Button)(person, "btnSave").PerformClick()
+            Assert.Equal(1L, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_PersonalName WHERE GivenName = 'Edward'"))
+            Assert.Equal(0L, MainWindow.Scalar("SELECT COUNT(*) FROM tbl_SpouseToFamilyLink"))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The family view's other add flags: a child of a person with a partner is linked to the couple picked in the
     ''' partner chooser (frmPartnersAdd), as Adopted; a child of a person whose family has one parent
     ''' joins that family, offered as "(1) ?"; a father joins the family of the person's mother.
