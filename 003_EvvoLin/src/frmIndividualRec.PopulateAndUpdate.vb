@@ -149,8 +149,10 @@ Partial Public Class frmIndividualRec
                 .Nickname = Me.txtIndNickName.Text
                 .GivenNamePrefix = Me.txtIndFNamePrefix.Text
                 .SurnamePrefix = Me.txtIndSurnamePrefix.Text
+                ' txtIndNamePrefix is the box under the Name Suffix label; the screen has no name
+                ' prefix box, so the stored prefix of the default name is kept.
                 .NameSuffix = Me.txtIndNamePrefix.Text
-                .NamePrefix = Me.txtIndNamePrefix.Text
+                .NamePrefix = businessDB.tblPersonalName.sel(_IndividualRecordID, True).NamePrefix
                 ' When nothing is picked in the address combo, this keeps the address loaded with
                 ' the person, or 0 after the form was cleared.
                 If Me.RadcboAddress.SelectedItem Is Nothing Then
@@ -554,7 +556,7 @@ Partial Public Class frmIndividualRec
             .txtIndNickName.Text = oInfo.Nickname
             .txtIndFNamePrefix.Text = oInfo.GivenNamePrefix
             .txtIndSurnamePrefix.Text = oInfo.SurnamePrefix
-            .txtIndNamePrefix.Text = oInfo.NamePrefix
+            .txtIndNamePrefix.Text = oInfo.NameSuffix
             .cboInd_Sex.Text = language.d(lang, langType.app, oInfo.Sex, False)
             .chkAlive.Checked = oInfo.Alive
             .txtRefN.Text = oInfo.REFN

@@ -97,6 +97,28 @@ Public Class PeopleEditTests
     End Sub
 
     ''' <summary>
+    ''' The person screen's Name Suffix box shows the stored suffix, and Save Record stores its text
+    ''' as the suffix and keeps the stored name prefix.
+    ''' </summary>
+    <Fact>
+    Public Sub SavedPersonKeepsSuffixAndPrefixApart()
+        TestFamily.Open("PersonSuffix")
+        Dim id As Integer = TestFamily.AddPerson("Ada", "Lovell")
+        MainWindow.Exec("UPDATE tbl_PersonalName SET NamePrefix = @p, NameSuffix = @s WHERE IndividualRecordID = @id", "Dr.", "Jr.", id)
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            Dim person As frmIndividualRec = OpenPerson(f, id)
+            Assert.Equal("Jr.", person.txtIndNamePrefix.Text)
+            person.txtIndNamePrefix.Text = "Sr."
+            person.btnSave.PerformClick()
+
+            Assert.Equal("Dr.|Sr.", MainWindow.Scalar("SELECT NamePrefix || '|' || NameSuffix FROM tbl_PersonalName WHERE IndividualRecordID = @id", id))
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' An address added through the person screen's address panel stays chosen, so Save Record
     ''' stores it with the person.
     ''' </summary>
