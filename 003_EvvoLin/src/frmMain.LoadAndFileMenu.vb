@@ -23,11 +23,11 @@ Partial Public Class frmMain
     Private Sub checkupdate()
         Dim ver As String
         If Not Webconnect.Downloadhttp("http://download.example/ver2009.txt", WFStorePath & "\ver.txt") Then Exit Sub
-        Dim installed As Integer = Integer.Parse(Application.ProductVersion.Trim.Replace(".", ""))
-        ' The downloaded file must hold a dotted version made only of digits. Any other text makes
-        ' Integer.Parse throw.
-        Dim upd As Integer = Integer.Parse(Geturl(WFStorePath & "\ver.txt").ToString.Trim.Replace(".", ""))
-        If installed < upd Then
+        Dim installed As Version = Version.Parse(Application.ProductVersion.Trim)
+        ' The downloaded file holds a dotted version, compared part by part with the installed one.
+        ' Any other text is no version, and nothing is shown.
+        Dim upd As Version = Nothing
+        If Version.TryParse(Geturl(WFStorePath & "\ver.txt").ToString.Trim, upd) AndAlso installed < upd Then
             ver = Geturl(WFStorePath & "\ver.txt").ToString.Trim
             MessageBox.Show(d(lang, langType.app, "there_a_new_ver_of_winfam", False) & vbCrLf & "Ver: " & ver)
         End If

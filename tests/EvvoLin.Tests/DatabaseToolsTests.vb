@@ -259,6 +259,40 @@ Public Class DatabaseToolsTests
     End Sub
 
     ''' <summary>
+    ''' The update check whose server offers version 2.0 (two parts, the program has three: 1.0.0)
+    ''' says that a new version is out.
+    ''' </summary>
+    <Fact>
+    Public Sub UpdateCheckSeesANewerVersionOfFewerParts()
+        TestFamily.Open("UpdateNewer")
+        Dim free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        free.Start()
+        Dim port As Integer = CType(free.LocalEndpoint, Net.IPEndPoint).Port
+        free.Stop()
+        Dim server As New Net.HttpListener
+        server.Prefixes.Add("http://*:" & port & "/")
+        server.Start()
+        server.BeginGetContext(Sub(result)
+                                   Dim context As Net.HttpListenerContext = server.EndGetContext(result)
+                                   Dim body As Byte() = Text.Encoding.ASCII.GetBytes("2.0")
+                                   context.Response.OutputStream.Write(body, 0, body.Length)
+                                   context.Response.Close()
+                               End Sub, Nothing)
+        Dim f As frmMain = MainWindow.Open()
+        Dim proxy As Net.IWebProxy = Net.WebRequest.DefaultWebProxy
+        Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:" & port)
+        Try
+            MainWindow.Seen.Clear()
+            GetType(frmMain).GetMethod("checkupdate", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, Nothing)
+            Assert.Equal({"MessageBoxForm: There is a new version of the program." & vbCrLf & "Ver: 2.0"}, MainWindow.Seen)
+        Finally
+            Net.WebRequest.DefaultWebProxy = proxy
+            server.Close()
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Data > Compare and merge with "include notes", both people having a note and the source's
     ''' note without shared source numbers (a row of an older file): the destination's note takes the source's text.
     ''' </summary>
