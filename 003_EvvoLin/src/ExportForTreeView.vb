@@ -151,7 +151,7 @@ Public Class ExportForTreeView
         Try
             ds = OleDbProvider.ExecuteDataset(strSQL, False)
 
-            For intRow As Int16 = 0 To ds.Tables(0).Rows.Count - 1
+            For intRow As Integer = 0 To ds.Tables(0).Rows.Count - 1
                 ' Lets the form process messages between rows so the window stays responsive
                 ' during a long export.
                 System.Windows.Forms.Application.DoEvents()
@@ -445,7 +445,7 @@ Public Class ExportForTreeView
         Dim strRecord As New StringBuilder
         Try
             ds = OleDbProvider.ExecuteDataset(strSQL, False)
-            For intRow As Int16 = 0 To ds.Tables(0).Rows.Count - 1
+            For intRow As Integer = 0 To ds.Tables(0).Rows.Count - 1
                 System.Windows.Forms.Application.DoEvents()
 
                 strRecord.Append(vbCrLf) 'empty line
@@ -669,7 +669,7 @@ Public Class ExportForTreeView
         Dim ds As New DataSet
         Dim strRecord As New StringBuilder
         Try
-            For intRow As Int16 = 0 To dtSource.Rows.Count - 1
+            For intRow As Integer = 0 To dtSource.Rows.Count - 1
                 System.Windows.Forms.Application.DoEvents()
                 ds = OleDbProvider.ExecuteDataset("SELECT * FROM tbl_SourceRecords WHERE SourceRecordID=" & dtSource.Rows(intRow).Item("SourceRecordID"), False)
                 ' Same bitwise Not test: it is true whenever the source record exists, and only

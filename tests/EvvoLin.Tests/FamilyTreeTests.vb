@@ -19,6 +19,23 @@ Public Class FamilyTreeTests
         End Try
     End Sub
 
+    ''' <summary>The tree view export of a family of more than 32767 people writes each of them.</summary>
+    <Fact>
+    Public Sub TreeViewExportOfMoreThan32767PeopleWritesEachOfThem()
+        TestFamily.Open("TreeLarge")
+        TestFamily.AddPerson("Ada", "Lovell")
+        MainWindow.Exec("INSERT INTO tbl_IndividualRecords (Sex) WITH d(x) AS (VALUES (0), (1), (2), (3), (4), (5), (6), (7), (8), (9)) SELECT 'Male' FROM d AS a, d AS b, d AS c, d AS e, d AS g LIMIT 32768")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            Dim export As New ExportForTreeView()
+            export.BuildTree()
+            Dim people As Integer = File.ReadAllLines(Globals.WFStorePath & "/wintree.ged").Count(Function(l) l.Trim().EndsWith("@ INDI"))
+            Assert.Equal(32769, people)
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' The tree view export gives a family no person's picture: a family whose ID is that of a
     ''' person with a stored picture gets no OBJE line.
