@@ -618,10 +618,7 @@ Ext_Sub:
 
         Try
             oDS = OleDbProvider.ExecuteDataset(strSQL, False)
-            ' iRow is Int16, so a table of 32768 rows or more overflows the counter. The Catch
-            ' then logs it, and the whole section comes back empty. The other export loops share
-            ' this limit.
-            Dim iRow As Int16
+            Dim iRow As Integer
             Dim stSex As String
 
             lblField.Text = "Individual"
@@ -891,7 +888,7 @@ Ext_Sub:
 
         Try
             oDS = OleDbProvider.ExecuteDataset(strSQL, False)
-            Dim iRow As Int16
+            Dim iRow As Integer
             lblField.Text = "Family"
             For iRow = 0 To oDS.Tables(0).Rows.Count - 1
                 System.Windows.Forms.Application.DoEvents()
@@ -1227,7 +1224,7 @@ Ext_Sub:
 
         Try
             lblField.Text = "Source Record"
-            Dim iRow As Int16
+            Dim iRow As Integer
 
             For iRow = 0 To dtSource.Rows.Count - 1
                 System.Windows.Forms.Application.DoEvents()

@@ -19,7 +19,7 @@ Public Class FamilyTreeTests
         End Try
     End Sub
 
-    ''' <summary>The tree view export of a family of more than 32767 people writes each of them.</summary>
+    ''' <summary>The tree view export, and View > Family Tree, of a family of more than 32767 people write each of them.</summary>
     <Fact>
     Public Sub TreeViewExportOfMoreThan32767PeopleWritesEachOfThem()
         TestFamily.Open("TreeLarge")
@@ -29,8 +29,10 @@ Public Class FamilyTreeTests
         Try
             Dim export As New ExportForTreeView()
             export.BuildTree()
-            Dim people As Integer = File.ReadAllLines(Globals.WFStorePath & "/wintree.ged").Count(Function(l) l.Trim().EndsWith("@ INDI"))
-            Assert.Equal(32769, people)
+            Assert.Equal(32769, File.ReadAllLines(Globals.WFStorePath & "/wintree.ged").Count(Function(l) l.Trim().EndsWith("@ INDI")))
+            File.Delete(Globals.WFStorePath & "/wintree.ged")
+            MainWindow.Click(f, "mnuView2", "mnuFamilyTree3")
+            Assert.Equal(32769, File.ReadAllLines(Globals.WFStorePath & "/wintree.ged").Count(Function(l) l.Trim().EndsWith("@ INDI")))
         Finally
             MainWindow.Close(f)
         End Try
