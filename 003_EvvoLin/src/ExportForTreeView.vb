@@ -318,7 +318,7 @@ Public Class ExportForTreeView
             For intRow As Int16 = 0 To ds.Tables(0).Rows.Count - 1
                 System.Windows.Forms.Application.DoEvents()
                 If ds.Tables(0).Rows(intRow).Item("PlaceName").ToString.Trim <> "" Then strRecord.Append(TaggingTree(stLevel, Tags.PLAC.ToString, ds.Tables(0).Rows(intRow).Item("PlaceName"), True))
-                If ds.Tables(0).Rows(intRow).Item("SubmitterTextTemp").ToString.Trim <> "" Then strRecord.Append(TaggingTree(Val(stLevel) + 1, Tags.NOTE.ToString, ds.Tables(0).Rows(intRow).Item("SubmitterTextTemp"), True))
+                If ds.Tables(0).Rows(intRow).Item("SubmitterTextTemp").ToString.Trim <> "" Then strRecord.Append(vbCrLf & ParseChar(ds.Tables(0).Rows(intRow).Item("SubmitterTextTemp").ToString, Tags.NOTE.ToString, Val(stLevel) + 1))
             Next
             Return strRecord.ToString
         Catch ex As Exception

@@ -528,7 +528,8 @@ Public Class frmExportWaitingTree
     End Function
 
     ''' <summary>
-    ''' PLAC goes at the caller's level, beside the event's DATE, with its note one level deeper.
+    ''' PLAC goes at the caller's level, beside the event's DATE, with its note one level deeper,
+    ''' split by ParseChar into CONT and CONC lines like every other note.
     ''' </summary>
     Private Function ExportPlaceTree(ByVal strSQL As String, ByVal stLevel As String) As String
         Dim strBuilder As New StringBuilder
@@ -547,7 +548,7 @@ Public Class frmExportWaitingTree
                 End If
 
                 If dtsTable.Tables(0).Rows(iRow)("SubmitterTextTemp").ToString.Trim <> "" Then
-                    strBuilder.Append(TaggingTree(Val(stLevel) + 1, Tags.NOTE.ToString, dtsTable.Tables(0).Rows(iRow)("SubmitterTextTemp"), True))
+                    strBuilder.Append(vbCrLf & Me.ParseChar(dtsTable.Tables(0).Rows(iRow)("SubmitterTextTemp").ToString, Tags.NOTE.ToString, Val(stLevel) + 1))
                 End If
 
             Next iRow

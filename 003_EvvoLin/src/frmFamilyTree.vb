@@ -483,8 +483,8 @@ Ext_Sub:
     End Function
 
     ''' <summary>
-    ''' Writes PLAC at stLevel with the place note one level deeper, as a single line without CONT
-    ''' or CONC splitting.
+    ''' Writes PLAC at stLevel with the place note one level deeper, split by ParseChar into CONT
+    ''' and CONC lines.
     ''' </summary>
     Private Function ExportPlaceTree(ByVal strSQL As String, ByVal stLevel As String) As String
         Dim stSQL As String
@@ -504,7 +504,7 @@ Ext_Sub:
 
 
                 If oDS.Tables(0).Rows(iRow).Item("SubmitterTextTemp").ToString.Trim <> "" Then
-                    oSB.Append(TaggingTree(Val(stLevel) + 1, Tags.NOTE.ToString, oDS.Tables(0).Rows(iRow).Item("SubmitterTextTemp"), True))
+                    oSB.Append(vbCrLf & ParseChar(oDS.Tables(0).Rows(iRow).Item("SubmitterTextTemp").ToString, Tags.NOTE.ToString, Val(stLevel) + 1))
                 End If
 
             Next

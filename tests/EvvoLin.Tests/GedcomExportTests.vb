@@ -63,6 +63,25 @@ Public Class GedcomExportTests
     End Sub
 
     ''' <summary>
+    ''' A place note of two lines, on the place of Robert's birth, goes out as a NOTE line under the
+    ''' place and a CONT line below it, not as a bare second line.
+    ''' </summary>
+    <Fact>
+    Public Sub PlaceNoteOfTwoLinesGoesOutWithAContinuationLine()
+        Dim ids As Dictionary(Of String, Integer) = MakeFamily("GedcomPlaceNote")
+        Dim place As Integer = businessDB.tblPlaces.add(New businessInfo.tblPlaces With {.PlaceName = "Oslo", .SubmitterTextTemp = "Old town" & vbCrLf & "by the harbour"})
+        Dim detail As Integer = businessDB.tblEventDetails.add(New businessInfo.tblEventDetails With {.EventID = MainWindow.Scalar("SELECT EventID FROM tbl_Events WHERE Tag = 'BIRT'"), .EventDate = "12 MAR 1870", .PlaceID = place})
+        businessDB.tblIndividualEvents.add(New businessInfo.tblIndividualEvents With {.EventDescription = "BIRT", .IndividualRecordID = ids("Robert"), .EventDetailID = detail})
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            Dim text As String = Export(f, Sub(w) Return)
+            Assert.Contains("2 PLAC Oslo" & vbCrLf & "3 NOTE Old town" & vbCrLf & "4 CONT by the harbour" & vbCrLf, text)
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Opens File > Import/Export, sets its options, clicks Export and answers the save dialog with
     ''' a new file and the export dialog with its Continue button; the file's text, or Nothing.
     ''' </summary>
