@@ -39,6 +39,11 @@ Public Class frmExportWaitingTree
     Dim dtSource As New DataTable
     Dim dtrInSource As DataRow
     ''' <summary>
+    ''' INDI and FAM records written so far in this run, as tag and ID ("INDI12", "FAM7"), so a
+    ''' person or family reached through two lines of the tree is written once.
+    ''' </summary>
+    Dim hsWritten As New HashSet(Of String)
+    ''' <summary>
     ''' Set by the Cancel button; read after DoEvents in the traversal and record loops.
     ''' </summary>
     Dim boCancel As Boolean
@@ -166,8 +171,8 @@ Public Class frmExportWaitingTree
 
     ''' <summary>
     ''' Writes the person's INDI record, then recurses into each parent, so the output runs
-    ''' depth-first up each line. Recursion stops at a person with no parent link. There is no
-    ''' visited set: an ancestor reached through two lines is written once per line.
+    ''' depth-first up each line. Recursion stops at a person with no parent link. An ancestor
+    ''' reached through two lines is written only the first time (hsWritten).
     ''' </summary>
     Private Sub GetAncestorTreeAncestor(ByVal iIndividualRecordID As Integer, Optional ByVal boSiblings As Boolean = False)
         Dim dtsSpouseToFamilyLink As New DataSet
@@ -262,7 +267,8 @@ Public Class frmExportWaitingTree
     ''' <summary>
     ''' Writes the person, then for each child link optionally writes the other spouse of that
     ''' family and recurses into the child. A spouse is reached only through a child row, so a
-    ''' family without children adds no spouse INDI here. People reached twice are written twice.
+    ''' family without children adds no spouse INDI here. People reached twice are written once
+    ''' (hsWritten).
     ''' </summary>
     Private Sub GetDescTree(ByVal iIndividualRecordID As Integer,
                             Optional ByVal boSpouse As Boolean = False, Optional ByVal boSpouseParents As Boolean = False)
@@ -632,6 +638,7 @@ Public Class frmExportWaitingTree
                 ' Exit Function inside the Try returns Nothing, so the partly built record is
                 ' dropped and wOutput.Write writes nothing. Finally still disposes dtsTable.
                 If Me.boCancel = True Then Exit Function
+                If Not hsWritten.Add(Tags.INDI.ToString & dtsTable.Tables(0).Rows(iRow)("IndividualRecordID").ToString) Then Continue For
                 strBuilder.Append(vbCrLf)
 
                 strBuilder.Append(TaggingTree(stLevel, Tags.INDI.ToString, dtsTable.Tables(0).Rows(iRow)("IndividualRecordID"), , True, True))
@@ -701,6 +708,7 @@ Public Class frmExportWaitingTree
                 System.Windows.Forms.Application.DoEvents()
 
                 If Me.boCancel = True Then Exit Function
+                If Not hsWritten.Add(Tags.INDI.ToString & dtsTable.Tables(0).Rows(iRow)("IndividualRecordID").ToString) Then Continue For
 
                 strBuilder.Append(vbCrLf)
                 strBuilder.Append(TaggingTree(stLevel, Tags.INDI.ToString, dtsTable.Tables(0).Rows(iRow)("IndividualRecordID"), , True, True))
@@ -988,6 +996,7 @@ Public Class frmExportWaitingTree
                 System.Windows.Forms.Application.DoEvents()
 
                 If Me.boCancel = True Then Exit Function
+                If Not hsWritten.Add(Tags.FAM.ToString & dtsTable.Tables(0).Rows(iRow)("FamilyRecordID").ToString) Then Continue For
 
                 strBuilder.Append(vbCrLf)
                 ' boEnter is False because the CRLF was appended on the line before.

@@ -82,6 +82,54 @@ Public Class GedcomExportTests
     End Sub
 
     ''' <summary>
+    ''' Robert's ancestors when his parents are cousins: John's father Paul and Mary's mother Rose
+    ''' are children of Old, so Old and his family are reached through both lines and are still
+    ''' written once.
+    ''' </summary>
+    <Fact>
+    Public Sub AncestorReachedThroughTwoLinesIsWrittenOnce()
+        Dim ids As Dictionary(Of String, Integer) = MakeFamily("GedcomCousins")
+        For Each person As String() In {({"Paul", "Miller", "Male"}), ({"Rose", "Miller", "Female"}), ({"Old", "Miller", "Male"})}
+            ids(person(0)) = TestFamily.AddPerson(person(0), person(1), person(2))
+        Next
+        Family(ids("Paul"), 0, ids("John"))
+        Family(0, ids("Rose"), ids("Mary"))
+        Family(ids("Old"), 0, ids("Paul"), ids("Rose"))
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            Dim text As String = Export(f, Sub(w)
+                                               w.optAncOfPerson.Checked = True
+                                               w.lstIndividual.Items.Cast(Of GlacialComponents.Controls.GLItem)().First(Function(i) i.SubItems(0).Text = CStr(ids("Robert"))).Selected = True
+                                           End Sub)
+            For Each name As String In {"Robert", "John", "Mary", "Paul", "Rose", "Old"}
+                Assert.Equal(1, text.Split({"0 @" & ids(name) & "@ INDI"}, StringSplitOptions.None).Length - 1)
+            Next
+            Assert.Equal(4, text.Split({"@ FAM"}, StringSplitOptions.None).Length - 1)
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' John's descendants with their spouses: Mary, the mother of both his children, is written
+    ''' once, not once for each child.
+    ''' </summary>
+    <Fact>
+    Public Sub SpouseWithTwoChildrenIsWrittenOnce()
+        Dim ids As Dictionary(Of String, Integer) = MakeFamily("GedcomSpouse")
+        Dim f As frmMain = MainWindow.Open()
+        Try
+            Dim text As String = Export(f, Sub(w)
+                                               w.optDesSpouse.Checked = True
+                                               w.lstIndividual.Items.Cast(Of GlacialComponents.Controls.GLItem)().First(Function(i) i.SubItems(0).Text = CStr(ids("John"))).Selected = True
+                                           End Sub)
+            Assert.Equal(1, text.Split({"0 @" & ids("Mary") & "@ INDI"}, StringSplitOptions.None).Length - 1)
+        Finally
+            MainWindow.Close(f)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Opens File > Import/Export, sets its options, clicks Export and answers the save dialog with
     ''' a new file and the export dialog with its Continue button; the file's text, or Nothing.
     ''' </summary>
