@@ -172,9 +172,10 @@ Public Class frmExportWaitingTree
     ''' <summary>
     ''' Writes the person's INDI record, then recurses into each parent, so the output runs
     ''' depth-first up each line. Recursion stops at a person with no parent link. An ancestor
-    ''' reached through two lines is written only the first time (hsWritten).
+    ''' reached through two lines is written only the first time (hsWritten). iFamilyRecordID is
+    ''' the family through which a parent was reached, the one GetAncestorFamilyTree exports.
     ''' </summary>
-    Private Sub GetAncestorTreeAncestor(ByVal iIndividualRecordID As Integer, Optional ByVal boSiblings As Boolean = False)
+    Private Sub GetAncestorTreeAncestor(ByVal iIndividualRecordID As Integer, Optional ByVal boSiblings As Boolean = False, Optional ByVal iFamilyRecordID As Integer = 0)
         Dim dtsSpouseToFamilyLink As New DataSet
         Dim dtsChildToFamilyLink As New DataSet
         Dim iRow As Integer
@@ -184,14 +185,14 @@ Public Class frmExportWaitingTree
         Try
             boGetSiblings = boSiblings
 
-            wOutput.Write(ExportIndividualTreeAncestor("SELECT Top 1 * FROM tbl_IndividualRecords WHERE Del=0 AND IndividualRecordID=" & iIndividualRecordID, 0))
+            wOutput.Write(ExportIndividualTreeAncestor("SELECT Top 1 * FROM tbl_IndividualRecords WHERE Del=0 AND IndividualRecordID=" & iIndividualRecordID, 0, iFamilyRecordID))
 
             dtsSpouseToFamilyLink = businessDB.tblSpouseToFamilyLink.GetParent(iIndividualRecordID, True, False)
             For iRow = 0 To dtsSpouseToFamilyLink.Tables(0).Rows.Count - 1
                 ' A cancelled branch returns here, and the callers above return at their own
                 ' checks.
                 If Me.boCancel = True Then Return
-                GetAncestorTreeAncestor(CInt(dtsSpouseToFamilyLink.Tables(0).Rows(iRow).Item("ParentID")), boGetSiblings)
+                GetAncestorTreeAncestor(CInt(dtsSpouseToFamilyLink.Tables(0).Rows(iRow).Item("ParentID")), boGetSiblings, CInt(dtsSpouseToFamilyLink.Tables(0).Rows(iRow).Item("FamilyRecordID")))
             Next iRow
 
             ' True when at least one parent row exists. Siblings come only from the first row's
@@ -691,10 +692,11 @@ Public Class frmExportWaitingTree
     End Function
 
     ''' <summary>
-    ''' Differs from ExportIndividualTree only in spouse links: just the first by LineNo is written,
-    ''' through ExportSpouseToFamilyLinkTreeAncestor.
+    ''' Differs from ExportIndividualTree only in spouse links: the one FAMS written is
+    ''' iFamilyRecordID, the family through which the ancestor was reached and which is exported;
+    ''' the person the export starts from (0) gets none.
     ''' </summary>
-    Private Function ExportIndividualTreeAncestor(ByVal strSQL As String, ByVal stLevel As String) As String
+    Private Function ExportIndividualTreeAncestor(ByVal strSQL As String, ByVal stLevel As String, ByVal iFamilyRecordID As Integer) As String
         Dim strBuilder As New StringBuilder
         Dim dtsTable As New DataSet
         Dim iRow As Short
@@ -726,7 +728,7 @@ Public Class frmExportWaitingTree
                 strBuilder.Append(ExportIndividualEventsTree("SELECT * FROM tbl_IndividualEvents WHERE Del=0 AND IndividualRecordID=" & dtsTable.Tables(0).Rows(iRow)("IndividualRecordID"), Val(stLevel) + 1))
                 strBuilder.Append(ExportIndividualAttributesTree("SELECT * FROM tbl_IndividualAttributes WHERE Del=0 AND IndividualRecordID=" & dtsTable.Tables(0).Rows(iRow)("IndividualRecordID"), Val(stLevel) + 1))
                 strBuilder.Append(ExportChildToFamilyLinkTree("SELECT * FROM tbl_ChildToFamilyLink WHERE Del=0 AND IndividualRecordID=" & dtsTable.Tables(0).Rows(iRow)("IndividualRecordID") & " ORDER BY isFamilyDefault, LineNo", Val(stLevel) + 1))
-                strBuilder.Append(ExportSpouseToFamilyLinkTreeAncestor("SELECT Top 1 * FROM tbl_SpouseToFamilyLink WHERE Del=0 AND IndividualRecordID=" & dtsTable.Tables(0).Rows(iRow)("IndividualRecordID") & " ORDER BY LineNo", Val(stLevel) + 1))
+                If iFamilyRecordID <> 0 Then strBuilder.Append(TaggingTree(Val(stLevel) + 1, Tags.FAMS.ToString, iFamilyRecordID, True, True))
                 strBuilder.Append(ExportSourceCitationTree("SELECT * FROM tbl_SourceCitation WHERE Del=0 AND OwnerType='" & OwnerType.IndRec.ToString & "' AND OwnerID=" & dtsTable.Tables(0).Rows(iRow)("IndividualRecordID"), Val(stLevel) + 1))
                 strBuilder.Append(ExportMultiMediaLinkTree(OwnerType.IndRec, CInt(dtsTable.Tables(0).Rows(iRow)("IndividualRecordID")), Val(stLevel) + 1))
                 strBuilder.Append(ExportNoteTree(OwnerType.IndRec, CInt(dtsTable.Tables(0).Rows(iRow)("IndividualRecordID")), Val(stLevel) + 1))
