@@ -629,7 +629,7 @@ Public Class frmExportWaitingTree
     Private Function ExportIndividualTree(ByVal strSQL As String, ByVal stLevel As String) As String
         Dim strBuilder As New StringBuilder
         Dim dtsTable As New DataSet
-        Dim iRow As Short
+        Dim iRow As Integer
 
         Try
             dtsTable = OleDbProvider.ExecuteDataset(strSQL, False)
@@ -987,7 +987,7 @@ Public Class frmExportWaitingTree
                                      Optional ByVal iSpouseID As Integer = 0) As String
         Dim strBuilder As New StringBuilder
         Dim dtsTable As New DataSet
-        Dim iRow As Short
+        Dim iRow As Integer
 
         Try
             dtsTable = OleDbProvider.ExecuteDataset(strSQL, False)
@@ -1267,7 +1267,7 @@ Public Class frmExportWaitingTree
     Private Function ExportSourceRecordTree(ByVal stLevel As String) As String
         Dim strBuilder As New StringBuilder
         Dim dtsTable As New DataSet
-        Dim iRow As Short
+        Dim iRow As Integer
 
         Try
             lblField.Text = "Source Record"
