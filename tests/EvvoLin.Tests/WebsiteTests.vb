@@ -40,17 +40,20 @@ Public Class WebsiteTests
         Assert.Contains("url(../images/" & Path.GetFileName(picture) & ")", File.ReadAllText(web.txtFolderDestination.Text & "/scripts/style.css"))
     End Sub
 
-    ''' <summary>Build website: the dialog's Continue is clicked once, then the dialog is closed.</summary>
+    ''' <summary>Build website: the dialog's Continue is clicked once it is enabled, then the dialog is closed.</summary>
     Private Shared Sub Build(ByVal web As frmWebsite)
         Dim started As Boolean = False, finished As Boolean = False
         MainWindow.Respond = Function(box)
                                  If Not TypeOf box Is frmWebsiteDialog Then Return False
                                  Dim continueButton As Button = CType(box, frmWebsiteDialog).btnContinue
-                                 If Not started Then box.BeginInvoke(Sub()
-                                                                         continueButton.PerformClick()
-                                                                         finished = True
-                                                                     End Sub)
-                                 started = True
+                                 ' Continue is clicked once the dialog's Load (which lets the timer tick) has enabled it.
+                                 If Not started AndAlso continueButton.Enabled Then
+                                     started = True
+                                     box.BeginInvoke(Sub()
+                                                         continueButton.PerformClick()
+                                                         finished = True
+                                                     End Sub)
+                                 End If
                                  Return Not finished
                              End Function
         MainWindow.ToolItem(web, "btnBuildWebpage").PerformClick()
